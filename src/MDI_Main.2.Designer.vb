@@ -1,0 +1,52 @@
+Partial Class MDI_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripLblDate As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ContextAddRoomMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextBigTenant As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextTenAddTenantMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextTenDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenu_RepairDatabase As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsMenu_Manager As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsMenu_Normal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsMenu_SMTP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AddMenu_Receive As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddMenu_Transfer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddMenu_Checkup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CalendarFormBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ViewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu_HoueList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu_TenantList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ViewMenu_Receive As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu_AccounTransfer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu_Checkup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ViewMenu_Calendar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu_Booking As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextTenSortMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextTenUpMenuItem_Alph As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextSortMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextSortMenuItem_Alph As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsMenu_Languages As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextTenUpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextTenDownMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextUpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextDownMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewMenu_ReceivAble As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SettingsMenu_ManagerAccount As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents English_Languages As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChineseTW_Languages As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChineseCN_Languages As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditMenu_Tax As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,461 @@
+Imports System.Data.OleDb
+
+Partial Public Class MDI_Main
+    Inherits System.Windows.Forms.Form
+
+#Region " View "
+
+    'DataGriD Menu
+    'Remined Menu
+#End Region
+
+    ''' <summary>
+    ''' Every one of these clicks runs FindingDataRow before the modal dialog opens.
+    ''' </summary>
+    Private Sub AddHouseFormBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddHouseFormBigButton.Click, ContextAddHouseMenuItem.Click, AddMenu_AddHouse.Click
+        BeforeAddProperty.FindingDataRow()
+        BeforeAddProperty.ShowDialog()
+    End Sub
+
+    Private Sub AddTenantFormBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddTenantFormBigButton.Click, AddMenu_AddTenant.Click, ContextTenAddTenantMenuItem.Click
+        ' Default form instances keep their fields between openings, so the tenant form's fields
+        ' are reset before each show.
+        BeforeAddTenant.IdinMe = ""
+        BeforeAddTenant.FromMessageView = False
+        BeforeAddTenant.FindingDataRow()
+        BeforeAddTenant.ShowDialog()
+    End Sub
+
+    Private Sub ReceiveFormBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReceiveFormBigButton.Click, AddMenu_Receive.Click
+
+        ' Received is reused between openings, so the update id, inquiry text and navigation
+        ' buttons are reset before each show.
+        Received.UpdateId = ""
+        Received.InfoInhiry = ""
+        Received.ButLast.Enabled = True
+        Received.ButNext.Enabled = True
+        Received.ShowDialog()
+
+    End Sub
+
+    ''' <summary>
+    ''' DataGridControl1 serves the receipt, payment, transfer and inspection lists. Only the
+    ''' ActiveFormName value differs between those handlers.
+    ''' </summary>
+    Private Sub StatementBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StatementBigButton.Click, ViewMenu_Receive.Click
+        ActiveFormName = "ReceiveExpence"
+        ' Both trees lose their selection while a list view is shown.
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+
+        DataGridControl1.Focus()
+        DataGridControl1.BringToFront()
+        DataGridControl1.LoadForm(True)
+
+
+    End Sub
+
+    Private Sub PaymentBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PaymentBigButton.Click, ViewMenu_PaymentList.Click
+
+        ActiveFormName = "PaymentList"
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+
+        DataGridControl1.Focus()
+        DataGridControl1.BringToFront()
+        DataGridControl1.LoadForm(True)
+    End Sub
+
+    Private Sub RemineBigListButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RemineBigListButton.Click, ViewMenu_ReceivAble.Click
+        ActiveFormName = "Receivable"
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+        Receivable1.Focus()
+        Receivable1.BringToFront()
+        Receivable1.FillinListbox()
+
+    End Sub
+
+    Private Sub AutoBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoBigButton.Click, ViewMenu_AutoInvoice.Click
+        ActiveFormName = "AutoInvoice"
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+
+        DataGridControlAutoInvoiec1.Focus()
+        DataGridControlAutoInvoiec1.BringToFront()
+        DataGridControlAutoInvoiec1.LoadForm()
+    End Sub
+
+    Private Sub BackupBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FileMenu_Backup.Click, BackupBigButton.Click
+        Backup.ShowDialog()
+
+    End Sub
+
+    Private Sub RestoreBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FileMenu_Restore.Click, RestoreBigButton.Click
+        Restore.ShowDialog()
+
+    End Sub
+
+    Private Sub FileMenu_RepairDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_RepairDatabase.Click
+        ' Compacting needs the database files closed, so the application always ends after this
+        ' step, whether it succeeds or fails.
+        If MsgBox(My.Resources.MsgBoxGeneral.String8, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "ALVERO RentalGuy Message") = MsgBoxResult.Yes Then
+
+            Try
+                ' DoEvents lets the progress message paint before the blocking compaction starts.
+                PrograssBarMessage.Show()
+                System.Windows.Forms.Application.DoEvents()
+
+                ' Every shared connection is disposed first because Jet cannot compact a file that
+                ' is still open. Disposed connections cannot be reused, which is one reason the
+                ' process ends below.
+                strConn.Dispose()
+                strConnA.Dispose()
+                strConnC.Dispose()
+                strConnI.Dispose()
+                strConnP.Dispose()
+                strConnUB.Dispose()
+
+                ' Each file is compacted into a sibling file whose name ends in 3. Engine Type=5
+                ' writes Jet 4.0 format. JRO's CompactDatabase fails if the target file already
+                ' exists.
+                Dim JetEngineClass1 As New JRO.JetEngine
+                ' All six compactions run before any copy. If one throws, the original files are
+                ' unchanged.
+                JetEngineClass1.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyD.mta", _
+                                                    "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyD3.mta;Jet OLEDB:Engine Type=5")
+                JetEngineClass1.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyA.mta", _
+                                                                        "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyA3.mta;Jet OLEDB:Engine Type=5")
+                JetEngineClass1.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyC.mta", _
+                                                                        "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyC3.mta;Jet OLEDB:Engine Type=5")
+                JetEngineClass1.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyI.mta", _
+                                                                        "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyI3.mta;Jet OLEDB:Engine Type=5")
+                JetEngineClass1.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyP.mta", _
+                                                                        "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyP3.mta;Jet OLEDB:Engine Type=5")
+                JetEngineClass1.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyUB.mta", _
+                                                                        "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyUB3.mta;Jet OLEDB:Engine Type=5")
+
+                ' Copying with overwrite set to True replaces each original with its compacted
+                ' version. The temporary files are deleted only after all six copies succeed.
+                System.IO.File.Copy(Application.StartupPath & "\RentalGuyD3.mta", Application.StartupPath & "\RentalGuyD.mta", True)
+                System.IO.File.Copy(Application.StartupPath & "\RentalGuyA3.mta", Application.StartupPath & "\RentalGuyA.mta", True)
+                System.IO.File.Copy(Application.StartupPath & "\RentalGuyC3.mta", Application.StartupPath & "\RentalGuyC.mta", True)
+                System.IO.File.Copy(Application.StartupPath & "\RentalGuyI3.mta", Application.StartupPath & "\RentalGuyI.mta", True)
+                System.IO.File.Copy(Application.StartupPath & "\RentalGuyP3.mta", Application.StartupPath & "\RentalGuyP.mta", True)
+                System.IO.File.Copy(Application.StartupPath & "\RentalGuyUB3.mta", Application.StartupPath & "\RentalGuyUB.mta", True)
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuyD3.mta")
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuyA3.mta")
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuyC3.mta")
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuyI3.mta")
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuyP3.mta")
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuyUB3.mta")
+
+                PrograssBarMessage.Dispose()
+                ' The process ends after the success message, so no form touches the disposed
+                ' connections.
+                MsgBox(My.Resources.MsgBoxGeneral.String42 & My.Resources.MsgBoxGeneral.String83, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
+                End
+
+            Catch ex As Exception
+                ' DR_BC tags this error so its source can be told apart from other failures that
+                ' use String31.
+                MsgBox(My.Resources.MsgBoxGeneral.String31 & "DR_BC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                End
+            End Try
+        End If
+    End Sub
+
+    Private Sub FileMenu_Yearly_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_Yearly.Click
+        Settlement.ShowDialog()
+    End Sub
+
+
+    Private Sub LogoutBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LogoutBigButton.Click, FileMenu_Logout.Click
+        ' The main window stays hidden until the login dialog shows it again.
+        Me.Hide()
+        LoginIn.ShowDialog()
+
+    End Sub
+
+    ''' <summary>
+    ''' End stops the process at once, and FormClosing handlers do not run.
+    ''' </summary>
+    Private Sub FileMenu_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_Close.Click
+        End
+    End Sub
+
+    Private Sub EditMenu_Tax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditMenu_Tax.Click
+        Tax.ShowDialog()
+    End Sub
+
+    Private Sub EditMenu_Receive_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditMenu_ReceiveItem.Click
+        Purpose.ShowDialog()
+    End Sub
+
+    Private Sub EditMenu_Payment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditMenu_Payment.Click
+        PaymentType.ShowDialog()
+    End Sub
+
+    Private Sub EditMenu_Target_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditMenu_Target.Click
+        Target.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' The transfer form is reused, so UpdateId is cleared so that it opens as a new entry.
+    ''' </summary>
+    Private Sub AddMenu_Transfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddMenu_Transfer.Click
+        AccountTransfer.UpdateId = ""
+        AccountTransfer.ShowDialog()
+
+
+    End Sub
+
+    Private Sub FormMenu_CheckUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddMenu_Checkup.Click
+        ' UpdateId is cleared for the same reason, so the inspection form opens as a new entry.
+        House_Inspection.UpdateId = ""
+        House_Inspection.ShowDialog()
+    End Sub
+
+    Private Sub ViewMenu_HoueList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewMenu_HoueList.Click
+
+        ' The selection is cleared first so that selecting node 0 below is a real change. A
+        ' TreeView does not raise selection events when the same node is selected again.
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+        TabControl1.Focus()
+        TabControl1.SelectedTab = TabHouse
+        ' This requires TreeView1 to have at least one root node, or Nodes(0) throws.
+        TreeView1.SelectedNode = TreeView1.Nodes(0)
+    End Sub
+
+    Private Sub ViewMenu_TenantList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewMenu_TenantList.Click
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+        TabControl1.Focus()
+        TabControl1.SelectedTab = TabTenant
+        ' This requires TreeView3 to have at least one root node.
+        TreeView3.SelectedNode = TreeView3.Nodes(0)
+    End Sub
+
+    Private Sub ViewMenu_AccounTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewMenu_AccounTransfer.Click
+
+
+        ActiveFormName = "AccountTransfer"
+
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+        DataGridControl1.Focus()
+        DataGridControl1.BringToFront()
+        DataGridControl1.LoadForm(True)
+
+    End Sub
+
+    Private Sub ViewMenu_Checkup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewMenu_Checkup.Click
+        ActiveFormName = "PropertyInspecion"
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+        DataGridControl1.Focus()
+        DataGridControl1.BringToFront()
+        DataGridControl1.LoadForm(True)
+
+    End Sub
+
+    Private Sub AnalyzeMenu_Receive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyzeMenu_Receive.Click
+        ActiveFormName = "Analyze"
+        Analyze1.BringToFront()
+        ' The index picks the analysis type by its position in ComboAnalyzeType. The four handlers
+        ' use 0 to 3, so the combo must hold at least four items in that order.
+        Analyze1.ComboAnalyzeType.SelectedIndex = 0
+        ' This handler is the only one of the four that draws straight after setting the index.
+        Analyze1.GraphicsDraw(Analyze1.Panel1.CreateGraphics(), Analyze1.Panel1.Width, Analyze1.Panel1.Height, 0, 0)
+    End Sub
+
+    Private Sub AnalyzeMenu_Pay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyzeMenu_Pay.Click
+        ActiveFormName = "Analyze"
+        Analyze1.BringToFront()
+        Analyze1.ComboAnalyzeType.SelectedIndex = 1
+
+    End Sub
+
+    Private Sub AnalyzeMenu_Income_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyzeMenu_Income.Click
+        ActiveFormName = "Analyze"
+        Analyze1.BringToFront()
+        Analyze1.ComboAnalyzeType.SelectedIndex = 2
+
+    End Sub
+
+    Private Sub AnalyzeMenu_ReceivePay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyzeMenu_ReceivePay.Click
+        ActiveFormName = "Analyze"
+        Analyze1.BringToFront()
+        Analyze1.ComboAnalyzeType.SelectedIndex = 3
+    End Sub
+
+    ''' <summary>
+    ''' One handler serves all eight report items. The report id comes from the digits after the
+    ''' underscore in the item's name.
+    ''' </summary>
+    Private Sub ReportMenu_10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReportMenu_10.Click, ReportMenu_20.Click, _
+                                    ReportMenu_30.Click, ReportMenu_40.Click, ReportMenu_50.Click, ReportMenu_60.Click, ReportMenu_70.Click, ReportMenu_80.Click
+        Dim tempString, tempString2() As String
+        ' sender is read late-bound, so every item listed in Handles must have a Name.
+        tempString = sender.name.ToString
+        tempString2 = tempString.Split("_"c)
+        ' CInt followed by CStr normalises the suffix. For example, ReportMenu_30 gives "30", and
+        ' a name like X_030 would give "30". A name without a numeric part after the first
+        ' underscore throws here.
+        HistoryJournal.ActiveId = CStr(CInt(tempString2(1)))
+        HistoryJournal.ShowDialog()
+
+    End Sub
+
+    Private Sub SettingsMenu_Normal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsMenu_Normal.Click
+        Setting_General.ShowDialog()
+    End Sub
+
+    Private Sub SettingsMenu_SMTP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsMenu_SMTP.Click
+        Setting_SMTP.ShowDialog()
+    End Sub
+
+    Private Sub SettingsMenu_Login_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsMenu_Login.Click
+        Setting_Login.ShowDialog()
+
+    End Sub
+
+    Private Sub English_Languages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles English_Languages.Click
+
+        ' This UPDATE has no WHERE clause, so every row in S gets an empty Language value.
+        Dim SQLstring As New OleDbCommand(vbTab & "UPDATE [S]" & vbTab & "SET [Language] = @Language", strConn)
+        SQLstring.Parameters.Add(New OleDbParameter("@Language", CObj("")))
+
+        ' Jet OLE DB binds parameters by position, not by name. Each Add call must therefore
+        ' follow the order of the placeholders in the SQL.
+        Dim SQLstringME As New OleDbCommand("UPDATE [PP] SET [PP_Name] = @PP_Name, [PP_Note] = @PP_Note where [PP_Id] = @PP_Id", strConn)
+        SQLstringME.Parameters.Add(New OleDbParameter("@PP_Name", OleDbType.Char))
+        SQLstringME.Parameters.Add(New OleDbParameter("@PP_Note", OleDbType.Char))
+        ' The id parameters are compared as text, which is why the numeric-looking ids below are
+        ' passed as strings.
+        SQLstringME.Parameters.Add(New OleDbParameter("@PP_Id", OleDbType.Char))
+
+        Dim SQLstringT As New OleDbCommand("UPDATE [Tax] SET [Tax_Name] = @Tax_Name, [Tax_Memo] = @Tax_Memo  where [Tax_Id] = @Tax_Id", strConn)
+        SQLstringT.Parameters.Add(New OleDbParameter("@Tax_Name", OleDbType.Char))
+        SQLstringT.Parameters.Add(New OleDbParameter("@Tax_Memo", OleDbType.Char))
+        SQLstringT.Parameters.Add(New OleDbParameter("@Tax_Id", OleDbType.Char))
+
+        Dim SQLstringP As New OleDbCommand("UPDATE [P] SET [Peop_Name] = @Peop_Name where [Peop_Id] = @Peop_Id", strConn)
+        SQLstringP.Parameters.Add(New OleDbParameter("@Peop_Name", OleDbType.Char))
+        SQLstringP.Parameters.Add(New OleDbParameter("@Peop_Id", OleDbType.Char))
+
+        Dim SQLstringH As New OleDbCommand("UPDATE [HW] SET [How_Name] = @How_Name where [How_Id] = @How_Id", strConn)
+        SQLstringH.Parameters.Add(New OleDbParameter("@How_Name", OleDbType.Char))
+        SQLstringH.Parameters.Add(New OleDbParameter("@How_Id", OleDbType.Char))
+        Dim SQLstringA As New OleDbCommand("UPDATE [A] SET [Acc_Name] = @Acc_Name where [Acc_Id] = @Acc_Id", strConn)
+        SQLstringA.Parameters.Add(New OleDbParameter("@Acc_Name", OleDbType.Char))
+        SQLstringA.Parameters.Add(New OleDbParameter("@Acc_Id", OleDbType.Char))
+
+        Try
+            strConn.Open()
+            SQLstring.ExecuteNonQuery()
+
+            ' One command is reused for each default category. Only the parameter values change
+            ' between runs.
+            SQLstringME.Parameters("@PP_Name").Value = "Repair and Maintenance"
+            SQLstringME.Parameters("@PP_Note").Value = "Repair or Maintain House"
+            ' Each id must match the stored key exactly, including spellings such as PP_Bone,
+            ' PP_Deposi and PP_OtherMetter. An id with no matching row updates nothing and raises
+            ' no error.
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Maintenance"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Rental"
+            SQLstringME.Parameters("@PP_Note").Value = "Receive or Return Rental"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Rental"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Credit"
+            SQLstringME.Parameters("@PP_Note").Value = "Receive and Pay The Credit"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Account"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Bond"
+            SQLstringME.Parameters("@PP_Note").Value = "Receive or Return Bond"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Bone"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Deposit"
+            SQLstringME.Parameters("@PP_Note").Value = "Receive or Return Deposit"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Deposi"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Electricity Charge"
+            SQLstringME.Parameters("@PP_Note").Value = "The Electric Charge"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Electr"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Gas Charge"
+            SQLstringME.Parameters("@PP_Note").Value = "The Gas Charge"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Gas"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Management Fee"
+            SQLstringME.Parameters("@PP_Note").Value = "Receive or Pay The Fee From / To House Manager"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_ManageFee"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Others"
+            SQLstringME.Parameters("@PP_Note").Value = "Other Payment"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Others"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Water Charge"
+            SQLstringME.Parameters("@PP_Note").Value = "The Water Charge"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Water"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Other Meters"
+            SQLstringME.Parameters("@PP_Note").Value = "The Charge From Other Meter Reading"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_OtherMetter"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Electric Appliance"
+            SQLstringME.Parameters("@PP_Note").Value = "Buy or Sell Electric Applicance"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Electric"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Furniture"
+            SQLstringME.Parameters("@PP_Note").Value = "Buy or Sell Furniture"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Furniture"
+            SQLstringME.ExecuteNonQuery()
+            SQLstringME.Parameters("@PP_Name").Value = "Allowance"
+            SQLstringME.Parameters("@PP_Note").Value = "An amount that is allowed or granted or Money given without taxes"
+            SQLstringME.Parameters("@PP_Id").Value = "PP_Allowance"
+            SQLstringME.ExecuteNonQuery()
+
+            SQLstringT.Parameters("@Tax_Name").Value = "None"
+            SQLstringT.Parameters("@Tax_Memo").Value = "No tax"
+            ' The tax row with id "0" is renamed to None.
+            SQLstringT.Parameters("@Tax_Id").Value = "0"
+            SQLstringT.ExecuteNonQuery()
+
+            SQLstringP.Parameters("@Peop_Name").Value = "Others"
+            SQLstringP.Parameters("@Peop_Id").Value = "Others"
+            SQLstringP.ExecuteNonQuery()
+
+            SQLstringH.Parameters("@How_Name").Value = "Cash"
+            ' Both the payment method and the account use the ten-zero id "0000000000" for their
+            ' cash entry.
+            SQLstringH.Parameters("@How_Id").Value = "0000000000"
+            SQLstringH.ExecuteNonQuery()
+
+            SQLstringA.Parameters("@Acc_Name").Value = "Cash on hand"
+            SQLstringA.Parameters("@Acc_Id").Value = "0000000000"
+            SQLstringA.ExecuteNonQuery()
+
+        Catch ex As Exception
+            ' MM_ELC tags this error. Updates that ran before the failure stay applied, because no
+            ' transaction wraps them.
+            MsgBox(My.Resources.MsgBoxGeneral.String31 & "MM_ELC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            SQLstring.Dispose()
+            SQLstringME.Dispose()
+            SQLstringT.Dispose()
+            SQLstringP.Dispose()
+            SQLstringH.Dispose()
+            SQLstringA.Dispose()
+            ' Closing in Finally releases strConn even when an update throws.
+            strConn.Close()
+            ' This message is shown whether or not the updates succeeded, including after the
+            ' error message above.
+            MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+        End Try
+    End Sub
+
+
+End Class

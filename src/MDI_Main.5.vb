@@ -1,0 +1,618 @@
+Imports VB = Microsoft.VisualBasic
+Imports System.Threading
+Imports Microsoft.Win32
+Imports System.IO.File
+
+Partial Public Class MDI_Main
+    Inherits System.Windows.Forms.Form
+
+#Region "Global Variable"
+
+#End Region
+
+    ''' <summary>
+    ''' Selects a node by its role name and Tag. If nothing matches, the root house node (Nodes(0))
+    ''' stays selected.
+    ''' </summary>
+    Public Sub FindingTreeNodeByString(ByVal TheNodeTag As String, ByVal TheNodeName As String)
+        '----------------------查找TreeNode並點選-----------------------------
+        'Purpose : Find TreeNode with Tag and select. 
+        'Finding with : TheNodeTag 
+        'Finding with : TheNodeName
+        'Updated : 2015/09/21
+        '---------------------------------------------------------------------
+
+        Dim TheNode As TreeNode = TreeView1.Nodes.Item(0)
+        Dim ThHNode As Object
+        Dim ThCNode As Object
+        Dim ThTNode As Object
+        Dim ThCaNode As TreeNode
+        Dim ThPNode As Object
+        Dim ThLNode As Object
+        Dim ThHLNode As Object
+        Dim ThHCNode As Object
+        Dim ThHTNode As Object
+        Dim ThTCNode As Object
+
+
+        'Finding Nodes by TreeNode
+        Select Case TheNodeName
+
+            Case "Houses"
+                TheNode = TreeView1.Nodes.Item(0)
+
+            Case "HouseName"
+
+
+                ' The loop does not stop on a match, so when several nodes share the Tag, the last
+                ' one is selected.
+                For Each ThHNode In TreeView1.Nodes.Item(0).Nodes
+                    If ThHNode.Tag = TheNodeTag Then
+                        TheNode = ThHNode
+
+                    End If
+                Next
+
+            Case "HouseTenants"
+
+                For Each ThCNode In TreeView1.Nodes.Item(0).Nodes
+
+                    If ThCNode.Tag = TheNodeTag Then
+                        TheNode = ThCNode
+                    End If
+                Next
+
+            Case "HouseTenantName"
+
+                For Each ThTNode In TreeView1.Nodes.Item(0).Nodes
+                    ' Every house node must have at least one child. Child 0 holds current
+                    ' tenants, 1 closed tenants, 2 equipment and 3 photos; the cases below depend
+                    ' on that order.
+                    For Each ThCaNode In ThTNode.Nodes(0).Nodes 'list tenants
+                        ' Contains matches any tenant tag holding TheNodeTag anywhere, and the
+                        ' last such node wins.
+                        If ThCaNode.Tag.ToString.Contains(TheNodeTag) Then
+                            TheNode = ThCaNode
+                        End If
+                    Next
+                Next
+
+            Case "HouseTenantClose"
+
+                For Each ThPNode In TreeView1.Nodes.Item(0).Nodes
+                    If ThPNode.Tag = TheNodeTag Then
+                        TheNode = ThPNode.Nodes(1)
+                    End If
+
+                Next
+
+            Case "HouseEquipment"
+
+                For Each ThLNode In TreeView1.Nodes.Item(0).Nodes
+                    If ThLNode.Tag = TheNodeTag Then
+
+                        TheNode = ThLNode.Nodes(2)
+                    End If
+
+                Next
+
+            Case "HousePhotos"
+
+                For Each ThHLNode In TreeView1.Nodes.Item(0).Nodes
+                    If ThHLNode.Tag = TheNodeTag Then
+
+                        TheNode = ThHLNode.Nodes(3)
+                    End If
+
+                Next
+
+            Case "HousesClose"
+
+                ' Root 1 of TreeView1 holds the closed houses.
+                TheNode = TreeView1.Nodes.Item(1)
+
+            Case "HouseCloseName"
+
+                For Each ThHCNode In TreeView1.Nodes.Item(1).Nodes
+                    If ThHCNode.Tag = TheNodeTag Then
+                        TheNode = ThHCNode
+                    End If
+
+                Next
+
+            Case "Tenant"
+
+                TheNode = TreeView3.Nodes.Item(0)
+
+            Case "TenantName"
+
+                For Each ThHTNode In TreeView3.Nodes.Item(0).Nodes
+                    ' Tenant tags start with the id followed by ";", so a Contains match is used
+                    ' here too, and the last hit wins.
+                    If ThHTNode.Tag.ToString.Contains(TheNodeTag) Then
+                        TheNode = ThHTNode
+                    End If
+                Next
+
+            Case "TenantClose"
+
+                TheNode = TreeView3.Nodes.Item(1)
+
+            Case "TenantCloseName"
+
+                For Each ThTCNode In TreeView3.Nodes.Item(1).Nodes
+                    If ThTCNode.Tag = TheNodeTag Then
+                        TheNode = ThTCNode
+                    End If
+
+                Next
+
+        End Select
+
+        ' Setting the selection raises the tree's selection events.
+        SelectedNode(TheNode)
+
+
+    End Sub
+
+    ''' <summary>
+    ''' TheNode must belong to a TreeView; for a detached node TheNode.TreeView is Nothing and this
+    ''' line throws.
+    ''' </summary>
+    Public Sub SelectedNode(ByVal TheNode As TreeNode)
+        '----------------------Select TreeNode -----------------------------
+        'Purpose : Select TreeNode
+        'Updated : 2015/09/21
+        '---------------------------------------------------------------------
+
+        'Selecting the Tree node 
+        TheNode.TreeView.SelectedNode = TheNode
+    End Sub
+
+    ''' <summary>
+    ''' Sets the Add/Remove/Up/Down buttons and context items from the selected node's Name and its
+    ''' position among its siblings.
+    ''' </summary>
+    Public Sub CheckForPopUp(ByVal TheNode As TreeNode)
+        'Purpose : Disable or enable popup according to the tree node
+        'Updated : 2015/09/23
+        '------------------------------------------------------------------------------
+
+        Dim Ten_Id As String()
+        Dim TenRowView As DataView
+        Dim TenRowViewFind As Integer
+
+        If TheNode IsNot Nothing Then
+
+            Select Case TheNode.Name
+
+                Case "Houses"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextUpMenuItem.Enabled = False
+                    ContextDownMenuItem.Enabled = False
+                    ' The house roots share one Add/Remove icon pair and the tenant roots another,
+                    ' so ButAdd and ButMin must be changed together.
+                    ButAdd.ImageIndex = 7
+                    ButMin.ImageIndex = 3
+
+
+                Case "HouseName"
+
+                    ' Menu texts are the resource prefix plus the node text, and they are rebuilt
+                    ' on each selection.
+                    ContextUpMenuItem.Text = My.Resources.FormTitle.String20 & " " & TheNode.Text
+                    ContextDownMenuItem.Text = My.Resources.FormTitle.String21 & " " & TheNode.Text
+                    ContextDeleteMenuItem.Text = My.Resources.FormTitle.String22 & " " & TheNode.Text
+                    ButMin.Enabled = True
+
+                    ' Select Case takes the first matching case. With a single house, 0 also
+                    ' equals Count - 1, so Case 0 must stay before the last-node case.
+                    Select Case TheNode.Index
+                        Case 0
+                            'Frist node
+                            If TreeView1.Nodes(0).Nodes.Count = 1 Then
+                                'That only comtains one node
+                                ButUp.Enabled = False
+                                ButDown.Enabled = False
+                                ContextUpMenuItem.Enabled = False
+                                ContextDownMenuItem.Enabled = False
+                            Else
+                                'That has more than one nodes
+                                ButUp.Enabled = False
+                                ButDown.Enabled = True
+                                ContextUpMenuItem.Enabled = False
+                                ContextDownMenuItem.Enabled = True
+                            End If
+
+
+                        ' The case value is computed at run time from the current child count.
+                        Case TreeView1.Nodes(0).Nodes.Count - 1
+                            'Last node
+                            ButUp.Enabled = True
+                            ButDown.Enabled = False
+                            ContextUpMenuItem.Enabled = True
+                            ContextDownMenuItem.Enabled = False
+                        Case Else
+                            'Other nodes
+                            ButUp.Enabled = True
+                            ButDown.Enabled = True
+                            ContextUpMenuItem.Enabled = True
+                            ContextDownMenuItem.Enabled = True
+                    End Select
+
+                Case "HouseTenants"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+                Case "HouseTenantName"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextDeleteMenuItem.Enabled = True
+
+                Case "HouseTenantClose"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+                Case "HouseEquipment"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+                Case "HousePhotos"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+                Case "HousesClose"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+                    ButAdd.ImageIndex = 7
+                    ButMin.ImageIndex = 3
+
+                Case "HouseCloseName"
+
+                    ButMin.Enabled = True
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+                Case "Tenant"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+                    ButAdd.ImageIndex = 9
+                    ButMin.ImageIndex = 5
+
+                Case "TenantName"
+
+                    ContextTenUpMenuItem.Text = My.Resources.FormTitle.String20 & " " & TheNode.Text
+                    ContextTenDownMenuItem.Text = My.Resources.FormTitle.String21 & " " & TheNode.Text
+
+
+                    '---find tenant company name---
+                    TenRowView = New DataView(TheDataSet.Tables("T"))
+                    ' DataView.Find needs Sort set to the key column first.
+                    TenRowView.Sort = "Ten_Id"
+
+                    ' Only the part of the Tag before the first ";" is the tenant id.
+                    Ten_Id = TheNode.Tag.ToString.Split(";"c)
+                    TenRowViewFind = TenRowView.Find(Ten_Id(0))
+
+                    ' Find returns -1 when no row has that id, and then the node text is used
+                    ' instead of the company name.
+                    If TenRowViewFind > -1 Then
+                        ContextTenDeleteMenuItem.Text = My.Resources.FormTitle.String22 & " " & TenRowView(TenRowViewFind)("Ten_Company").ToString
+                    Else
+                        ContextTenDeleteMenuItem.Text = My.Resources.FormTitle.String22 & " " & TheNode.Text
+                    End If
+
+                    ' The view is created for each selection and disposed here.
+                    TenRowView.Dispose()
+                    '----end of find tenant company name---
+
+                    ButMin.Enabled = True
+
+                    ' Same first/last/middle rules as for houses, applied to the TreeView3 tenant
+                    ' list.
+                    Select Case TheNode.Index
+                        Case 0
+                            'Frist node
+                            If TreeView3.Nodes(0).Nodes.Count = 1 Then
+                                'That only comtains one node
+                                ButUp.Enabled = False
+                                ButDown.Enabled = False
+                                ContextTenUpMenuItem.Enabled = False
+                                ContextTenDownMenuItem.Enabled = False
+                            Else
+                                'That has more than one nodes
+                                ButUp.Enabled = False
+                                ButDown.Enabled = True
+                                ContextTenUpMenuItem.Enabled = False
+                                ContextTenDownMenuItem.Enabled = True
+                            End If
+
+                        Case TreeView3.Nodes(0).Nodes.Count - 1
+                            'Last node
+                            ButUp.Enabled = True
+                            ButDown.Enabled = False
+                            ContextTenUpMenuItem.Enabled = True
+                            ContextTenDownMenuItem.Enabled = False
+                        Case Else
+                            'Other nodes
+                            ButUp.Enabled = True
+                            ButDown.Enabled = True
+                            ContextTenUpMenuItem.Enabled = True
+                            ContextTenDownMenuItem.Enabled = True
+                    End Select
+
+                    ContextDeleteMenuItem.Enabled = True
+
+                Case "TenantClose"
+
+                    ButMin.Enabled = False
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+                    ButAdd.ImageIndex = 9
+                    ButMin.ImageIndex = 5
+
+                Case "TenantCloseName"
+
+                    ButMin.Enabled = True
+                    ButUp.Enabled = False
+                    ButDown.Enabled = False
+                    ContextTenUpMenuItem.Enabled = False
+                    ContextTenDownMenuItem.Enabled = False
+
+            End Select
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Brings the view that matches the node to the front. The detail, equipment and photo controls
+    ''' are single instances reused for every node and loaded through their id properties.
+    ''' </summary>
+    Private Sub GoToNode(ByVal TheNode As TreeNode)
+        'Purpose : Bring the view of the tree node to front
+        'Updated : 2015/09/21
+        '------------------------------------------------------------------------------
+
+        Dim HouseTenIds As String()
+        Dim TenIds As String()
+        Dim TenCloseIds As String()
+
+        If TheNode IsNot Nothing Then
+
+            Select Case TheNode.Name
+
+                Case "Houses"
+
+                    'Checking active form name
+                    ActiveFormName = "AvailableProperty"
+                    DataGridControl1.BringToFront()
+                    DataGridControl1.LoadForm(True)
+
+                Case "HouseName"
+
+                    'Checking active form name
+                    ActiveFormName = "House_Detail"
+                    House_Detail1.BringToFront()
+                    House_Detail1.UpdateId = TheNode.Tag
+                    CheckforReload()
+
+                Case "HouseTenants"
+
+                    'Checking active form name
+                    ActiveFormName = "HouseTenants"
+                    DataGridControl1.BringToFront()
+                    ' For the tenant list under a house, the Tag is the house id used as the
+                    ' grid's search key.
+                    DataGridControl1.SearchId = TheNode.Tag
+                    DataGridControl1.LoadForm(True)
+
+                Case "HouseTenantName"
+
+                    'Checking active form name
+                    ActiveFormName = "Ten_Detail"
+                    Ten_Detail1.BringToFront()
+                    HouseTenIds = TheNode.Tag.ToString.Split(";"c)
+                    ' False marks a tenant opened from the house tree; TenantName sets True.
+                    ' TenantCloseName does not set it, so it keeps the previous value.
+                    Ten_Detail1.FromTenantTreeview = False
+                    Ten_Detail1.UpdateId = HouseTenIds(0)
+                    Ten_Detail1.HouseId = ""
+                    CheckforReload()
+
+                Case "HouseTenantClose"
+
+                    'Checking active form name
+                    ActiveFormName = "HouseTenantClose"
+                    DataGridControl1.BringToFront()
+                    DataGridControl1.SearchId = TheNode.Tag
+                    DataGridControl1.LoadForm(True)
+
+                Case "HouseEquipment"
+
+                    'Checking active form name
+                    ActiveFormName = "House_Equipment"
+                    House_Equipment1.BringToFront()
+                    House_Equipment1.ActRoomYn = False
+                    House_Equipment1.HouseId = TheNode.Tag
+                    CheckforReload()
+
+                Case "HousePhotos"
+
+                    'Checking active form name
+                    ActiveFormName = "House_Photos"
+                    House_Photos1.BringToFront()
+                    House_Photos1.UpdateId = TheNode.Tag
+                    ' Photos call FindingDataRow after UpdateId is set, before CheckforReload.
+                    House_Photos1.FindingDataRow()
+                    CheckforReload()
+
+                Case "HousesClose"
+
+                    'Checking active form name
+                    ActiveFormName = "HousesClose"
+                    DataGridControl1.BringToFront()
+                    DataGridControl1.LoadForm(True)
+
+                Case "HouseCloseName"
+
+                    'Checking active form name
+                    ActiveFormName = "House_Detail"
+                    House_Detail1.BringToFront()
+                    House_Detail1.UpdateId = TheNode.Tag
+                    CheckforReload()
+
+                Case "Tenant"
+
+                    'Checking active form name
+                    ActiveFormName = "AvailableTenant"
+                    DataGridControl1.BringToFront()
+                    DataGridControl1.LoadForm(True)
+
+                Case "TenantName"
+
+                    'Checking active form name
+                    ActiveFormName = "Ten_Detail"
+                    Ten_Detail1.BringToFront()
+                    TenIds = TheNode.Tag.ToString.Split(";"c)
+                    Ten_Detail1.FromTenantTreeview = True
+                    Ten_Detail1.UpdateId = TenIds(0)
+                    Ten_Detail1.HouseId = ""
+                    CheckforReload()
+
+                Case "TenantClose"
+
+                    'Checking active form name
+                    ActiveFormName = "TenantClose"
+                    DataGridControl1.BringToFront()
+                    DataGridControl1.LoadForm(True)
+
+                Case "TenantCloseName"
+
+                    'Checking active form name
+                    ActiveFormName = "Ten_Detail"
+                    Ten_Detail1.BringToFront()
+                    TenCloseIds = TheNode.Tag.ToString.Split(";"c)
+                    Ten_Detail1.UpdateId = TenCloseIds(0)
+                    Ten_Detail1.HouseId = ""
+                    CheckforReload()
+            End Select
+
+        End If
+
+    End Sub
+
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        'Append to Registration
+
+        'Purpose : Timer 'Tells the form what to do Second by second
+        'Updated : 2014/02/12 14:03
+        '------------------------------------------------------------------------------
+
+        Dim OneDayOct As Integer
+        Dim TwoMonRan As Integer
+        Dim DaOneDayRan As Integer
+        ' TrialCheckingString must split into at least three pieces on "x", "(" and ")", or
+        ' reading ThTrialArray(2) below throws. Only the first three pieces are kept.
+        Dim ThTrialArray() As String = TrialCheckingString.Split(New Char() {"x"c, "("c, ")"c})
+        Dim DaNow As DateTime = Now
+
+        ' Oct gives the year offset in base 8, and CInt reads those digits back as decimal. For
+        ' example, 2015 gives 5 and "5", so 5; 2018 gives 8 and "10", so 10.
+        OneDayOct = CInt(Oct(DaNow.Year - 2010))
+
+        ' Draws a random 1..10000 until its remainder mod 13 equals the current month. Months run
+        ' 1..12 and mod 13 yields 0..12, so the loop always ends. For example, 2601 mod 13 = 1 for
+        ' January.
+        Do
+            Randomize()
+            TwoMonRan = CInt(Int((10000 * Rnd()) + 1))
+        Loop While CInt(TwoMonRan Mod 13) <> Now.Month
+
+        ' Same idea for the day, using mod 32. Days run 1..31 and mod 32 yields 0..31, so the loop
+        ' always ends. For example, 35 mod 32 = 3 for the 3rd.
+        Do
+            Randomize()
+            DaOneDayRan = CInt(Int((10000 * Rnd()) + 1))
+        Loop While CInt(DaOneDayRan Mod 32) <> Now.Day
+
+
+        ' Rebuilds the string as piece0 x piece1 (piece2), then day number x year value (month
+        ' number). Anything after the third piece in the old string is replaced.
+        TrialCheckingString = ThTrialArray(0) & "x" & ThTrialArray(1) & "(" & ThTrialArray(2) & ")" & CInt(DaOneDayRan) & "x" & CInt(OneDayOct) & "(" & CInt(TwoMonRan) & ")"
+
+        ' Late-bound COM call through WScript.Shell. RegWrite stores the whole string as one value
+        ' under the current user on every tick.
+        Dim ThShell As Object = CreateObject("WScript.Shell")
+        ThShell.RegWrite("HKEY_CURRENT_USER\Software\Slash\WindowTU", TrialCheckingString)
+
+        ' TrialDay goes up by one per tick of this timer.
+        TrialDay += 1
+
+        ' Fires on the first tick that takes TrialDay past 30.
+        If TrialDay > 30 Then
+            ActivateApplication.LblMessage.Text = My.Resources.MsgBoxGeneral.String102  'Trial Period Ended...
+            ' Clears the reference and code fields so an earlier entry is not shown again.
+            ActivateApplication.TxtReference.Text = ""
+            ActivateApplication.TxtActivationCode.Text = ""
+            ' ShowDialog blocks until the dialog closes, so the backup runs only after that.
+            ActivateApplication.ShowDialog()
+            ' End stops the process at once without the normal form close, so the backup has to
+            ' run before it.
+            AutoBackup()
+            End
+        End If
+
+
+    End Sub
+
+    Private Sub MDI_Main_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        '----------------------change font size -----------------------------
+        'Purpose : change font size when high resolution
+        'Updated : 2015/09/24
+        '---------------------------------------------------------------------
+
+
+        If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
+            Me.Font = New Font(Me.Font.Name, 6.5F)
+            Me.ToolStrip.Font = Me.Font
+            Me.MenuStrip.Font = Me.Font
+        End If
+
+    End Sub
+
+End Class

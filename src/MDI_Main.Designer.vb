@@ -1,0 +1,56 @@
+Partial Class MDI_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu_Help As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenu_About As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents RemineBigListButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ReceiveFormBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents StatementBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FileMenu_Close As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FileMenu_Backup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenu_Restore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenu_Yearly As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents AddNewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalyzeMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalyzeMenu_Receive As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalyzeMenu_Pay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalyzeMenu_Income As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BackupBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RestoreBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLblTime As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents AddHouseFormBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AddTenantFormBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ButDown As System.Windows.Forms.Button
+    Friend WithEvents ButUp As System.Windows.Forms.Button
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents HelpMenu_Suggestion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ButMin As System.Windows.Forms.Button
+    Friend WithEvents ButAdd As System.Windows.Forms.Button
+    Friend WithEvents BookingFormBigButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextBig As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextAddHouseMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ContextDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddMenu_AddHouse As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AddMenu_AddTenant As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabHouse As TabPage
+    Friend WithEvents TabTenant As TabPage
+End Class
