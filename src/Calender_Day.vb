@@ -1,6 +1,3 @@
-Imports System.Data.ConnectionState
-Imports System.Data.DataViewRowState
-Imports System.Data.OleDb.OleDbType
 Public Class Calender_Day
     ''' <summary>
     ''' Ids of the entries in the selected-day column, in row order. After a reset on an empty day

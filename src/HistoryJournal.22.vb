@@ -30,6 +30,15 @@ Partial Public Class HistoryJournal
     Private Sub CombName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CombName.SelectedIndexChanged
     End Sub
 
+    ''' <summary>
+    ''' Joined in Load once the lists are filled: report 70 shows the chosen house's value, and
+    ''' every report is rebuilt for the chosen item.
+    ''' </summary>
+    Private Sub CombItems_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ShowValueText()
+        CombItemDo()
+    End Sub
+
 #End Region
 
 End Class

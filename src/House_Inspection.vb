@@ -191,7 +191,6 @@ Public Class House_Inspection
             ' The header row is no longer in the cached HI table, so the form is closed after the
             ' message.
             MsgBox(My.Resources.MsgBoxGeneral.String86, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-            MDI_Main.Received_Payment.Dispose()
             Me.Dispose()
         End If
         FindRowInspection.Dispose()

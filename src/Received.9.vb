@@ -42,7 +42,7 @@ Partial Public Class Received
         ' selected entry is first looked up as a Room_Id. If found, that room's House_Id locates
         ' the house; otherwise the entry is treated as a House_Id.
         dtRoom.Sort = "Room_Id"
-        intLastSelectIndex = dtRoom.Find(arrayHouse(CombHouse.SelectedIndex))
+        intLastSelectIndex = dtRoom.Find(H(CombHouse.SelectedIndex))
         If intLastSelectIndex > -1 Then
             dtHouse.Sort = "House_Id"
             intLastSelectIndex = dtHouse.Find(dtRoom(intLastSelectIndex).Item("House_Id").ToString)
@@ -52,7 +52,7 @@ Partial Public Class Received
         Else
             dtHouse.RowFilter = ""
             dtHouse.Sort = "House_Id"
-            intLastSelectIndex = dtHouse.Find(arrayHouse(CombHouse.SelectedIndex)) 'find the select property address
+            intLastSelectIndex = dtHouse.Find(H(CombHouse.SelectedIndex)) 'find the select property address
             If intLastSelectIndex > -1 Then 'if find the property address
                 strLastSelectAddress = dtHouse(intLastSelectIndex).Item("House_Address").ToString
             End If

@@ -103,6 +103,8 @@ Partial Public Class Received
 
     'part of print program
     Private WithEvents mDoc As New System.Drawing.Printing.PrintDocument
+    ' Where mdoc_PrintPage stopped: the next charge row, totals line, payment row and note character.
+    Private intkeepindex, intkeepindex2, intkeepindex3, intkeepstart As Integer
 
     ''' <summary>
     ''' PageNumber is a field, so it keeps its value across PrintPage events and across separate
