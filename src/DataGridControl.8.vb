@@ -318,6 +318,23 @@ Partial Public Class DataGridControl
         End Try
 
     End Sub
+    ''' <summary>
+    ''' Writes the list as a document: the same title and filter values as the CSV file, then the
+    ''' grid and, when shown, its totals row, as they appear on screen.
+    ''' </summary>
+    Private Sub CreateWordFile(ByVal FileNameStr As String)
+        WriteDocFile(FileNameStr, AddressOf ListHTML, "DGC_Cr_DOC")
+    End Sub
+    Private Function ListHTML() As String
+        Dim TheHTML As String = DocHead & "<h3>" & LblTitle.Text & "</h3>"
+
+        If ComboCon1.Visible Then TheHTML &= LblCon1.Text & " : " & System.Net.WebUtility.HtmlEncode(ComboCon1.Text) & "<br />"
+        If ComboCon2.Visible Then TheHTML &= LblCon2.Text & " : " & System.Net.WebUtility.HtmlEncode(ComboCon2.Text) & "<br />"
+        If DateTimeFrom.Visible Then TheHTML &= LblPrior.Text & " : " & DateTimeFrom.Text & " ~ " & DateTimeTo.Text & "<br />"
+        TheHTML &= "<br />" & GridHTML(DGV_Up)
+        If DGV_Total.Visible Then TheHTML &= GridHTML(DGV_Total)
+        Return TheHTML & "</body></html>"
+    End Function
     Private Sub ButPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButPrint.Click
         Try
             Dim prvdlgHJ As New PrintPreviewDialog()

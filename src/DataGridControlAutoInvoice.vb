@@ -511,6 +511,12 @@ Public Class DataGridControlAutoInvoice
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "DGC_Cr_SCV" & vbCrLf & myError.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
     End Sub
+    ''' <summary>
+    ''' Writes the title and, like the CSV file, the grid RentalYN names, as it shows on screen.
+    ''' </summary>
+    Private Sub CreateWordFile(ByVal FileNameStr As String)
+        WriteDocFile(FileNameStr, Function() DocHead & "<h3>" & LblTitle.Text & "</h3>" & GridHTML(If(RentalYN, DGV_Rental, DGV_NonRental)) & "</body></html>", "DGC_Cr_DOC")
+    End Sub
 
 #End Region
 

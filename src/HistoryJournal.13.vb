@@ -101,6 +101,64 @@ Partial Public Class HistoryJournal
                 SaveFile_40_LandlordOther(FileNameStr)
         End Select
     End Sub
+
+    ''' <summary>
+    ''' Builds the report again with CreateHTML for the period and name now chosen, which also
+    ''' refreshes the preview, and writes that page (TheBodyString) as the document. TagStr names
+    ''' the report in the error message.
+    ''' </summary>
+    Private Sub SaveHTMLFile(ByVal FileNameStr As String, ByVal CreateHTML As Action, ByVal TagStr As String)
+        WriteDocFile(FileNameStr, Function()
+                                      CreateHTML()
+                                      Return TheBodyString
+                                  End Function, TagStr)
+    End Sub
+
+    Private Sub SaveFile_10_House(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_10_House, "HJ_SF10House_DOC")
+    End Sub
+    Private Sub SaveFile_10_Room(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_10_Room, "HJ_SF10Room_DOC")
+    End Sub
+    Private Sub SaveFile_10_Tenant(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_10_Tenant, "HJ_SF10Tenant_DOC")
+    End Sub
+    Private Sub SaveFile_10_LandlordOther(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_10_LandlordOther, "HJ_SF10Landlord_DOC")
+    End Sub
+    Private Sub SaveFile_20_Tenant(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_20_Tenant, "HJ_SF20Tenant_DOC")
+    End Sub
+    Private Sub SaveFile_20_LandlordOther(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_20_LandlordOther, "HJ_SF20Landlord_DOC")
+    End Sub
+    Private Sub SaveFile_30(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_30, "HJ_SF30_DOC")
+    End Sub
+    Private Sub SaveFile_40_House(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_40_House, "HJ_SF40House_DOC")
+    End Sub
+    Private Sub SaveFile_40_Room(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_40_Room, "HJ_SF40Room_DOC")
+    End Sub
+    Private Sub SaveFile_40_Tenant(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_40_Tenant, "HJ_SF40Tenant_DOC")
+    End Sub
+    Private Sub SaveFile_40_LandlordOther(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_40_LandlordOther, "HJ_SF40Landlord_DOC")
+    End Sub
+    Private Sub SaveFile_50(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_50, "HJ_SF50_DOC")
+    End Sub
+    Private Sub SaveFile_60(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_60, "HJ_SF60_DOC")
+    End Sub
+    Private Sub SaveFile_70(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_70, "HJ_SF70_DOC")
+    End Sub
+    Private Sub SaveFile_80(ByVal FileNameStr As String)
+        SaveHTMLFile(FileNameStr, AddressOf CreateHTML_80, "HJ_SF80_DOC")
+    End Sub
 #End Region
 #Region "CreateSCVfile"
     ''修繕履歴（House、Room、Tenant、Landlord or Other　分別列印）

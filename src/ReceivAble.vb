@@ -769,6 +769,28 @@ Partial Public Class ReceivAble
 
     End Sub
 
+    ''' <summary>
+    ''' Writes what the CSV file and the printout hold: today's date, the chosen name (with phone and
+    ''' e-mail for a tenant), the balance, the ticked rows as the grid shows them, and the memo.
+    ''' </summary>
+    Private Sub CreateWordFile(ByVal FileNameStr As String)
+        WriteDocFile(FileNameStr, AddressOf ReceivAbleHTML, "RA_CWF_DOC")
+    End Sub
+    Private Function ReceivAbleHTML() As String
+        Dim TheHTML As String = DocHead & "<h3>" & LblTitle.Text & "</h3>"
+        Dim TV As New DataView(TheDataSet.Tables("T"))
+
+        TheHTML &= Received.LblDateTitle.Text & ": " & Format(Today, TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString) & "<br />"
+        TheHTML &= LblTarget.Text & ": " & System.Net.WebUtility.HtmlEncode(ListBox1.SelectedItem) & "<br />"
+        TV.RowFilter = "Ten_Id='" & T(ListBox1.SelectedIndex + 1) & "'"
+        If TV.Count > 0 Then TheHTML &= My.Resources.FormTitle.String23 & ": " & TV.Item(0).Item("Ten_Tel").ToString & "<br />Email: " & TV.Item(0).Item("Ten_Email").ToString & "<br />"
+        TV.Dispose()
+        TheHTML &= LblBalanceTitle.Text & ": " & TheDataSet.Tables("S").Rows(0).Item("CurrenceTitle").ToString & LblSubTotal.Text & "  " & My.Resources.MsgBoxGeneral.String44 & "<br /><br />"
+        TheHTML &= GridHTML(DataGridView1, {"TheDate", "PropertyArea", "TheReference", "Amount", "Memo"}, "CheckPrint")
+        TheHTML &= "<br />" & Add_Room.lblmemoTitle.Text & "<br />" & System.Net.WebUtility.HtmlEncode(TextBox1.Text).Replace(vbLf, "<br />")
+        Return TheHTML & "</body></html>"
+    End Function
+
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButEMail.Click
         Dim SelectRow As Boolean = False
         Dim i As Integer

@@ -33,9 +33,6 @@ Partial Public Class Received
         Application.DoEvents()
         Dim SendTo As String = ""
         Dim EmailTitle As String = ""
-        Dim HouseAdd As String
-        Dim MgName As String
-        Dim DeCompany As String
 
         Dim dvEmail As DataView = New DataView(TheDataSet.Tables("T"))
         dvEmail.Sort = "Ten_Id"
@@ -57,6 +54,70 @@ Partial Public Class Received
             dvPeople.Dispose()
         End If
         dvEmail.Dispose()
+
+        ' With no address there is nothing to send. The GoTo skips every Try block, and only the
+        ' progress message is disposed.
+        If SendTo = "" Then
+            MsgBox(My.Resources.MsgBoxGeneral.String18, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            GoTo DeObj
+        End If
+        ' The three nested Try blocks map each failure stage to its own message: building the
+        ' sender address (String87), building the recipient address or the body (String88), and
+        ' sending (String85).
+        Try
+            Dim From As MailAddress
+            ' The sender comes from the first row of table S. If the address is invalid,
+            ' MailAddress throws and the outer Catch reports it.
+            From = New MailAddress(TheDataSet.Tables("S").Rows(0)("EmailAddressFrom").ToString(), TheDataSet.Tables("S").Rows(0)("Fromname").ToString())
+            Try
+                Dim ToEmail As MailAddress
+                ToEmail = New MailAddress(SendTo, EmailTitle)
+
+                Dim mybody As String = InvoiceHTML()
+                Try
+                    Dim SendEmail As New MailMessage(From, ToEmail)
+                    ' The subject matches the heading in the body.
+                    SendEmail.Subject = Text
+                    SendEmail.Body = mybody
+                    SendEmail.IsBodyHtml = True
+                    ' The wait cursor is restored in Finally whether the send succeeds or fails.
+                    Me.Cursor = Cursors.WaitCursor
+                    Dim ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port
+                    Dim smtpcredentials As New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0)("username").ToString(), TheDataSet.Tables("S").Rows(0)("password").ToString())  'User name and password for SMTP server
+                    ObjSmtp.Credentials = smtpcredentials
+                    ' Timeout is stored in minutes and converted to milliseconds here; for
+                    ' example, 2 gives 2 * 60 * 1000 = 120000.
+                    ObjSmtp.Timeout = TheDataSet.Tables("S").Rows(0)("Timeout") * 60 * 1000
+                    ObjSmtp.EnableSsl = TheDataSet.Tables("S").Rows(0)("SSLYn")
+                    ObjSmtp.Send(SendEmail)
+                    SendEmail.Dispose()
+                    Me.Cursor = Cursors.Default
+                    MsgBox(My.Resources.MsgBoxGeneral.String19, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+                Catch ex As Exception
+                    MsgBox(My.Resources.MsgBoxGeneral.String85, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Finally
+                    Me.Cursor = Cursors.Default
+                End Try
+            Catch
+                MsgBox(My.Resources.MsgBoxGeneral.String88, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            End Try
+        Catch
+            MsgBox(My.Resources.MsgBoxGeneral.String87, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        End Try
+DeObj:
+        ' This line is reached after a send attempt and through the GoTo when no address was
+        ' found.
+        PrograssBarMessage.Dispose()
+    End Sub
+    ''' <summary>
+    ''' The invoice as an HTML page, as it is e-mailed and saved as a document: the heading, the
+    ''' date, number, payer, manager, property and address, the rows, the totals and the note.
+    ''' </summary>
+    Private Function InvoiceHTML() As String
+        Dim HouseAdd As String
+        Dim MgName As String
+        Dim DeCompany As String
+        Dim HOME As Integer
 
         Dim dvh As DataView = New DataView(TheDataSet.Tables("H"))
         Dim dvr As DataView = New DataView(TheDataSet.Tables("R"))
@@ -95,147 +156,96 @@ Partial Public Class Received
             End If
         End If
 
-        ' With no address there is nothing to send. The GoTo skips every Try block, and only the
-        ' progress message is disposed.
-        If SendTo = "" Then
-            MsgBox(My.Resources.MsgBoxGeneral.String18, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-            GoTo DeObj
+        Dim mybody As String = ""
+        mybody = "<html><head><title></title></head>"
+        mybody &= "<body style='font-size: 12px;'>"
+        ' The form caption serves as both the body heading and, in EmailInvoice, the subject.
+        mybody &= "<div align='center' style='font-size: 26px; font-weight: bold;  width: 600px;'>" & Text & "</div>"
+        mybody &= "<table style='width: 600px; font-size: 12px;' cellpadding='5' cellspacing='0'>"
+        mybody &= "<tr>"
+        mybody &= "<td  style='width: 50%;'>"
+        mybody &= LblDateTitle.Text & ": " & DateTimePicker1.Text
+        mybody &= "</td >"
+        mybody &= "<td  align='right' style='width: 50%;'>"
+        mybody &= LblNumberTitle.Text & ": " & TxtId.Text
+        mybody &= "</td >"
+        mybody &= "</tr>"
+        mybody &= "<tr>"
+        mybody &= "<td  style='width: 50%;'>"
+        mybody &= LblFromTitle.Text & ": " & CombFrom.Text
+        mybody &= "</td >"
+        mybody &= "<td  align='right'  style='width: 50%;'>"
+        dvMG.RowFilter = "MG_Id='" & dvh(HOME)("MG_Id").ToString & "'"
+        If dvMG.Count > 0 Then If dvMG(0)("MG_Name").ToString <> "" Then mybody &= My.Resources.FormTitle.String53 & ": " & dvMG(0)("MG_Name").ToString
+        mybody &= "</td >"
+
+        mybody &= "</tr>"
+        mybody &= "<tr>"
+        mybody &= "<td  style='width: 50%;'>"
+        mybody &= BeforeAddProperty.lblPropertynameTitle.Text & ": " & CombHouse.Text.Trim()
+        mybody &= "</td >"
+        mybody &= "<td  align='right'  style='width: 50%;'>"
+
+        dvMGComp.RowFilter = "UBfield_01='" & dvh(HOME)("MG_Id").ToString & "'"
+        If dvMGComp.Count > 0 Then If dvMGComp(0)("UBfield_02").ToString <> "" Then mybody &= Manager.LblCompanyName.Text & ": " & dvMGComp(0)("UBfield_02").ToString & "<br />"
+
+        mybody &= "</td >"
+
+        mybody &= "</tr>"
+        mybody &= "</table>"
+
+        mybody &= My.Resources.FormTitle.String7 & ": " & HouseAdd & "<br /><br />"
+
+        mybody &= "<table style='width: 600px; font-size: 12px;' cellpadding='5' cellspacing='0'>"
+        mybody &= "<tr style='font-weight: bold;width: 600px;border: 1px solid #000000; background-color: #eeeeee;'>"
+        mybody &= "<td >" & DataGridView1.Columns(0).HeaderText & "</td>"
+        mybody &= "<td>" & DataGridView1.Columns(1).HeaderText & "</td>"
+        mybody &= "<td >" & DataGridView1.Columns(2).HeaderText & "</td>"
+        mybody &= "<td >" & DataGridView1.Columns(3).HeaderText & "</td>"
+        mybody &= "<td >" & DataGridView1.Columns(5).HeaderText & "</td>"
+        mybody &= "<td >" & DataGridView1.Columns(6).HeaderText & "</td>"
+        mybody &= "</tr>"
+        ' With zero rows, only the header row of the table is written.
+        If DataGridView1.RowCount > 0 Then
+            For I = 0 To DataGridView1.RowCount - 1
+                mybody &= "<tr>"
+                mybody &= "<td >" & DataGridView1.Rows(I).Cells(0).Value & "</td>"
+                ' The currency title from the first row of table S is prefixed to each
+                ' amount column. Column 4 of the grid is never included.
+                mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(1).Value & "</td>"
+                mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(2).Value & "</td>"
+                mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(3).Value & "</td>"
+                mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(5).Value & "</td>"
+                mybody &= "<td >" & DataGridView1.Rows(I).Cells(6).Value & "</td>"
+                mybody &= "</tr>"
+            Next
         End If
-        ' The three nested Try blocks map each failure stage to its own message: building the
-        ' sender address (String87), building the recipient address or the body (String88), and
-        ' sending (String85).
-        Try
-            Dim From As MailAddress
-            ' The sender comes from the first row of table S. If the address is invalid,
-            ' MailAddress throws and the outer Catch reports it.
-            From = New MailAddress(TheDataSet.Tables("S").Rows(0)("EmailAddressFrom").ToString(), TheDataSet.Tables("S").Rows(0)("Fromname").ToString())
-            Try
-                Dim ToEmail As MailAddress
-                ToEmail = New MailAddress(SendTo, EmailTitle)
+        mybody &= "</table>"
+        mybody &= "<br /><br />"
+        mybody &= "<div align='right' style=' width: 600px; font-weight: bold;'>"
+        mybody &= LblSubTotalTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblSubTotal.Text & "<br />"
+        mybody &= LblTxtTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblTax.Text & "<br />"
+        ' When LblTruly1 is visible, the amount is shown in parentheses.
+        If LblTruly1.Visible Then
+            ' The same rule applies in the CSV output.
+            mybody &= LblTrulyTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & "(" & TxtTruly.Text & ")<br />"
+        Else
+            mybody &= LblTrulyTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & TxtTruly.Text & "<br />"
+        End If
+        mybody &= LblBalanceTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblBalance.Text & "<br />"
+        mybody &= "</div>"
+        mybody &= "<br/><br />"
 
-                Dim mybody As String = ""
-                mybody = "<html><head><title></title></head>"
-                mybody &= "<body style='font-size: 12px;'>"
-                ' The form caption serves as both the body heading and, further down, the subject.
-                mybody &= "<div align='center' style='font-size: 26px; font-weight: bold;  width: 600px;'>" & Text & "</div>"
-                mybody &= "<table style='width: 600px; font-size: 12px;' cellpadding='5' cellspacing='0'>"
-                mybody &= "<tr>"
-                mybody &= "<td  style='width: 50%;'>"
-                mybody &= LblDateTitle.Text & ": " & DateTimePicker1.Text
-                mybody &= "</td >"
-                mybody &= "<td  align='right' style='width: 50%;'>"
-                mybody &= LblNumberTitle.Text & ": " & TxtId.Text
-                mybody &= "</td >"
-                mybody &= "</tr>"
-                mybody &= "<tr>"
-                mybody &= "<td  style='width: 50%;'>"
-                mybody &= LblFromTitle.Text & ": " & CombFrom.Text
-                mybody &= "</td >"
-                mybody &= "<td  align='right'  style='width: 50%;'>"
-                dvMG.RowFilter = "MG_Id='" & dvh(HOME)("MG_Id").ToString & "'"
-                If dvMG.Count > 0 Then If dvMG(0)("MG_Name").ToString <> "" Then mybody &= My.Resources.FormTitle.String53 & ": " & dvMG(0)("MG_Name").ToString
-                mybody &= "</td >"
+        mybody &= "<div style='border: 1px solid #000000; width: 600px; background-color: #eeeeee;'>" & LblNoteTitle.Text & "</div>"
 
-                mybody &= "</tr>"
-                mybody &= "<tr>"
-                mybody &= "<td  style='width: 50%;'>"
-                mybody &= BeforeAddProperty.lblPropertynameTitle.Text & ": " & CombHouse.Text.Trim()
-                mybody &= "</td >"
-                mybody &= "<td  align='right'  style='width: 50%;'>"
+        mybody &= TxtNote.Text
 
-                dvMGComp.RowFilter = "UBfield_01='" & dvh(HOME)("MG_Id").ToString & "'"
-                If dvMGComp.Count > 0 Then If dvMGComp(0)("UBfield_02").ToString <> "" Then mybody &= Manager.LblCompanyName.Text & ": " & dvMGComp(0)("UBfield_02").ToString & "<br />"
-
-                mybody &= "</td >"
-
-                mybody &= "</tr>"
-                mybody &= "</table>"
-
-                mybody &= My.Resources.FormTitle.String7 & ": " & HouseAdd & "<br /><br />"
-
-                mybody &= "<table style='width: 600px; font-size: 12px;' cellpadding='5' cellspacing='0'>"
-                mybody &= "<tr style='font-weight: bold;width: 600px;border: 1px solid #000000; background-color: #eeeeee;'>"
-                mybody &= "<td >" & DataGridView1.Columns(0).HeaderText & "</td>"
-                mybody &= "<td>" & DataGridView1.Columns(1).HeaderText & "</td>"
-                mybody &= "<td >" & DataGridView1.Columns(2).HeaderText & "</td>"
-                mybody &= "<td >" & DataGridView1.Columns(3).HeaderText & "</td>"
-                mybody &= "<td >" & DataGridView1.Columns(5).HeaderText & "</td>"
-                mybody &= "<td >" & DataGridView1.Columns(6).HeaderText & "</td>"
-                mybody &= "</tr>"
-                ' With zero rows, only the header row of the table is written.
-                If DataGridView1.RowCount > 0 Then
-                    For I = 0 To DataGridView1.RowCount - 1
-                        mybody &= "<tr>"
-                        mybody &= "<td >" & DataGridView1.Rows(I).Cells(0).Value & "</td>"
-                        ' The currency title from the first row of table S is prefixed to each
-                        ' amount column. Column 4 of the grid is never included.
-                        mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(1).Value & "</td>"
-                        mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(2).Value & "</td>"
-                        mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(3).Value & "</td>"
-                        mybody &= "<td >" & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(5).Value & "</td>"
-                        mybody &= "<td >" & DataGridView1.Rows(I).Cells(6).Value & "</td>"
-                        mybody &= "</tr>"
-                    Next
-                End If
-                mybody &= "</table>"
-                mybody &= "<br /><br />"
-                mybody &= "<div align='right' style=' width: 600px; font-weight: bold;'>"
-                mybody &= LblSubTotalTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblSubTotal.Text & "<br />"
-                mybody &= LblTxtTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblTax.Text & "<br />"
-                ' When LblTruly1 is visible, the amount is shown in parentheses.
-                If LblTruly1.Visible Then
-                    ' The same rule applies in the CSV output.
-                    mybody &= LblTrulyTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & "(" & TxtTruly.Text & ")<br />"
-                Else
-                    mybody &= LblTrulyTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & TxtTruly.Text & "<br />"
-                End If
-                mybody &= LblBalanceTitle.Text & " " & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblBalance.Text & "<br />"
-                mybody &= "</div>"
-                mybody &= "<br/><br />"
-
-                mybody &= "<div style='border: 1px solid #000000; width: 600px; background-color: #eeeeee;'>" & LblNoteTitle.Text & "</div>"
-
-                mybody &= TxtNote.Text
-
-                mybody &= "</body></html>"
-                dvMG.Dispose()
-                dvr.Dispose()
-                dvh.Dispose()
-                Try
-                    Dim SendEmail As New MailMessage(From, ToEmail)
-                    ' The subject matches the heading in the body.
-                    SendEmail.Subject = Text
-                    SendEmail.Body = mybody
-                    SendEmail.IsBodyHtml = True
-                    ' The wait cursor is restored in Finally whether the send succeeds or fails.
-                    Me.Cursor = Cursors.WaitCursor
-                    Dim ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port
-                    Dim smtpcredentials As New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0)("username").ToString(), TheDataSet.Tables("S").Rows(0)("password").ToString())  'User name and password for SMTP server
-                    ObjSmtp.Credentials = smtpcredentials
-                    ' Timeout is stored in minutes and converted to milliseconds here; for
-                    ' example, 2 gives 2 * 60 * 1000 = 120000.
-                    ObjSmtp.Timeout = TheDataSet.Tables("S").Rows(0)("Timeout") * 60 * 1000
-                    ObjSmtp.EnableSsl = TheDataSet.Tables("S").Rows(0)("SSLYn")
-                    ObjSmtp.Send(SendEmail)
-                    SendEmail.Dispose()
-                    Me.Cursor = Cursors.Default
-                    MsgBox(My.Resources.MsgBoxGeneral.String19, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
-                Catch ex As Exception
-                    MsgBox(My.Resources.MsgBoxGeneral.String85, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-                Finally
-                    Me.Cursor = Cursors.Default
-                End Try
-            Catch
-                MsgBox(My.Resources.MsgBoxGeneral.String88, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-            End Try
-        Catch
-            MsgBox(My.Resources.MsgBoxGeneral.String87, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-        End Try
-DeObj:
-        ' This line is reached after a send attempt and through the GoTo when no address was
-        ' found.
-        PrograssBarMessage.Dispose()
-    End Sub
+        mybody &= "</body></html>"
+        dvMG.Dispose()
+        dvr.Dispose()
+        dvh.Dispose()
+        Return mybody
+    End Function
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButExport.Click
         ' An empty grid produces no export.
         If DataGridView1.Rows.Count = 0 Then
@@ -348,6 +358,12 @@ DeObj:
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "RD_SF_SCV" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
 
+    End Sub
+    ''' <summary>
+    ''' Writes the invoice as a document, the same page that EmailInvoice sends.
+    ''' </summary>
+    Private Sub SaveToFile(ByVal FileNameStr As String)
+        WriteDocFile(FileNameStr, AddressOf InvoiceHTML, "RD_SF_DOC")
     End Sub
     Private Sub ButEMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButEMail.Click
         ' An empty grid sends no e-mail.
