@@ -1,6 +1,6 @@
 Public Class ActivateApplication
     'Start activation version
-    Private HttpStr As String = "http://www.activation-server.example/RentalGuy/"
+    Private HttpStr As String = My.MySettings.Default.ActivationServerUrl
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButActive.Click
         Timer1.Start()
@@ -42,7 +42,7 @@ Public Class ActivateApplication
                 Case "CodeErr"
                     MsgBox(My.Resources.MsgBoxGeneral.String82, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                 Case "CodeUse"
-                    If CurrentAppVersion.Substring(0, 5) = "Trail" Then
+                    If CurrentAppVersion.Substring(0, 5) = "Trial" Then
                         MsgBox(My.Resources.MsgBoxGeneral.String93 + vbCrLf + My.Resources.MsgBoxGeneral.String108, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                     Else
                         MsgBox(My.Resources.MsgBoxGeneral.String93, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
@@ -57,7 +57,7 @@ Public Class ActivateApplication
 
             MsgBox(Msgstr, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
         End Try
-        If CurrentAppVersion.Substring(0, 5) = "Trail" Then
+        If CurrentAppVersion.Substring(0, 5) = "Trial" Then
             TxtReference.Text = ""
         End If
         TxtActivationCode.Text = ""

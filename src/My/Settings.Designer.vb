@@ -24,5 +24,14 @@ Namespace My
                 Return CType(Me("TalroNex_au_com_alvero_www_Service1"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8765/RentalGuy/")>  _
+        Public ReadOnly Property ActivationServerUrl() As String
+            Get
+                Return CType(Me("ActivationServerUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
