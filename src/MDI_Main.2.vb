@@ -116,7 +116,7 @@ Partial Public Class MDI_Main
                     TreeView1.SelectedNode = TreeView1.Nodes(0)
                 Case 2
                     TabControl1.SelectedTab = TabTenant
-                    TreeView3.SelectedNode = TreeView1.Nodes(0)
+                    TreeView3.SelectedNode = TreeView3.Nodes(0)
                 Case Else
                     ' The click handlers are called directly with Nothing as the event arguments,
                     ' so they must not read e.
@@ -133,7 +133,7 @@ Partial Public Class MDI_Main
                     TreeView1.SelectedNode = TreeView1.Nodes(0)
                 Case 3
                     TabControl1.SelectedTab = TabTenant
-                    TreeView3.SelectedNode = TreeView1.Nodes(0)
+                    TreeView3.SelectedNode = TreeView3.Nodes(0)
                 Case 4
                     StatementBigButton_Click(StatementBigButton, Nothing)
                 Case 5

@@ -17,6 +17,18 @@ Partial Public Class MDI_Main
         BeforeAddProperty.ShowDialog()
     End Sub
 
+    ''' <summary>
+    ''' As the add-room button of House_Detail does, for the house of the selected node.
+    ''' </summary>
+    Private Sub ContextAddRoomMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContextAddRoomMenuItem.Click
+        Add_Room.HouseId = TreeView1.SelectedNode.Tag
+        Add_Room.UpdateId = ""
+        Add_Room.FindingDataRow()
+        Add_Room.ShowDialog()
+        ' A non-empty UpdateId after the dialog means a room was saved, so the shown view reloads.
+        If Not Add_Room.UpdateId = "" Then CheckforReload()
+    End Sub
+
     Private Sub AddTenantFormBigButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddTenantFormBigButton.Click, AddMenu_AddTenant.Click, ContextTenAddTenantMenuItem.Click
         ' Default form instances keep their fields between openings, so the tenant form's fields
         ' are reset before each show.
@@ -321,11 +333,23 @@ Partial Public Class MDI_Main
 
     End Sub
 
-    Private Sub English_Languages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles English_Languages.Click
+    Private Sub SettingsMenu_Manager_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsMenu_Manager.Click
+        ManagerList.ShowDialog()
+    End Sub
 
-        ' This UPDATE has no WHERE clause, so every row in S gets an empty Language value.
+    Private Sub SettingsMenu_ManagerAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingsMenu_ManagerAccount.Click
+        Account.ShowDialog()
+    End Sub
+
+    Private Sub English_Languages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles English_Languages.Click, ChineseTW_Languages.Click, ChineseCN_Languages.Click
+
+        ' This UPDATE has no WHERE clause, so every row in S gets the clicked item's Tag as its
+        ' Language value: empty for English, "zh-TW" or "zh-CN" for Chinese.
         Dim SQLstring As New OleDbCommand(vbTab & "UPDATE [S]" & vbTab & "SET [Language] = @Language", strConn)
-        SQLstring.Parameters.Add(New OleDbParameter("@Language", CObj("")))
+        SQLstring.Parameters.Add(New OleDbParameter("@Language", CObj(sender.Tag)))
+        ' The item's place in the language menu picks the default names below: 1 English, 2
+        ' Traditional Chinese, 3 Simplified Chinese.
+        Dim L As Integer = SettingsMenu_Languages.DropDownItems.IndexOf(sender) + 1
 
         ' Jet OLE DB binds parameters by position, not by name. Each Add call must therefore
         ' follow the order of the placeholders in the SQL.
@@ -358,83 +382,83 @@ Partial Public Class MDI_Main
 
             ' One command is reused for each default category. Only the parameter values change
             ' between runs.
-            SQLstringME.Parameters("@PP_Name").Value = "Repair and Maintenance"
-            SQLstringME.Parameters("@PP_Note").Value = "Repair or Maintain House"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Repair and Maintenance", "維修保養", "维修保养")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Repair or Maintain House", "房屋維修或保養", "房屋维修或保养")
             ' Each id must match the stored key exactly, including spellings such as PP_Bone,
             ' PP_Deposi and PP_OtherMetter. An id with no matching row updates nothing and raises
             ' no error.
             SQLstringME.Parameters("@PP_Id").Value = "PP_Maintenance"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Rental"
-            SQLstringME.Parameters("@PP_Note").Value = "Receive or Return Rental"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Rental", "租金", "租金")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Receive or Return Rental", "收取或退還租金", "收取或退还租金")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Rental"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Credit"
-            SQLstringME.Parameters("@PP_Note").Value = "Receive and Pay The Credit"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Credit", "預付款", "预付款")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Receive and Pay The Credit", "收取及支付預付款", "收取及支付预付款")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Account"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Bond"
-            SQLstringME.Parameters("@PP_Note").Value = "Receive or Return Bond"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Bond", "押金", "押金")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Receive or Return Bond", "收取或退還押金", "收取或退还押金")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Bone"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Deposit"
-            SQLstringME.Parameters("@PP_Note").Value = "Receive or Return Deposit"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Deposit", "訂金", "订金")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Receive or Return Deposit", "收取或退還訂金", "收取或退还订金")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Deposi"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Electricity Charge"
-            SQLstringME.Parameters("@PP_Note").Value = "The Electric Charge"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Electricity Charge", "電費", "电费")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "The Electric Charge", "電費", "电费")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Electr"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Gas Charge"
-            SQLstringME.Parameters("@PP_Note").Value = "The Gas Charge"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Gas Charge", "瓦斯費", "燃气费")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "The Gas Charge", "瓦斯費", "燃气费")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Gas"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Management Fee"
-            SQLstringME.Parameters("@PP_Note").Value = "Receive or Pay The Fee From / To House Manager"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Management Fee", "管理費", "管理费")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Receive or Pay The Fee From / To House Manager", "向房屋管理人收取或支付的費用", "向房屋管理人收取或支付的费用")
             SQLstringME.Parameters("@PP_Id").Value = "PP_ManageFee"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Others"
-            SQLstringME.Parameters("@PP_Note").Value = "Other Payment"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Others", "其他", "其他")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Other Payment", "其他款項", "其他款项")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Others"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Water Charge"
-            SQLstringME.Parameters("@PP_Note").Value = "The Water Charge"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Water Charge", "水費", "水费")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "The Water Charge", "水費", "水费")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Water"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Other Meters"
-            SQLstringME.Parameters("@PP_Note").Value = "The Charge From Other Meter Reading"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Other Meters", "其他儀表", "其他仪表")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "The Charge From Other Meter Reading", "其他儀表讀數的費用", "其他仪表读数的费用")
             SQLstringME.Parameters("@PP_Id").Value = "PP_OtherMetter"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Electric Appliance"
-            SQLstringME.Parameters("@PP_Note").Value = "Buy or Sell Electric Applicance"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Electric Appliance", "電器", "电器")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Buy or Sell Electric Applicance", "購買或出售電器", "购买或出售电器")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Electric"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Furniture"
-            SQLstringME.Parameters("@PP_Note").Value = "Buy or Sell Furniture"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Furniture", "家具", "家具")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "Buy or Sell Furniture", "購買或出售家具", "购买或出售家具")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Furniture"
             SQLstringME.ExecuteNonQuery()
-            SQLstringME.Parameters("@PP_Name").Value = "Allowance"
-            SQLstringME.Parameters("@PP_Note").Value = "An amount that is allowed or granted or Money given without taxes"
+            SQLstringME.Parameters("@PP_Name").Value = Choose(L, "Allowance", "津貼", "津贴")
+            SQLstringME.Parameters("@PP_Note").Value = Choose(L, "An amount that is allowed or granted or Money given without taxes", "免稅的津貼或補助", "免税的津贴或补助")
             SQLstringME.Parameters("@PP_Id").Value = "PP_Allowance"
             SQLstringME.ExecuteNonQuery()
 
-            SQLstringT.Parameters("@Tax_Name").Value = "None"
-            SQLstringT.Parameters("@Tax_Memo").Value = "No tax"
-            ' The tax row with id "0" is renamed to None.
+            SQLstringT.Parameters("@Tax_Name").Value = Choose(L, "None", "無", "无")
+            SQLstringT.Parameters("@Tax_Memo").Value = Choose(L, "No tax", "不含稅", "不含税")
+            ' The tax row with id "0" is renamed to None in the chosen language.
             SQLstringT.Parameters("@Tax_Id").Value = "0"
             SQLstringT.ExecuteNonQuery()
 
-            SQLstringP.Parameters("@Peop_Name").Value = "Others"
+            SQLstringP.Parameters("@Peop_Name").Value = Choose(L, "Others", "其他", "其他")
             SQLstringP.Parameters("@Peop_Id").Value = "Others"
             SQLstringP.ExecuteNonQuery()
 
-            SQLstringH.Parameters("@How_Name").Value = "Cash"
+            SQLstringH.Parameters("@How_Name").Value = Choose(L, "Cash", "現金", "现金")
             ' Both the payment method and the account use the ten-zero id "0000000000" for their
             ' cash entry.
             SQLstringH.Parameters("@How_Id").Value = "0000000000"
             SQLstringH.ExecuteNonQuery()
 
-            SQLstringA.Parameters("@Acc_Name").Value = "Cash on hand"
+            SQLstringA.Parameters("@Acc_Name").Value = Choose(L, "Cash on hand", "庫存現金", "库存现金")
             SQLstringA.Parameters("@Acc_Id").Value = "0000000000"
             SQLstringA.ExecuteNonQuery()
 
@@ -455,6 +479,58 @@ Partial Public Class MDI_Main
             ' error message above.
             MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         End Try
+    End Sub
+
+    Private Sub HelpMenu_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenu_Help.Click, HelpBigButton.Click
+        DisplayMCTAweb()
+    End Sub
+
+    ''' <summary>
+    ''' Both items ask the web service. A suggestion sends the text the user types, and the answer
+    ''' is shown; an empty text, or Cancel, sends nothing. The update check gets the number of the
+    ''' latest version and compares it with the version of this program.
+    ''' </summary>
+    Private Sub HelpMenu_CheckUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenu_CheckUpdate.Click, HelpMenu_Suggestion.Click
+        Dim TheSuggest As String = ""
+        If sender Is HelpMenu_Suggestion Then
+            TheSuggest = InputBox("Please type your suggestion:", HelpMenu_Suggestion.Text)
+            If TheSuggest.Trim = "" Then Exit Sub
+        End If
+        Dim TheService As New au.com.alvero.www.Service1
+        Try
+            If sender Is HelpMenu_Suggestion Then
+                MsgBox(CStr(TheService.GetSuggest(TheSuggest)), MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+            Else
+                Dim LatestVersion As New Version(CStr(TheService.GetVersion()))
+                If LatestVersion > My.Application.Info.Version Then
+                    MsgBox("A newer version (" & LatestVersion.ToString & ") is available. This version is " & My.Application.Info.Version.ToString & ".", MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+                Else
+                    MsgBox("This version (" & My.Application.Info.Version.ToString & ") is the latest.", MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+                End If
+            End If
+        Catch ex As Exception
+            MsgBox(My.Resources.MsgBoxGeneral.String101 & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            TheService.Dispose()
+        End Try
+    End Sub
+
+    Private Sub HelpMenu_RentalMateTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenu_RentalMateTransfer.Click
+        RentalMateTransfer.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Opens activation as Timer2_Tick does, without the trial-end message.
+    ''' </summary>
+    Private Sub HelpMenu_Activation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenu_Activation.Click
+        ActivateApplication.LblMessage.Text = ""
+        ActivateApplication.TxtReference.Text = ""
+        ActivateApplication.TxtActivationCode.Text = ""
+        ActivateApplication.ShowDialog()
+    End Sub
+
+    Private Sub HelpMenu_About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpMenu_About.Click
+        About.ShowDialog()
     End Sub
 
 

@@ -536,6 +536,85 @@ Partial Public Class MDI_Main
 
     End Sub
 
+    ''' <summary>
+    ''' Unsaved edits of the shown detail are offered for saving before the selection moves.
+    ''' </summary>
+    Private Sub TreeView1_BeforeSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeView1.BeforeSelect, TreeView3.BeforeSelect
+        e.Cancel = Not CheckSaveYn()
+    End Sub
+
+    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect, TreeView3.AfterSelect
+        ' The Add and Remove buttons work on the tree of the selected node, in the modes that
+        ' CheckForPopUp gives them at its roots: 7 and 3 for properties, 9 and 5 for tenants.
+        If e.Node IsNot Nothing Then
+            If sender Is TreeView1 Then ButAdd.ImageIndex = 7 : ButMin.ImageIndex = 3 Else ButAdd.ImageIndex = 9 : ButMin.ImageIndex = 5
+        End If
+        GoToNode(e.Node)
+        CheckForPopUp(e.Node)
+    End Sub
+
+    ''' <summary>
+    ''' A right click selects the node under the mouse first, so that its context menu, whose items
+    ''' act on the selected node, belongs to that node.
+    ''' </summary>
+    Private Sub TreeView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseDown, TreeView3.MouseDown
+        If e.Button = MouseButtons.Right AndAlso sender.GetNodeAt(e.X, e.Y) IsNot Nothing Then
+            sender.SelectedNode = sender.GetNodeAt(e.X, e.Y)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' As the View menu's list items do: both selections are cleared so that selecting the root of
+    ''' the shown tab's tree is a real change and brings its list to the front.
+    ''' </summary>
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+        TreeView1.SelectedNode = Nothing
+        TreeView3.SelectedNode = Nothing
+        If TabControl1.SelectedTab Is TabHouse Then
+            TreeView1.SelectedNode = TreeView1.Nodes(0)
+        Else
+            TreeView3.SelectedNode = TreeView3.Nodes(0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Reloads the view that ActiveFormName names, after a save or a delete changed its data. The
+    ''' lists of DataGridControl1 keep the filters the user chose.
+    ''' </summary>
+    Public Sub CheckforReload()
+        Select Case ActiveFormName
+            Case "House_Detail"
+                House_Detail1.FindingDataRow()
+            Case "Ten_Detail"
+                Ten_Detail1.FindingDataRow()
+            Case "House_Equipment"
+                House_Equipment1.FillInListbox("")
+            Case "House_Photos"
+                House_Photos1.FindingDataRow()
+            Case "Calendar"
+                Calender1.CalendarDrawing()
+            Case "Calendar_Day"
+                Calender_Day1.FindingDetail()
+            Case "RentalSituation"
+                RentalSituation1.FillinDataGrid()
+            Case "Receivable"
+                Receivable1.FillinListbox()
+            Case "AutoInvoice"
+                DataGridControlAutoInvoiec1.LoadForm()
+            Case "AvailableProperty", "HousesClose", "AvailableTenant", "TenantClose", "HouseTenants", _
+              "HouseTenantClose", "ReceiveExpence", "PaymentList", "AccountTransfer", "PropertyInspecion"
+                DataGridControl1.LoadForm(False)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the date and clock of the status bar current, as Load first fills them.
+    ''' </summary>
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        ToolStripLblDate.Text = Format(Now, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString))
+        ToolStripLblTime.Text = FormatDateTime(Now, DateFormat.LongTime)
+    End Sub
+
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         'Append to Registration
 
