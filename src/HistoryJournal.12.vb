@@ -356,5 +356,125 @@ Partial Public Class HistoryJournal
         End Try
     End Sub
 
+    Private PrintLineCount As Integer = 0 'lines of the report already drawn on the earlier pages
+
+    ''' <summary>
+    ''' Draws the report shown in WebBrowser2, one page per call. The report is kept only as the
+    ''' HTML in TheBodyString, so its tags are walked in order: a br, hr, div, table or table row
+    ''' ends a printed line, and an empty br is an empty line, as in the window. The td cells of a
+    ''' row stand side by side at their HTML widths (a pixel to a hundredth of an inch, cells
+    ''' without a width share what is left) and keep their alignment. A grey div or table gets a
+    ''' grey band, a bordered one a frame, and a centred div a centred line.
+    ''' </summary>
+    Private Sub mDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles mDoc.PrintPage
+        Dim graphicsObj As System.Drawing.Graphics = e.Graphics
+        Dim leftMargin As Single = e.MarginBounds.Left
+        Dim topMargin As Single = e.MarginBounds.Top
+        Dim strFormat As New System.Drawing.StringFormat
+        Dim CellFont As System.Drawing.Font
+        Dim LineText As String = "" 'text of the line being walked
+        Dim Cells As New List(Of String()) 'width, align and text of each cell of the row being walked
+        Dim StyleStr As String = "" 'style of the div or table being walked
+        Dim LineIndex As Integer = 0 'lines walked so far
+        Dim LineHeight As Single
+        Dim FreeWidth As Single
+        Dim FreeCount As Integer
+        Dim PageFull As Boolean = False
+
+        For Each Piece As String In System.Text.RegularExpressions.Regex.Split(Me.TheBodyString, "(<[^>]*>)")
+            If Not Piece.StartsWith("<") Then
+                LineText &= Piece.Replace("&nbsp;", " ")
+            ElseIf Piece.StartsWith("<td") Then
+                Cells.Add(New String() {System.Text.RegularExpressions.Regex.Match(Piece, "width='(\d+)px'").Groups(1).Value, _
+                                        If(Piece.Contains("right"), "right", "left"), ""})
+                LineText = ""
+            ElseIf Piece = "</td>" Then
+                Cells(Cells.Count - 1)(2) = LineText
+                LineText = ""
+            ElseIf System.Text.RegularExpressions.Regex.IsMatch(Piece, "^</?(br|hr|div|table|tr|body)") Then
+                If LineText.Trim <> "" OrElse Cells.Count > 0 OrElse Piece.StartsWith("<br") Then
+                    ' Lines before PrintLineCount were drawn on an earlier page and are only counted.
+                    If LineIndex >= Me.PrintLineCount Then
+                        ' The font size is the style's font-size, or the body's 14px, at 0.75 point a pixel.
+                        CellFont = New Font("Arial", CSng(System.Text.RegularExpressions.Regex.Match(StyleStr & "font-size: 14px", "font-size: (\d+)px").Groups(1).Value) * 0.75F, _
+                                            If(StyleStr.Contains("bold"), FontStyle.Bold, FontStyle.Regular))
+                        LineHeight = CellFont.GetHeight(e.Graphics)
+                        FreeWidth = e.MarginBounds.Width
+                        FreeCount = 0
+                        If Cells.Count = 0 Then
+                            LineHeight = Math.Max(LineHeight, graphicsObj.MeasureString(LineText, CellFont, e.MarginBounds.Width).Height)
+                        End If
+                        For Each Cell As String() In Cells
+                            If Cell(0) = "" Then
+                                FreeCount += 1
+                            Else
+                                FreeWidth -= CSng(Cell(0))
+                            End If
+                        Next
+                        FreeWidth = FreeWidth / Math.Max(FreeCount, 1)
+                        For Each Cell As String() In Cells
+                            LineHeight = Math.Max(LineHeight, graphicsObj.MeasureString(Cell(2), CellFont, CInt(If(Cell(0) = "", FreeWidth, CSng(Cell(0))))).Height)
+                        Next
+
+                        ' A line that does not fit goes to the next page, unless it is the first on this one.
+                        If topMargin + LineHeight > e.MarginBounds.Bottom AndAlso topMargin > e.MarginBounds.Top Then
+                            Me.PrintLineCount = LineIndex
+                            PageFull = True
+                            Exit For
+                        End If
+
+                        If StyleStr.Contains("#eeeeee") Then
+                            graphicsObj.FillRectangle(System.Drawing.Brushes.Gainsboro, leftMargin, topMargin, e.MarginBounds.Width, LineHeight)
+                        End If
+                        If StyleStr.Contains("border") Then
+                            graphicsObj.DrawRectangle(System.Drawing.Pens.Black, leftMargin, topMargin, e.MarginBounds.Width, LineHeight)
+                        End If
+                        If Cells.Count = 0 Then
+                            strFormat.Alignment = If(StyleStr.Contains("center"), StringAlignment.Center, StringAlignment.Near)
+                            graphicsObj.DrawString(LineText, CellFont, System.Drawing.Brushes.Black, _
+                                                   New RectangleF(leftMargin, topMargin, e.MarginBounds.Width, LineHeight), strFormat)
+                        End If
+                        For Each Cell As String() In Cells
+                            strFormat.Alignment = If(Cell(1) = "right", StringAlignment.Far, StringAlignment.Near)
+                            graphicsObj.DrawString(Cell(2), CellFont, System.Drawing.Brushes.Black, _
+                                                   New RectangleF(leftMargin, topMargin, If(Cell(0) = "", FreeWidth, CSng(Cell(0))), LineHeight), strFormat)
+                            leftMargin += If(Cell(0) = "", FreeWidth, CSng(Cell(0)))
+                        Next
+                        leftMargin = e.MarginBounds.Left
+                        topMargin += LineHeight
+                    End If
+                    LineIndex += 1
+                    LineText = ""
+                    Cells.Clear()
+                End If
+
+                If Piece.StartsWith("<hr") AndAlso LineIndex >= Me.PrintLineCount Then
+                    graphicsObj.DrawLine(System.Drawing.Pens.Black, leftMargin, topMargin + 2, e.MarginBounds.Right, topMargin + 2)
+                    topMargin += 5
+                ElseIf Piece.StartsWith("<div") OrElse Piece.StartsWith("<table") Then
+                    StyleStr = Piece
+                ElseIf Piece = "</div>" OrElse Piece = "</table>" Then
+                    StyleStr = ""
+                End If
+            End If
+        Next
+
+        'Print "Page Number", 50 below the bottom margin bound as the other reports do
+        PageNumber += 1
+        CellFont = New Font("Arial", 9, FontStyle.Regular)
+        leftMargin = e.MarginBounds.Left + (e.MarginBounds.Width - graphicsObj.MeasureString(My.Resources.FormTitle.String61 & PageNumber.ToString, CellFont).Width) / 2
+        topMargin = e.MarginBounds.Bottom + 50
+        If PageFull Then
+            graphicsObj.DrawString(My.Resources.FormTitle.String61 & PageNumber.ToString & My.Resources.FormTitle.String32, CellFont, Brushes.Black, leftMargin, topMargin)
+            e.HasMorePages = True
+        Else
+            graphicsObj.DrawString(My.Resources.FormTitle.String61 & PageNumber.ToString, CellFont, Brushes.Black, leftMargin, topMargin)
+            e.HasMorePages = False
+            ' The job is over, so the next print starts again at page 1 and the first line.
+            PageNumber = 0
+            Me.PrintLineCount = 0
+        End If
+        graphicsObj = Nothing
+    End Sub
 
 End Class

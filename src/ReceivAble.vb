@@ -653,9 +653,9 @@ Partial Public Class ReceivAble
 
         End If
 
-        ' Another page is requested only when the content reached the bottom margin. The page
-        ' number is drawn 50 units below it, inside the bottom margin.
-        If top >= e.MarginBounds.Bottom Then
+        ' Another page is requested when the content reached the bottom margin or grid rows are
+        ' left. The page number is drawn 50 units below it, inside the bottom margin.
+        If top >= e.MarginBounds.Bottom OrElse CurrentIndex < Me.DataGridView1.Rows.Count Then
             PageNumber += 1
             FontType = New Font("Arial", 9, FontStyle.Regular)
             left = e.MarginBounds.Left + (e.MarginBounds.Width - g.MeasureString(My.Resources.FormTitle.String61 + PageNumber.ToString, FontType).Width) / 2

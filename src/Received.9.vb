@@ -7,10 +7,10 @@ Partial Public Class Received
     ' Handles the PrintPage event
     Private Sub mdoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles mDoc.PrintPage
         ' Each call draws one printed page. The fields intkeepindex (next charge row),
-        ' intkeepindex2 (next totals line, 0 to 3), intkeepindex3 (next payment row), intkeepstart
-        ' (note characters already printed) and PageNumber carry the position from one page to the
-        ' next, so a new page resumes where the last one stopped. They are all reset when the job
-        ' ends.
+        ' intkeepindex2 (next totals line, 0 to 3, then 4 for the note heading), intkeepindex3 (next
+        ' payment row), intkeepstart (note characters already printed) and PageNumber carry the
+        ' position from one page to the next, so a new page resumes where the last one stopped.
+        ' They are all reset when the job ends.
         Static leftEdge As Integer = e.MarginBounds.Left / 2 ' Less on the left
         ' The right edge goes a quarter of the way into the right margin. For example, a page
         ' width of 850 with a margin right of 750 gives 750 + 100 / 4 = 775.
@@ -263,10 +263,20 @@ Partial Public Class Received
                 ' fitted column.
                 ypos += txtarea.Height
 
+                ' Ends the row loop at the bottom of the page. The page break and footer are
+                ' handled at the end of the method.
+                If ypos >= bottomEdge Then
+
+                    Exit While
+
+                End If
+
+            End While
+
                 ' The totals start only after the last row. Each pass prints one line (0 =
                 ' subtotal, 1 = tax, 2 = LblTrulyTitle, 3 = balance), right-aligned at rightEdge.
                 ' intkeepindex2 then points at the next line.
-                While Me.intkeepindex = Me.DataGridView1.Rows.Count AndAlso Me.intkeepindex2 <= 3
+                While Me.intkeepindex = Me.DataGridView1.Rows.Count AndAlso Me.intkeepindex2 <= 3 AndAlso ypos < bottomEdge
 
                     Select Case Me.intkeepindex2
 
@@ -333,31 +343,21 @@ Partial Public Class Received
 
                 End While
 
-                ' Once all rows are printed, the note heading follows the totals.
-                If Me.intkeepindex = Me.DataGridView1.Rows.Count Then
+                ' Once the totals are printed, the note heading follows them, on a page with room.
+                If Me.intkeepindex2 = 4 AndAlso ypos < bottomEdge Then
                     xpos = leftEdge
                     fontTitle = New Font("Arial", 9, FontStyle.Bold)
                     g.FillRectangle(Brushes.Silver, xpos, ypos, rightEdge - leftEdge, fontTitle.GetHeight(e.Graphics) + 5)
                     ypos += 2
                     g.DrawString(LblNoteTitle.Text, fontTitle, Brushes.Black, xpos, ypos)
                     ypos += fontTitle.GetHeight(e.Graphics) + 5
+                    Me.intkeepindex2 += 1
                 End If
-
-
-                ' Ends the row loop at the bottom of the page. The page break and footer are
-                ' handled at the end of the method.
-                If ypos >= bottomEdge Then
-
-                    Exit While
-
-                End If
-
-            End While
 
             ' The note is paged by character offset. Mid is 1-based, hence the +1. The box height
             ' is the space left down to bottomEdge. For example, a 1000-character note of which
             ' 600 fit leaves intkeepstart at 600, and the next page starts with Mid(text, 601).
-            While Me.intkeepindex >= Me.DataGridView1.Rows.Count AndAlso Me.intkeepstart < TxtNote.Text.Length
+            While Me.intkeepindex2 > 4 AndAlso Me.intkeepstart < TxtNote.Text.Length
                 fontTitle = New Font("Arial", 8, FontStyle.Regular)
                 txtarea = New SizeF(rightEdge - leftEdge, bottomEdge - ypos)
                 ' Calculate the area needed to draw the string one line below where the last string was drawn
@@ -365,15 +365,11 @@ Partial Public Class Received
                 g.DrawString(Mid(Me.TxtNote.Text, Me.intkeepstart + 1), fontTitle, Brushes.Black, New RectangleF(xpos, ypos, txtarea.Width, txtarea.Height), sf)
                 Me.intkeepstart += charfitted
 
-                ' More of the note remains, so the page number is drawn in the bottom margin, 50
-                ' below bottomEdge, and another page is requested.
+                ' More of the note remains, so ypos goes below bottomEdge and the end of the
+                ' method requests another page.
                 If Me.intkeepstart < Me.TxtNote.Text.Length Then
                     e.HasMorePages = True
-                    Me.PageNumber += 1
-                    fontTitle = New Font("Arial", 9, FontStyle.Regular)
-                    xpos = leftEdge + ((rightEdge - leftEdge) - g.MeasureString(My.Resources.FormTitle.String61 & Me.PageNumber.ToString, fontTitle).Width) / 2
                     ypos = bottomEdge + 50
-                    g.DrawString(My.Resources.FormTitle.String61 & Me.PageNumber.ToString, fontTitle, Brushes.Black, xpos, ypos)
 
                     Exit While
 
@@ -392,9 +388,9 @@ Partial Public Class Received
 
             Case "Print"
 
-                ' The payment heading is drawn only before the first payment row, not on
-                ' continuation pages.
-                If Me.intkeepindex3 = 0 Then
+                ' The payments follow the invoice on a page with room left. The heading is drawn
+                ' only before the first payment row, not on continuation pages.
+                If Me.intkeepindex3 = 0 AndAlso ypos < bottomEdge Then
                     ypos += fontTitle.GetHeight(e.Graphics) * 3
                     xpos = leftEdge
                     fontTitle = New Font("Arial", 9, FontStyle.Bold)
@@ -404,7 +400,7 @@ Partial Public Class Received
                     ypos += fontTitle.GetHeight(e.Graphics) + 5
                 End If
 
-                If DataGridView2.RowCount > 0 Then
+                If DataGridView2.RowCount > 0 AndAlso ypos < bottomEdge Then
 
                     ' Payment columns sit at 0, 200 and 400 from leftEdge. Grid column 2 is
                     ' skipped. Amounts follow the same currency rule as the charge rows.
