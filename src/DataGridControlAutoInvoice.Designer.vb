@@ -180,6 +180,7 @@ Partial Class DataGridControlAutoInvoice
         Me.DGV_NonRental.BackgroundColor = System.Drawing.Color.White
         Me.DGV_NonRental.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DGV_NonRental.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.NonRental_C1, Me.NonRental_C2, Me.NonRental_C3, Me.NonRental_C4, Me.NonRental_C5, Me.NonRental_C6, Me.NonRental_C7})
+        Me.DGV_NonRental.ContextMenuStrip = Me.Context
         resources.ApplyResources(Me.DGV_NonRental, "DGV_NonRental")
         Me.DGV_NonRental.Name = "DGV_NonRental"
         Me.DGV_NonRental.ReadOnly = True

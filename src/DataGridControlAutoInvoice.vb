@@ -757,6 +757,32 @@ Public Class DataGridControlAutoInvoice
     End Sub
 
     ''' <summary>
+    ''' Deletes the repeat-invoice templates of the chosen rows. Due rents come from the leases, so
+    ''' only the template list has this menu.
+    ''' </summary>
+    Private Sub ContextDeleteMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContextDeleteMenuItem.Click
+        If DGV_NonRental.SelectedRows.Count > 0 Then
+            If MsgBox(My.Resources.MsgBoxGeneral.String48, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "ALVERO RentalGuy Message") = MsgBoxResult.Yes Then
+                For Each TemplateRow As DataGridViewRow In DGV_NonRental.SelectedRows
+                    Setting_Template.DeleteAutoRepeat(TemplateRow.Cells(6).Value)
+                Next
+                FillinCell_RepeatInvoice()
+            End If
+        Else
+            MsgBox(My.Resources.MsgBoxGeneral.String21, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+        End If
+    End Sub
+
+    Private Sub DGV_NonRental_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DGV_NonRental.CellMouseDown
+        ' A right-click outside the selection chooses the row under the mouse, so the menu's
+        ' Delete acts on the row it was opened on.
+        If e.Button = Windows.Forms.MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso Not DGV_NonRental.Rows(e.RowIndex).Selected Then
+            DGV_NonRental.ClearSelection()
+            DGV_NonRental.Rows(e.RowIndex).Selected = True
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Only clears selections. Nothing is refilled, so RentalYN still names the grid filled last.
     ''' </summary>
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged

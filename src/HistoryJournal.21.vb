@@ -235,7 +235,7 @@ Partial Public Class HistoryJournal
         End Try
     End Sub
 
-    Private Sub TxtValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TxtValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtValue.TextChanged
 
         ' Only non-negative numbers are accepted. Tag keeps the last accepted value, rounded, so
         ' bad input can be rolled back.

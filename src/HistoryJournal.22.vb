@@ -27,7 +27,13 @@ Partial Public Class HistoryJournal
 #End Region
 #Region "   Subs: Cask selected=> it Color in CombTara"
 
-    Private Sub CombName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CombName.SelectedIndexChanged
+    ''' <summary>
+    ''' Joined in Load once the lists are filled. CombNameDo refills the item list, whose new
+    ''' selection rebuilds the report; a report with no item chosen is rebuilt here.
+    ''' </summary>
+    Private Sub CombName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        CombNameDo()
+        If CombItems.SelectedIndex < 0 Then CombItemDo()
     End Sub
 
     ''' <summary>

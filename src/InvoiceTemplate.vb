@@ -258,6 +258,9 @@ Public Class InvoiceTemplate
         ' Closes the dialog without writing anything.
         Me.Dispose()
     End Sub
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        DisplayMCTAweb()
+    End Sub
     Private Sub ShowTheDetail()
         If DataGridView1.SelectedRows.Count > 0 Then
 

@@ -169,6 +169,10 @@ Public Class MessageReceived
         Me.Dispose()
     End Sub
 
+    Private Sub HelpBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpBut.Click
+        DisplayMCTAweb()
+    End Sub
+
     Private Sub MessageReceived_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
     End Sub

@@ -46,6 +46,10 @@ NC:
 NC:
     End Sub
 
+    Private Sub HelpBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpBut.Click
+        DisplayMCTAweb()
+    End Sub
+
     Private Sub SaveBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveBut.Click
         Received.TemplateSaveYN = CheckRepeat.Checked
         If CheckRepeat.Checked = True Then
@@ -56,7 +60,7 @@ NC:
             ' An empty TemplateId means nothing is stored, so the dialog closes without asking.
             If Received.TemplateId <> "" Then
                 If MsgBox(My.Resources.MsgBoxGeneral.StrTemplateYN2, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "ALVERO RentalGuy Message") = MsgBoxResult.Yes Then
-                    DeleteAutoRepeat()
+                    DeleteAutoRepeat(Received.TemplateId)
                     Me.Dispose()
                 Else
                     ' Declining re-checks the box, and CheckedChanged re-enables the inputs. The
@@ -69,11 +73,15 @@ NC:
         End If
 NC:
     End Sub
-    Private Sub DeleteAutoRepeat()
+    ''' <summary>
+    ''' Deletes one repeat-invoice template, its header and detail rows; also the auto-invoice
+    ''' list's Delete.
+    ''' </summary>
+    Friend Shared Sub DeleteAutoRepeat(ByVal TemplateId As String)
         Dim DeleteAutoH As New OleDbCommand("delete from UBTable02 Where UBfield_01 = @TemplateId", strConnA)
-        DeleteAutoH.Parameters.Add(New OleDbParameter("@TemplateId", Received.TemplateId))
+        DeleteAutoH.Parameters.Add(New OleDbParameter("@TemplateId", TemplateId))
         Dim DeleteAutoD As New OleDbCommand("delete from UBTable03 Where UBfield_01 = @TemplateId", strConnA)
-        DeleteAutoD.Parameters.Add(New OleDbParameter("@TemplateId", Received.TemplateId))
+        DeleteAutoD.Parameters.Add(New OleDbParameter("@TemplateId", TemplateId))
         Try
             strConnA.Open()
             ' If the first delete throws, the second is skipped.

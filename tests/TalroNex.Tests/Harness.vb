@@ -89,6 +89,8 @@ End Module
 ''' <summary>
 ''' Answers the modal windows the code opens while Body runs, as a user would: each message box's
 ''' text is recorded and the box is answered with Result; any other modal form is handed to Reply.
+''' A window is answered when its loop is idle (after its Load; DoEvents raises no Idle), so a
+''' Reply may itself open windows; a failure in Reply closes the window and fails Answer.
 ''' </summary>
 Public Class Dialogs
     Public ReadOnly Texts As New List(Of String)
@@ -97,25 +99,35 @@ Public Class Dialogs
 
     Public Function Answer(ByVal Body As Action) As Dialogs
         Dim Seen As New List(Of Form)
+        Dim Failure As Exception = Nothing
+        Dim Idle As EventHandler = Sub()
+                                       For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If Not Open.Modal OrElse Not Open.Visible OrElse Seen.Contains(Open) Then Continue For
+                                           Seen.Add(Open)
+                                           If Open.GetType().Name = "MessageBoxForm" Then
+                                               Texts.Add(CStr(Open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
+                                               Open.DialogResult = Result
+                                           ElseIf Reply IsNot Nothing Then
+                                               Try
+                                                   Reply(Open)
+                                               Catch ex As Exception
+                                                   If Failure Is Nothing Then Failure = ex
+                                                   Open.Close()
+                                               End Try
+                                           End If
+                                       Next
+                                   End Sub
+        ' The timer only keeps the loops from sleeping, so that Idle comes again.
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler Tick.Tick, Sub()
-                                  For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                      If Not Open.Modal OrElse Not Open.Visible OrElse Seen.Contains(Open) Then Continue For
-                                      Seen.Add(Open)
-                                      If Open.GetType().Name = "MessageBoxForm" Then
-                                          Texts.Add(CStr(Open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
-                                          Open.DialogResult = Result
-                                      ElseIf Reply IsNot Nothing Then
-                                          Reply(Open)
-                                      End If
-                                  Next
-                              End Sub
+        AddHandler Application.Idle, Idle
         Tick.Start()
         Try
             Body()
         Finally
             Tick.Dispose()
+            RemoveHandler Application.Idle, Idle
         End Try
+        If Failure IsNot Nothing Then Throw New Exception("In a window: " & Failure.Message, Failure)
         Return Me
     End Function
 End Class
