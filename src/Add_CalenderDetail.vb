@@ -5,8 +5,13 @@ Public Class Add_CalenderDetail
         SaveBut.Focus()
     End Sub
     Private Sub Add_CalenderDetail_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Mono's MaskedTextBox drops its text when its Mask is set, and FindingDataRow has already
+        ' filled in the dates, so they are put back.
+        Dim DateFrom As String = MTxtDateFrom.Text, DateTo As String = MTxtDateto.Text
         MTxtDateFrom.Mask = MaskDateformatStr
         MTxtDateto.Mask = MaskDateformatStr
+        MTxtDateFrom.Text = DateFrom
+        MTxtDateto.Text = DateTo
         ' The designer's left edge is kept in Tag so the "to" box can place the calendar relative
         ' to it. Without it, each focus would shift the calendar another 70 pixels.
         MonthCalendar1.Tag = MonthCalendar1.Left

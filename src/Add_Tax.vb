@@ -208,7 +208,7 @@ Public Class Add_Tax
                Dim TaxTotal As Decimal = 0, TotalPersen As Decimal = 0, iin, jjn, kkn As Integer
 
                For iin = 0 To dvRec.Count - 1
-                  dvRecD.Find(dvRec(iin).Item("Rec_Id").ToString)
+                  dvRecD.RowFilter = "Rec_Id='" & dvRec(iin).Item("Rec_Id").ToString & "'"
                   TaxTotal = 0
                   If dvRecD.Count > 0 Then
                      'Find from tax

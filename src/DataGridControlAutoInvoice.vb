@@ -35,13 +35,14 @@ Public Class DataGridControlAutoInvoice
 
 #Region "Fill in value"
     ''' <summary>
-    ''' Fills both grids, rental first, so RentalYN ends False. Does nothing when no tab is
-    ''' selected.
+    ''' Fills both grids, rental first; RentalYN then names the grid of the tab shown. Does
+    ''' nothing when no tab is selected.
     ''' </summary>
     Public Sub LoadForm()
         If TabControl1.SelectedIndex >= 0 Then
             FillinCell_AutoInvoice()
             FillinCell_RepeatInvoice()
+            RentalYN = TabControl1.SelectedTab Is TabRental
         End If
     End Sub
 
@@ -783,10 +784,11 @@ Public Class DataGridControlAutoInvoice
     End Sub
 
     ''' <summary>
-    ''' Only clears selections. Nothing is refilled, so RentalYN still names the grid filled last.
+    ''' Clears selections; nothing is refilled, and RentalYN names the grid of the tab shown.
     ''' </summary>
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         DGV_NonRental.ClearSelection()
         DGV_Rental.ClearSelection()
+        RentalYN = TabControl1.SelectedTab Is TabRental
     End Sub
 End Class

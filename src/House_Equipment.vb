@@ -401,7 +401,7 @@ Public Class House_Equipment
             Newwidth = OnePictue.Width * (Newheight / OnePictue.Height)
         End If
         Dim bitMap1 As New Bitmap(Image.FromFile(OriganPath), Newwidth, Newheight)
-        bitMap1.Save(TargetPath)
+        bitMap1.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         bitMap1.Dispose()
     End Sub
     Public Sub fillOutImages()

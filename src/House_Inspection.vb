@@ -773,7 +773,7 @@ Public Class House_Inspection
             NewWidth = CInt(TheBitmap.Width * (100 / TheBitmap.Height))
         End If
         NewBitmap = New Bitmap(Image.FromFile(OriganPath), NewWidth, NewHeight)
-        NewBitmap.Save(TargetPath)
+        NewBitmap.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         NewBitmap.Dispose()
     End Sub
     Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged

@@ -108,8 +108,9 @@ Public Class House_Photos
         End If
         Dim bp As New Bitmap(Image.FromFile(OriganPath), newWidth, newHeight)
         ' The path has no extension and no format is given. A new Bitmap has no file encoder of
-        ' its own, so GDI+ writes it as PNG.
-        bp.Save(TargetPath)
+        ' its own, so GDI+ writes it as PNG. GDI+ opens the file itself, so off Windows the path
+        ' needs the system's own separator in place of the backslashes.
+        bp.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         bp.Dispose()
     End Sub
 

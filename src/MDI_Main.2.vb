@@ -10,6 +10,7 @@ Partial Public Class MDI_Main
         End
     End Sub
     Private Sub MDI_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        AddHandler Application.Idle, AddressOf WatchDialogs
 
         ' Any value other than the three named editions gets the full title with the trial suffix.
         Select Case CurrentAppVersion

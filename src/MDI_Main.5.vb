@@ -608,6 +608,28 @@ Partial Public Class MDI_Main
     End Sub
 
     ''' <summary>
+    ''' Mono enables the windows that a dialog's ShowDialog disabled again only when the dialog is
+    ''' closed, while most dialogs end with Me.Dispose(). So each open window is watched, and when a
+    ''' dialog is disposed the windows it disabled, which Mono keeps in the dialog, are enabled as
+    ''' closing it would.
+    ''' </summary>
+    Private Sub WatchDialogs(ByVal sender As Object, ByVal e As System.EventArgs)
+        For Each TheForm As Form In Application.OpenForms
+            RemoveHandler TheForm.Disposed, AddressOf DialogDisposed
+            AddHandler TheForm.Disposed, AddressOf DialogDisposed
+        Next
+    End Sub
+
+    Private Sub DialogDisposed(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim DisabledBy As Reflection.FieldInfo = GetType(Form).GetField("disabled_by_showdialog", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If DisabledBy IsNot Nothing Then
+            For Each TheForm As Form In DisabledBy.GetValue(sender)
+                TheForm.Enabled = True
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Keeps the date and clock of the status bar current, as Load first fills them.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

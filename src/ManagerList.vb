@@ -211,11 +211,12 @@ Public Class ManagerList
                             getMGCompanyName()
                         End Try
 
-                        ' Iterating backwards keeps the remaining SelectedRows indexes valid while
-                        ' rows are removed.
-                        For i As Integer = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-                            If DeletePro.IndexOf(DataGridView1.SelectedRows(i).Cells("MG_Id").Value) > -1 Then
-                                DataGridView1.Rows.Remove(DataGridView1.SelectedRows(i))
+                        ' The selected rows are taken first: on Mono, removing a row leaves only
+                        ' the current row selected.
+                        Dim Chosen() As DataGridViewRow = DataGridView1.SelectedRows.Cast(Of DataGridViewRow)().ToArray()
+                        For i As Integer = Chosen.Length - 1 To 0 Step -1
+                            If DeletePro.IndexOf(Chosen(i).Cells("MG_Id").Value) > -1 Then
+                                DataGridView1.Rows.Remove(Chosen(i))
                             End If
                         Next
                         DataGridView1.ClearSelection()

@@ -82,7 +82,9 @@ Module ModuleFunction
     Public Function TranslateDateForDB(ByVal theDatestr As String) As String
         Dim theDate As String = theDatestr
         ' Separators and spaces are stripped only for the blank test, so input such as " / / "
-        ' also returns "". Parsing below uses the original string.
+        ' also returns "". Parsing below uses the original string. Mono's MaskedTextBox gives its
+        ' prompt characters ("____/__/__") while its Mask is being set, so they go too.
+        theDate = theDate.Replace("_", "")
         theDate = theDate.Replace("/", "")
         theDate = theDate.Replace(".", "")
         theDate = theDate.Replace("-", "")
@@ -373,7 +375,7 @@ Module ModuleFunction
             ' first folder beyond KeepBackUp, leaving i on it. Example: KeepBackUp 3 with five
             ' backup folders stops on the fourth newest.
             For i = theStr.Length - 1 To 0 Step -1
-                theStr(i) = theStr(i).Replace(TargetBackupFolder.FullName & "\", "")
+                theStr(i) = theStr(i).Replace(TargetBackupFolder.FullName & IO.Path.DirectorySeparatorChar, "")
                 If theStr(i).Length >= 8 AndAlso theStr(i).Substring(0, 8) = "RGBackUp" Then
                     AlreadycopyCount = AlreadycopyCount + 1
                     If AlreadycopyCount > CInt(TheDataSet.Tables.Item("S").Rows(0).Item("KeepBackUp")) Then
@@ -388,7 +390,7 @@ Module ModuleFunction
                 ' so nothing is deleted. With KeepBackUp 0 the first folder counted already
                 ' exceeds it, so every backup folder is removed, including the one just made.
                 For j As Integer = 0 To i
-                    theStr(j) = theStr(j).Replace(TargetBackupFolder.FullName & "\", "")
+                    theStr(j) = theStr(j).Replace(TargetBackupFolder.FullName & IO.Path.DirectorySeparatorChar, "")
                     If theStr(j).Length >= 8 AndAlso theStr(j).Substring(0, 8) = "RGBackUp" Then
                         System.IO.Directory.Delete(TargetBackupFolder.FullName & "\" & theStr(j), True)
                     End If

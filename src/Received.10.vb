@@ -80,6 +80,9 @@ Partial Public Class Received
                     SendEmail.Subject = Text
                     SendEmail.Body = mybody
                     SendEmail.IsBodyHtml = True
+                    ' The page is one long line. Mono sends an ASCII body as it stands, which SMTP
+                    ' servers refuse past 998 characters a line; a UTF-8 body goes in base64 lines.
+                    SendEmail.BodyEncoding = System.Text.Encoding.UTF8
                     ' The wait cursor is restored in Finally whether the send succeeds or fails.
                     Me.Cursor = Cursors.WaitCursor
                     Dim ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port

@@ -123,7 +123,9 @@ Public Class Rental_ContractFiles
 
             If File.Exists(DataGridView2.SelectedCells(0).Tag.ToString) Then
                 ShownPicture.LblNoImage.Visible = False
-                ShownPicture.PictureBox1.Image = Image.FromFile(DataGridView2.SelectedCells(0).Tag.ToString)
+                ' Read from a byte copy, as FindingDataRow does: GDI+ opens a path itself and, off
+                ' Windows, cannot follow the backslashes in it.
+                ShownPicture.PictureBox1.Image = Image.FromStream(New MemoryStream(MyGetBinaryFile(DataGridView2.SelectedCells(0).Tag.ToString, 0, 0)))
                 ShownPicture.Text = Path.GetFileName(DataGridView2.SelectedCells(0).Tag.ToString)
             Else
                 ShownPicture.PictureBox1.Image = Nothing

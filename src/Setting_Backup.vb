@@ -46,7 +46,7 @@ Public Class Setting_Backup
             strConn.Open()
             UpdateSCommand.ExecuteNonQuery()
             Me.SaveBut.Tag = True
-            Dispose()
+            Close()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "SBK_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.ApplicationModal Or MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
         Finally

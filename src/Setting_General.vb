@@ -121,7 +121,7 @@ Public Class Setting_General
       sqlcmu.ExecuteNonQuery()
       Me.SaveBut.Tag = True
       ' The form closes only when the update succeeds. On an error it stays open.
-      Me.Dispose()
+      Me.Close()
     Catch ex As Exception
       MsgBox(My.Resources.MsgBoxGeneral.String31 & "SG_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
     Finally

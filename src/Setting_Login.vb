@@ -20,7 +20,7 @@ Public Class Setting_Login
                 Try
                     strConn.Open()
                     cmd.ExecuteNonQuery()
-                    Me.Dispose()
+                    Me.Close()
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String31 + "SL_BC" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
                 Finally
@@ -40,7 +40,7 @@ Public Class Setting_Login
             Try
                 strConn.Open()
                 cmd.ExecuteNonQuery()
-                Me.Dispose()
+                Me.Close()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 + "SG_BC" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
             Finally

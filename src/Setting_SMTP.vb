@@ -61,7 +61,7 @@ Public Class Setting_SMTP
             strConn.Open()
             CmdUpdateSql.ExecuteNonQuery()
             SaveBut.Tag = True
-            Me.Dispose()
+            Me.Close()
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "SSMTP_BC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")

@@ -17,8 +17,7 @@ Public Class ShownPicture
     End Sub
 
     Private Sub ShownPicture_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' Image.FromFile keeps the file open until the image is disposed, which would stop the
-        ' callers deleting the file.
+        ' The picture is let go with the window.
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
     End Sub
@@ -43,7 +42,9 @@ Public Class ShownPicture
         ' A path whose file has gone (or an empty slot of PicArr) shows LblNoImage instead.
         If File.Exists(PicArr(ArrIndex)) Then
             LblNoImage.Visible = False
-            PictureBox1.Image = Image.FromFile(PicArr(ArrIndex))
+            ' Read from a byte copy: GDI+ opens a path itself and, off Windows, cannot follow the
+            ' backslashes of the callers' paths.
+            PictureBox1.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(PicArr(ArrIndex))))
             Me.Text = Path.GetFileName(PicArr(ArrIndex))
         Else
             PictureBox1.Image = Nothing

@@ -253,7 +253,7 @@ Public NotInheritable Class SplashScreen1
                 Dim SearchLocation As String = Application.StartupPath
 
                 For i As Integer = SubDir.Length - 1 To 0 Step -1
-                    SubDir(i) = SubDir(i).Replace(Application.StartupPath + "\", "")
+                    SubDir(i) = SubDir(i).Replace(Application.StartupPath + IO.Path.DirectorySeparatorChar, "")
                     If SubDir(i).Length >= 8 AndAlso SubDir(i).Substring(0, 8) = "RGBackUp" Then
                         SearchLocation = SearchLocation & "\" & SubDir(i)
                         Exit For

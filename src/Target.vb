@@ -353,9 +353,12 @@ Public Class Target
                             GetPeople()
                         End Try
                         '--------------------------
-                        For intcnt = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-                            If SelectRowId.IndexOf(DataGridView1.SelectedRows(intcnt).Cells("Peop_Id").Value) > -1 Then
-                                DataGridView1.Rows.Remove(DataGridView1.SelectedRows(intcnt))
+                        ' The selected rows are taken first: on Mono, removing a row leaves only
+                        ' the current row selected.
+                        Dim Chosen() As DataGridViewRow = DataGridView1.SelectedRows.Cast(Of DataGridViewRow)().ToArray()
+                        For intcnt = Chosen.Length - 1 To 0 Step -1
+                            If SelectRowId.IndexOf(Chosen(intcnt).Cells("Peop_Id").Value) > -1 Then
+                                DataGridView1.Rows.Remove(Chosen(intcnt))
                             End If
                         Next
                         MDI_Main.CheckforReload()

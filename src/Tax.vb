@@ -267,11 +267,12 @@ Public Class Tax
                             getTax()
                         End Try
                         Dim j As Integer
-                        ' This walks backwards because removing a row also removes it from
-                        ' SelectedRows, which shifts later indexes.
-                        For j = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-                            If TaxId.IndexOf(DataGridView1.SelectedRows(j).Cells("Tax_Id").Value) > -1 Then
-                                DataGridView1.Rows.Remove(DataGridView1.SelectedRows(j))
+                        ' The selected rows are taken first: on Mono, removing a row leaves only
+                        ' the current row selected.
+                        Dim Chosen() As DataGridViewRow = DataGridView1.SelectedRows.Cast(Of DataGridViewRow)().ToArray()
+                        For j = Chosen.Length - 1 To 0 Step -1
+                            If TaxId.IndexOf(Chosen(j).Cells("Tax_Id").Value) > -1 Then
+                                DataGridView1.Rows.Remove(Chosen(j))
                             End If
                         Next
                     End If

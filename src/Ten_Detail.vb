@@ -402,7 +402,7 @@ Public Class Ten_Detail
         Residuting = New System.Drawing.Bitmap(System.Drawing.Image.FromFile(OriganPath), NewWidth, NewHeight)
 
 
-        Residuting.Save(TargetPath)
+        Residuting.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         Residuting.Dispose()
     End Sub
     ''' <summary>
