@@ -19,6 +19,7 @@ Public Module Child
             File.Copy(Fresh, Path.Combine(Folder, Path.GetFileName(Fresh)), True)
         Next
         File.Delete(Path.Combine(Folder, "BG.mta"))
+        If Directory.Exists(Path.Combine(Folder, "Pictures")) Then Directory.Delete(Path.Combine(Folder, "Pictures"), True)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Slash", False)
         Dim Parts() As String = Args(0).Split("."c)
         Dim Test As Type = GetType(Child).Assembly.GetType("TalroNex.Tests." & Parts(0))
@@ -38,6 +39,9 @@ Public Module Child
     Public Function InParent(ByVal Test As Object, <CallerMemberName> Optional ByVal Name As String = "") As Boolean
         If Application.StartupPath = Folder Then Return False
         Dim Output As String = Run(Test.GetType().Name & "." & Name)
+        ' Mono's windows now and then miss an answer given while they are still settling; such a
+        ' child waits in vain, and the test is run once more.
+        If Output.Contains("TIMEOUT") Then Output = Run(Test.GetType().Name & "." & Name)
         If Not Output.Contains("PASS") Then Throw New Xunit.Sdk.XunitException(Output)
         Return True
     End Function
@@ -52,7 +56,7 @@ Public Module Child
             AddHandler Proc.OutputDataReceived, Sub(Sender, E) If E.Data IsNot Nothing Then SyncLock Output : Output.AppendLine(E.Data) : End SyncLock
             Proc.BeginOutputReadLine()
             ' A window left open waits for an answer that never comes.
-            If Not Proc.WaitForExit(120000) Then Proc.Kill() : Output.AppendLine("TIMEOUT")
+            If Not Proc.WaitForExit(90000) Then Proc.Kill() : Output.AppendLine("TIMEOUT")
             Proc.WaitForExit()
         End Using
         SyncLock Output

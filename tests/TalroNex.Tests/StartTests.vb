@@ -13,4 +13,56 @@ Public Class StartTests
         Assert.Equal(14, TheDataSet.Tables("PP").Rows.Count)
         Assert.True(App.Forms.MDI_Main.Visible)
     End Sub
+
+    ''' <summary>
+    ''' A first start begins the 30-day trial: SplashScreen1 writes the trial token to the registry
+    ''' and today's date to S, and shows 30 days left with its OK button.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstStartWritesTheTrialTokenAndShowsThirtyDays()
+        If Child.InParent(Me) Then Return
+        Dim Splash As SplashScreen1 = App.Forms.SplashScreen1
+        Assert.Empty(New Dialogs().Answer(Sub() Splash.Show()).Texts)
+        Dim Token As Object = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\Slash", "WindowTU", Nothing)
+        Assert.False(String.IsNullOrEmpty(CStr(Token)))
+        Assert.Equal(TrialCheckingString, Token)
+        Getsystem()
+        Assert.Equal(Format(Today, "yyyy\/MM\/dd"), TheDataSet.Tables("S").Rows(0)("LastTrialDay"))
+        Assert.Contains(" 30 ", " " & Splash.LblReferenceNo.Text & " ")
+        Assert.Contains(" 30 ", " " & Splash.LblActivationCode.Text & " ")
+        Assert.True(Splash.ButOK.Visible)
+    End Sub
+
+    ''' <summary>
+    ''' With a user name and password set and automatic login off (Settings > Login), the login
+    ''' window that File > Log out shows refuses a wrong password, with its message and the main
+    ''' window hidden, and lets the right one in to a usable main window.
+    ''' </summary>
+    <Fact>
+    Public Sub LoginRefusesAWrongPassword()
+        If Child.InParent(Me) Then Return
+        Dim Main As MDI_Main = App.Main()
+        Dim Settings As New Dialogs With {.Reply = Sub(F)
+                                                       Dim Setting As Setting_Login = F
+                                                       Setting.ButEdit.PerformClick() : Setting.TxtUserName.Text = "Ann"
+                                                       Setting.Button2.PerformClick() : Setting.TxtPassword.Text = "secret"
+                                                       Setting.CheckBoxAutoLogin.Checked = False
+                                                       Setting.SaveBut.PerformClick()
+                                                   End Sub}
+        Settings.Answer(Sub() Main.SettingsMenu_Login.PerformClick())
+        Getsystem()
+        Assert.False(TheDataSet.Tables("S").Rows(0)("AutoLogin"))
+        Dim Refused As Boolean
+        Dim Login As New Dialogs With {.Reply = Sub(F)
+                                                    Dim TheLogin As LoginIn = F
+                                                    TheLogin.TxtUsername.Text = "ann" : TheLogin.TxtPassword.Text = "Secret"
+                                                    TheLogin.ButLogin.PerformClick()
+                                                    Refused = TheLogin.LblMessage.Visible AndAlso Not Main.Visible
+                                                    TheLogin.TxtPassword.Text = "secret"
+                                                    TheLogin.ButLogin.PerformClick()
+                                                End Sub}
+        Login.Answer(Sub() Main.FileMenu_Logout.PerformClick())
+        Assert.True(Refused)
+        Assert.True(Main.Visible AndAlso Main.Enabled)
+    End Sub
 End Class

@@ -1,0 +1,360 @@
+Imports System.Reflection
+Imports Microsoft.Win32
+
+''' <summary>
+''' The system jobs: backups, restore, repair, settings, inspections, the RentalMate import, exit,
+''' and the trial and licence checks of the start.
+''' </summary>
+Public Class SystemTests
+    ''' <summary>The data files in the order a backup folder holds them, as mta1 to mta8.</summary>
+    Private Shared ReadOnly DataFiles As String() = {"RentalGuyA", "RentalGuyC", "RentalGuyD", "RentalGuyI", "RentalGuyUB", "RA", "RentalGuyP", "AN"}
+
+    ''' <summary>The backup folders (RGBackUp..., RGbackup...) in Folder.</summary>
+    Private Shared Function Backups(ByVal Folder As String) As String()
+        Return Directory.GetDirectories(Folder, "RG*")
+    End Function
+
+    ''' <summary>Removes the backup folders beside the program and the folder Saved; returns Saved.</summary>
+    Private Shared Function NoBackups() As String
+        For Each Folder As String In Backups(Child.Beside("")).Concat({Child.Beside("Saved")}).Where(AddressOf Directory.Exists)
+            Directory.Delete(Folder, True)
+        Next
+        Return Directory.CreateDirectory(Child.Beside("Saved")).FullName
+    End Function
+
+    ''' <summary>The output of a job that ends the program with End: neither PASS nor a failure.</summary>
+    Private Shared Sub AssertEnded(ByVal Output As String)
+        Assert.False(Output.Contains("PASS") OrElse Output.Contains("FAIL") OrElse Output.Contains("TIMEOUT"), Output)
+    End Sub
+
+    ''' <summary>The names of the houses in the databases, as a start loads them.</summary>
+    Private Shared Function Houses() As Object()
+        App.Main()
+        Return TheDataSet.Tables("H").Rows.Cast(Of DataRow)().Select(Function(Row) Row("House_Name")).ToArray()
+    End Function
+
+    ''' <summary>File > Backup to the folder Saved.</summary>
+    Private Shared Function BackUp() As Dialogs
+        Return Made.Answer(Sub() App.Main().FileMenu_Backup.PerformClick(), Sub(Open)
+                                                                               Dim TheBackup As Backup = Open
+                                                                               TheBackup.TxtBackupPath.Text = Child.Beside("Saved")
+                                                                               TheBackup.Button4.PerformClick()
+                                                                           End Sub)
+    End Function
+
+    ''' <summary>
+    ''' File > Backup makes a new RGbackup folder in the folder chosen, holding the eight data files
+    ''' as mta1 to mta8, and keeps its path in S.
+    ''' </summary>
+    <Fact>
+    Public Sub BackupCopiesTheDataFilesToANewFolder()
+        If Child.InParent(Me) Then Return
+        Dim Saved As String = NoBackups()
+        App.Main()
+        Dim Data As Byte()() = DataFiles.Select(Function(Name) File.ReadAllBytes(Child.Beside(Name & ".mta"))).ToArray()
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String42}, BackUp().Texts)
+        Dim Folder As String = Backups(Saved).Single()
+        Assert.Equal(Data, Enumerable.Range(1, 8).Select(Function(i) File.ReadAllBytes(Path.Combine(Folder, "mta" & i & ".mta"))))
+        Getsystem()
+        Assert.Equal(Folder, TheDataSet.Tables("S").Rows(0)("BackupPath").ToString.Replace("\", "/"))
+    End Sub
+
+    ''' <summary>
+    ''' Backup's automatic settings (Setting_Backup) are saved to S; with a backup every time and
+    ''' two kept, AutoBackup keeps only the two newest backup folders.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoBackupKeepsAsManyBackupsAsSet()
+        If Child.InParent(Me) Then Return
+        NoBackups()
+        Made.Answer(Sub() App.Main().FileMenu_Backup.PerformClick(), Sub(Open)
+                                                                        If TypeOf Open Is Backup Then CType(Open, Backup).Button1.PerformClick() : Open.Close() : Return
+                                                                        Dim Auto As Setting_Backup = Open
+                                                                        Auto.RadioBackOnLogout.Checked = True
+                                                                        Auto.NumUDBackKeep.Value = 2
+                                                                        Auto.SaveBut.PerformClick()
+                                                                    End Sub)
+        Getsystem()
+        Assert.Equal(New Object() {True, 2}, {TheDataSet.Tables("S").Rows(0)("AutoBackupEveryTime"), CInt(TheDataSet.Tables("S").Rows(0)("KeepBackUp"))})
+        For i As Integer = 1 To 3
+            AutoBackup()
+        Next
+        Assert.Equal(2, Backups(Child.Beside("")).Length)
+    End Sub
+
+    ''' <summary>Backs up with Elm House, adds Oak House, then restores the backup File > Restore offers.</summary>
+    Public Shared Sub BackUpAndRestore()
+        NoBackups()
+        App.Main()
+        MoneyTests.AddHouse("Elm House")
+        BackUp()
+        MoneyTests.AddHouse("Oak House")
+        Made.Answer(Sub() App.Main().FileMenu_Restore.PerformClick(), Sub(Open) CType(Open, Restore).Button4.PerformClick())
+    End Sub
+
+    ''' <summary>File > Restore copies the last backup back over the data and ends the program.</summary>
+    <Fact>
+    Public Sub RestoreBringsBackTheBackupAndEnds()
+        If Child.InParent(Me) Then Return
+        AssertEnded(Child.Run("SystemTests.BackUpAndRestore"))
+        Assert.Equal({"Elm House"}, Houses())
+    End Sub
+
+    ''' <summary>Adds Elm House, then repairs the databases.</summary>
+    Public Shared Sub AddHouseAndRepair()
+        App.Main()
+        MoneyTests.AddHouse("Elm House")
+        Made.Answer(Sub() App.Main().FileMenu_RepairDatabase.PerformClick(), Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' File > Repair writes each database afresh through the compaction, keeps its data, leaves
+    ''' no compacted copy behind and ends the program.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairRewritesTheDatabasesAndEnds()
+        If Child.InParent(Me) Then Return
+        AssertEnded(Child.Run("SystemTests.AddHouseAndRepair"))
+        For Each Name As String In DataFiles.Take(5).Concat({"RentalGuyP"})
+            Assert.True(File.GetLastWriteTime(Child.Beside(Name & ".mta")) > File.GetLastWriteTime(Child.Beside("Fresh/" & Name & ".mta")), Name)
+        Next
+        Assert.Empty(Directory.GetFiles(Child.Beside(""), "*3.mta"))
+        Assert.Equal({"Elm House"}, Houses())
+    End Sub
+
+    ''' <summary>File > Close.</summary>
+    Public Shared Sub CloseFromTheMenu()
+        NoBackups()
+        App.Main().FileMenu_Close.PerformClick()
+    End Sub
+
+    ''' <summary>Adds Elm House and closes the main window.</summary>
+    Public Shared Sub AddHouseAndCloseTheWindow()
+        NoBackups()
+        App.Main()
+        MoneyTests.AddHouse("Elm House")
+        App.Main().Close()
+    End Sub
+
+    ''' <summary>
+    ''' File > Close ends the program without a backup; closing the main window ends it after
+    ''' AutoBackup has copied the data files to a backup folder beside the program.
+    ''' </summary>
+    <Fact>
+    Public Sub ExitEndsTheProgramAndClosingTheWindowBacksUp()
+        If Child.InParent(Me) Then Return
+        AssertEnded(Child.Run("SystemTests.CloseFromTheMenu"))
+        Assert.Empty(Backups(Child.Beside("")))
+        AssertEnded(Child.Run("SystemTests.AddHouseAndCloseTheWindow"))
+        Assert.Equal(File.ReadAllBytes(Child.Beside("RentalGuyD.mta")), File.ReadAllBytes(Path.Combine(Backups(Child.Beside("")).Single(), "mta3.mta")))
+        NoBackups()
+    End Sub
+
+    ''' <summary>A start on fresh files with the empty BG.mta of a new installation; its question answered Yes.</summary>
+    Public Shared Sub StartANewInstallation()
+        File.WriteAllText(Child.Beside("BG.mta"), "")
+        Made.Answer(Sub() App.Main(), Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The first start of a new installation offers to restore the backup that closing the
+    ''' window left beside the program; Yes restores it and ends the program.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstStartRestoresTheBackupBesideTheProgram()
+        If Child.InParent(Me) Then Return
+        AssertEnded(Child.Run("SystemTests.AddHouseAndCloseTheWindow"))
+        AssertEnded(Child.Run("SystemTests.StartANewInstallation"))
+        NoBackups()
+        Assert.Equal({"Elm House"}, Houses())
+    End Sub
+
+    ''' <summary>
+    ''' Settings > Normal saves the date format and currency to S; once they are loaded, as the next
+    ''' start loads them, the day view shows its day in that format.
+    ''' </summary>
+    <Fact>
+    Public Sub GeneralSettingsChangeHowDatesShow()
+        If Child.InParent(Me) Then Return
+        Dim Main As MDI_Main = App.Main()
+        Dim Boxes As Dialogs = Made.Answer(Sub() Main.SettingsMenu_Normal.PerformClick(), Sub(Open)
+                                                                                              Dim General As Setting_General = Open
+                                                                                              General.CombFormatDate.SelectedIndex = General.CombFormatDate.FindStringExact("dd.MM.yyyy")
+                                                                                              General.TxtCurrenceTitle.Text = "€"
+                                                                                              General.SaveBut.PerformClick()
+                                                                                          End Sub)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String49}, Boxes.Texts)
+        Getsystem()
+        SettingSystem()
+        Assert.Equal({"dd.MM.yyyy", "€"}, {TheDataSet.Tables("S").Rows(0)("Dateformat"), TheDataSet.Tables("S").Rows(0)("CurrenceTitle")})
+        Made.View(Of Calender)().Button1.PerformClick()
+        Assert.StartsWith(Format(Today, "dd.MM.yyyy") & " ", Made.View(Of Calender_Day)().LblTheDay.Text)
+    End Sub
+
+    ''' <summary>Settings > SMTP saves the server, port, SSL, user, sender and time-out to S.</summary>
+    <Fact>
+    Public Sub SmtpSettingsAreSaved()
+        If Child.InParent(Me) Then Return
+        Made.Answer(Sub() App.Main().SettingsMenu_SMTP.PerformClick(), Sub(Open)
+                                                                          Dim Smtp As Setting_SMTP = Open
+                                                                          Smtp.TxtSMTPServer.Text = "mail.example.com"
+                                                                          Smtp.NumericPort.Value = 587
+                                                                          Smtp.CheckSSL.Checked = True
+                                                                          Smtp.TxtUsername.Text = "ann"
+                                                                          Smtp.TxtEmailAddress.Text = "ann@example.com"
+                                                                          Smtp.NumericTime.Value = 5
+                                                                          Smtp.SaveBut.PerformClick()
+                                                                      End Sub)
+        Getsystem()
+        Dim S As DataRow = TheDataSet.Tables("S").Rows(0)
+        Assert.Equal(New Object() {"mail.example.com", 587, True, "ann", "ann@example.com", 5}, {S("SMTPServer"), CInt(S("SmtpPort")), S("SSLYn"), S("UserName"), S("EmailAddressFrom"), CInt(S("Timeout"))})
+    End Sub
+
+    ''' <summary>
+    ''' Help > Import from RentalMate with a file that is not there says so and imports nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub RentalMateImportRefusesAMissingFile()
+        If Child.InParent(Me) Then Return
+        Dim Boxes As Dialogs = Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
+                                                                                                           Dim Mate As RentalMateTransfer = Open
+                                                                                                           Mate.TxtBackupPath.Text = Child.Beside("Missing.mdb")
+                                                                                                           Mate.ButGo.PerformClick()
+                                                                                                           Mate.CancelBut.PerformClick()
+                                                                                                       End Sub)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String43}, Boxes.Texts)
+        GetHouse()
+        Assert.Equal(0, TheDataSet.Tables("H").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Add > Checkup records an inspection of Oak House with a new area and an item's comment
+    ''' (Add_HouseInspectionCommand); AN.mta takes its number and the next one is offered. In the
+    ''' next inspection, of Ash House, Import (Add_HouseInspection) takes Oak House's areas.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordsAnInspectionAndImportsItsAreas()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Oak House")
+        MoneyTests.AddHouse("Ash House")
+        Dim Areas As New List(Of String), Offered As String = ""
+        Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
+                    Sub(Open)
+                        Select Case True
+                            Case TypeOf Open Is Add_PaymentType
+                                CType(Open, Add_PaymentType).TxtName.Text = "Garage"
+                                CType(Open, Add_PaymentType).SaveBut.PerformClick()
+                            Case TypeOf Open Is Add_HouseInspectionCommand
+                                CType(Open, Add_HouseInspectionCommand).Txtmemo.Text = "Leaking tap"
+                                CType(Open, Add_HouseInspectionCommand).SaveBut.PerformClick()
+                            Case TypeOf Open Is Add_HouseInspection
+                                Dim Import As Add_HouseInspection = Open
+                                Import.CombHouse.SelectedIndex = Import.CombHouse.FindStringExact("Oak House")
+                                Import.SaveBut.PerformClick()
+                            Case Else
+                                Dim Inspection As House_Inspection = Open
+                                Inspection.CombHouse.SelectedIndex = Inspection.CombHouse.FindStringExact("Oak House")
+                                Inspection.TxtPerson.Text = "Lee"
+                                Inspection.ButAddListbox.PerformClick()
+                                Inspection.DataGridView1.Rows(0).Selected = True
+                                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Inspection.DataGridView1, {New DataGridViewCellEventArgs(6, 0)})
+                                Inspection.SaveBut.PerformClick()
+                                Offered = Inspection.TxtId.Text & " " & Inspection.CombHouse.Text
+                                Inspection.ButImport.PerformClick()
+                                Areas.AddRange(Inspection.ListBox1.Items.Cast(Of String)())
+                                Inspection.CancelBut.PerformClick()
+                        End Select
+                    End Sub)
+        Dim Saved As DataRow = TheDataSet.Tables("HI").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(New Object() {"HI000001", "Lee", TheDataSet.Tables("H").Select("House_Name='Oak House'").Single()("House_Id")}, {Saved("HI_Id"), Saved("CheckPerson"), Saved("House_Id")})
+        Assert.Equal("Leaking tap", TheDataSet.Tables("HIAI").Select("Item_Command<>''").Single()("Item_Command"))
+        Assert.Equal("HI000001", File.ReadAllLines(Child.Beside("AN.mta"))(2))
+        Assert.Equal("HI000002 Ash House", Offered)
+        Assert.Equal(TheDataSet.Tables("HIA").Select("", "Area_Order").Select(Function(Row) CStr(Row("Area_Name"))), Areas)
+        Assert.Contains("Garage", Areas)
+    End Sub
+
+    ''' <summary>
+    ''' View > Checkup lists the inspections; a double-click opens one in House_Inspection, and the
+    ''' list's Delete, confirmed, deletes it.
+    ''' </summary>
+    <Fact>
+    Public Sub ListsOpensAndDeletesAnInspection()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Oak House")
+        Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(), Sub(Open)
+                                                                        CType(Open, House_Inspection).TxtPerson.Text = "Lee"
+                                                                        CType(Open, House_Inspection).SaveBut.PerformClick()
+                                                                        CType(Open, House_Inspection).CancelBut.PerformClick()
+                                                                    End Sub)
+        App.Main().ViewMenu_Checkup.PerformClick()
+        Dim List As DataGridControl = Made.View(Of DataGridControl)()
+        Assert.Equal("HI000001", List.DGV_Up.Rows.Cast(Of DataGridViewRow)().Single().Cells(0).Value)
+        Dim Opened As String = ""
+        MoneyTests.OpenFromList(0, Sub(Open)
+                                       Opened = CType(Open, House_Inspection).TxtId.Text & " " & CType(Open, House_Inspection).TxtPerson.Text
+                                       CType(Open, House_Inspection).CancelBut.PerformClick()
+                                   End Sub)
+        Assert.Equal("HI000001 Lee", Opened)
+        List.DGV_Up.Rows(0).Selected = True
+        Made.Answer(Sub() List.ContextDeleteMenuItem.PerformClick(), Nothing)
+        Assert.Equal(0, List.DGV_Up.RowCount)
+        Assert.Equal(0, TheDataSet.Tables("HI").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A second start on the same files and trial token, as the first start left them, still
+    ''' counts down (30 days left) and starts the main window's trial timer, without the activation
+    ''' window.
+    ''' </summary>
+    <Fact>
+    Public Sub SecondStartStillCountsDownTheTrial()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        TheDataSet.Tables.Clear()
+        Dim Second As SplashScreen1 = App.Forms.SplashScreen1
+        Assert.Empty(New Dialogs().Answer(Sub() Second.Show()).Texts)
+        Assert.Contains(" 30 ", " " & Second.LblReferenceNo.Text & " ")
+        Assert.True(Second.ButOK.Visible AndAlso App.Forms.MDI_Main.Timer2.Enabled)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program a first time, which writes the trial token, then again with the licence
+    ''' code the test put in the registry; writes which windows the second start opens.
+    ''' </summary>
+    Public Shared Sub StartAgainWithALicenceCode()
+        App.Main()
+        TheDataSet.Tables.Clear()
+        Made.Answer(Sub() App.Forms.SplashScreen1.Show(), Sub(Open)
+                                                              Console.WriteLine(Open.Name & " / " & CurrentAppVersion)
+                                                              Open.Close()
+                                                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' With a made-up licence code in the registry a start does not take the Full or Basic edition:
+    ''' it stays a trial, opens the activation window and ends the program.
+    ''' </summary>
+    <Fact>
+    Public Sub MadeUpLicenceCodeIsRefused()
+        If Child.InParent(Me) Then Return
+        Dim Output As String
+        Using Licence As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\ALVERO")
+            Licence.SetValue("SetupAppG", "REF1")
+            Licence.SetValue("AllUsersG", "G1234567890123456")
+        End Using
+        Try
+            Output = Child.Run("SystemTests.StartAgainWithALicenceCode")
+        Finally
+            Using Licence As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ALVERO", True)
+                Licence.DeleteValue("SetupAppG")
+                Licence.DeleteValue("AllUsersG")
+            End Using
+            File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "RCstring.mta"))
+        End Try
+        AssertEnded(Output)
+        Assert.Contains("ActivateApplication / Trial", Output)
+    End Sub
+End Class
