@@ -5,32 +5,9 @@ Imports System.Reflection
 ''' and the auto-invoice list's Delete menu.
 ''' </summary>
 Public Class HandlerTests
-    Private Shared Failure As Exception
-
-    ''' <summary>
-    ''' Runs Act once the window in front has loaded and waits for the user: a Load that calls
-    ''' DoEvents lets the answering timer in early, but Application.Idle is not raised there. A
-    ''' failure closes the window and is kept in Failure.
-    ''' </summary>
-    Private Shared Sub WhenIdle(ByVal Window As Form, ByVal Act As Action)
-        Dim Idle As EventHandler = Nothing
-        Idle = Sub()
-                   RemoveHandler Application.Idle, Idle
-                   Try
-                       Act()
-                   Catch ex As Exception
-                       Failure = ex
-                       Window.Close()
-                   End Try
-               End Sub
-        AddHandler Application.Idle, Idle
-    End Sub
-
     ''' <summary>Runs Item's job, answering its windows with Reply, and passes on a failure.</summary>
     Private Shared Function Run(ByVal Item As ToolStripMenuItem, ByVal Reply As Action(Of Form), Optional ByVal Result As DialogResult = DialogResult.OK) As Dialogs
-        Dim Answers As Dialogs = New Dialogs With {.Result = Result, .Reply = Sub(Window) WhenIdle(Window, Sub() Reply(Window))}.Answer(Sub() Item.PerformClick())
-        If Failure IsNot Nothing Then Throw New Exception("In a window", Failure)
-        Return Answers
+        Return New Dialogs With {.Result = Result, .Reply = Reply}.Answer(Sub() Item.PerformClick())
     End Function
 
     Private Shared Sub AddHouse(ByVal Name As String)

@@ -93,45 +93,59 @@ End Module
 ''' <summary>
 ''' Answers the modal windows the code opens while Body runs, as a user would: each message box's
 ''' text is recorded and the box is answered with Result; any other modal form is handed to Reply.
-''' A window is answered when its loop is idle (after its Load; DoEvents raises no Idle), so a
-''' Reply may itself open windows; a failure in Reply closes the window and fails Answer.
+''' A window is answered when it has been shown and its loop is idle (DoEvents raises no Idle), so
+''' a Reply may itself open windows; a failure in Reply closes the window and fails Answer, and so
+''' does a window left disabled under the closed dialogs.
 ''' </summary>
 Public Class Dialogs
     Public ReadOnly Texts As New List(Of String)
     Public Result As DialogResult = DialogResult.OK
     Public Reply As Action(Of Form)
+    ' An Answer that a Reply runs takes the windows opened while it runs.
+    Private Shared ReadOnly Active As New List(Of Dialogs)
 
     Public Function Answer(ByVal Body As Action) As Dialogs
-        Dim Seen As New List(Of Form)
+        Dim Seen As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
         Dim Failure As Exception = Nothing
+        Dim Under As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(Open) Open.Visible AndAlso Open.Enabled).ToList()
+        Dim Shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.NonPublic Or BindingFlags.Instance)
+        ' A window found waiting is answered as a user's input comes: as a message of its loop.
+        Dim Respond As Action(Of Form) = Sub(Open)
+                                             If Open.GetType().Name = "MessageBoxForm" Then
+                                                 Texts.Add(CStr(Open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
+                                                 Open.DialogResult = Result
+                                             ElseIf Reply IsNot Nothing Then
+                                                 Try
+                                                     Reply(Open)
+                                                 Catch ex As Exception
+                                                     If Failure Is Nothing Then Failure = ex
+                                                     Open.Close()
+                                                 End Try
+                                             End If
+                                         End Sub
         Dim Idle As EventHandler = Sub()
+                                       If Active.Last() IsNot Me Then Return
                                        For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                           If Not Open.Modal OrElse Not Open.Visible OrElse Seen.Contains(Open) Then Continue For
+                                           If Not Open.Modal OrElse Not Open.Visible OrElse Seen.Contains(Open) OrElse Not Shown.GetValue(Open) Then Continue For
                                            Seen.Add(Open)
-                                           If Open.GetType().Name = "MessageBoxForm" Then
-                                               Texts.Add(CStr(Open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
-                                               Open.DialogResult = Result
-                                           ElseIf Reply IsNot Nothing Then
-                                               Try
-                                                   Reply(Open)
-                                               Catch ex As Exception
-                                                   If Failure Is Nothing Then Failure = ex
-                                                   Open.Close()
-                                               End Try
-                                           End If
+                                           Open.BeginInvoke(Respond, Open)
                                        Next
                                    End Sub
         ' The timer only keeps the loops from sleeping, so that Idle comes again.
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler Application.Idle, Idle
         Tick.Start()
+        Active.Add(Me)
         Try
             Body()
         Finally
+            Active.Remove(Me)
             Tick.Dispose()
             RemoveHandler Application.Idle, Idle
         End Try
         If Failure IsNot Nothing Then Throw New Exception("In a window: " & Failure.Message, Failure)
+        Dim Stuck As String = String.Join(", ", Under.Where(Function(Open) Open.Visible AndAlso Not Open.Enabled).Select(Function(Open) Open.Name))
+        If Stuck <> "" Then Throw New Xunit.Sdk.XunitException("Still disabled after the dialog: " & Stuck)
         Return Me
     End Function
 End Class

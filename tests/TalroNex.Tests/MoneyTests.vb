@@ -1,42 +1,8 @@
 ''' <summary>The money jobs, each through the menus, forms and buttons a user would use.</summary>
 Public Class MoneyTests
-    ''' <summary>
-    ''' Runs Body as a user would: the modal form it opens goes to Reply, each message box it opens
-    ''' outside Reply is answered with Result; returns the boxes' texts. As Dialogs, but Mono shows
-    ''' a window, and runs timers, before its Load and before its modal loop disables the windows
-    ''' under it: a window is answered once shown with those disabled, from this timer alone (the
-    ''' boxes that Reply opens go to the Modal that Reply runs). Fails if the windows under it stay
-    ''' disabled once Body is done, as Mono leaves them when a dialog is disposed without closing.
-    ''' </summary>
+    ''' <summary>Runs Body, answering its windows (Dialogs); returns the message boxes' texts.</summary>
     Friend Shared Function Modal(ByVal Body As Action, Optional ByVal Reply As Action(Of Form) = Nothing, Optional ByVal Result As DialogResult = DialogResult.OK) As List(Of String)
-        Dim Before As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
-        Dim Under As List(Of Form) = Before.Where(Function(Open) Open.Visible AndAlso Open.Enabled).ToList()
-        Dim Answered As New List(Of Form)
-        Dim Texts As New List(Of String)
-        Dim Field = Function(Type As Type, Name As String) Type.GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim Tick As New Timer With {.Interval = 50}
-        AddHandler Tick.Tick, Sub()
-                                  If Under.Any(Function(Open) Open.Visible AndAlso Open.Enabled) Then Return
-                                  For Each Open As Form In Application.OpenForms.Cast(Of Form)().Except(Before).Except(Answered).ToList()
-                                      If Not Open.Modal OrElse Not Open.Visible OrElse Not Field(GetType(Form), "shown_raised").GetValue(Open) Then Continue For
-                                      Answered.Add(Open)
-                                      If Open.GetType().Name = "MessageBoxForm" Then
-                                          Texts.Add(Field(Open.GetType(), "msgbox_text").GetValue(Open))
-                                          Open.DialogResult = Result
-                                      ElseIf Reply IsNot Nothing Then
-                                          Reply(Open)
-                                      End If
-                                  Next
-                              End Sub
-        Tick.Start()
-        Try
-            Body()
-        Finally
-            Tick.Dispose()
-        End Try
-        Dim Stuck As String = String.Join(", ", Under.Where(Function(Open) Open.Visible AndAlso Not Open.Enabled).Select(Function(Open) Open.Name))
-        If Stuck <> "" Then Throw New Xunit.Sdk.XunitException("Still disabled after the dialog: " & Stuck)
-        Return Texts
+        Return New Dialogs With {.Result = Result, .Reply = Reply}.Answer(Body).Texts
     End Function
 
     ''' <summary>Add > House: BeforeAddProperty saves the house and its landlord; returns the house id.</summary>

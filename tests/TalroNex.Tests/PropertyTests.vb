@@ -3,34 +3,6 @@ Imports System.Reflection
 
 ''' <summary>The property jobs, each through the main window's menus, trees and panels.</summary>
 Public Class PropertyTests
-    ''' <summary>
-    ''' Runs Body and answers the windows it opens as a user does: each message box with Result,
-    ''' recording its text; any other window, once it waits for the user (Application.Idle), with
-    ''' Reply, so the windows Reply opens are answered in turn. A failure in Reply closes its window
-    ''' and is thrown here. Returns the message boxes' texts.
-    ''' </summary>
-    Friend Shared Function Answer(ByVal Body As Action, Optional ByVal Reply As Action(Of Form) = Nothing, Optional ByVal Result As DialogResult = DialogResult.OK) As List(Of String)
-        Dim Failure As Exception = Nothing
-        Dim Shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim Boxes As New Dialogs With {.Result = Result, .Reply = Sub(Window)
-                                                                       Dim Idle As EventHandler = Nothing
-                                                                       Idle = Sub()
-                                                                                  If Not Shown.GetValue(Window) Then Return
-                                                                                  RemoveHandler Application.Idle, Idle
-                                                                                  Try
-                                                                                      Reply(Window)
-                                                                                  Catch ex As Exception
-                                                                                      Failure = If(Failure, ex)
-                                                                                      Window.Close()
-                                                                                  End Try
-                                                                              End Sub
-                                                                       AddHandler Application.Idle, Idle
-                                                                   End Sub}
-        Boxes.Answer(Body)
-        If Failure IsNot Nothing Then Throw New Exception("In a window", Failure)
-        Return Boxes.Texts
-    End Function
-
     ''' <summary>Selects the house's node in the property tree, open or closed; returns the panel it shows.</summary>
     Friend Shared Function ShowHouse(ByVal Id As String, Optional ByVal Child As Integer = -1) As Control
         Dim Main As MDI_Main = App.Main()
@@ -72,7 +44,7 @@ Public Class PropertyTests
         If Child.InParent(Me) Then Return
         Dim Main As MDI_Main = App.Main()
         MoneyTests.AddHouse("Oak Court")
-        Dim Boxes = Answer(Sub() Main.AddHouseFormBigButton.PerformClick(),
+        Dim Boxes = MoneyTests.Modal(Sub() Main.AddHouseFormBigButton.PerformClick(),
                                      Sub(Form)
                                          Dim House As BeforeAddProperty = Form
                                          House.TxtName.Text = "Elm Court" : House.TxtLandlord.Text = "Ann Owner"
@@ -100,14 +72,14 @@ Public Class PropertyTests
         Dim Id As String = MoneyTests.AddHouse("Elm Court")
         Dim Detail As House_Detail = ShowHouse(Id)
         Detail.TxtHouseName.Text = "Elm House" : Detail.TxtAddress.Text = "1 Elm Street" : Detail.TxtLandlord.Text = "Ann Owner"
-        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String33}, Answer(Sub() Detail.SaveBut.PerformClick()))
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String33}, MoneyTests.Modal(Sub() Detail.SaveBut.PerformClick()))
         Dim Row As DataRow = TheDataSet.Tables("H").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({"Elm House", "1 Elm Street"}, {Row("House_Name"), Row("House_Address")})
         Assert.Equal("Ann Owner", TheDataSet.Tables("P").Select("Peop_Id='L" & Id & "'").Single()("Peop_Name"))
         Assert.Equal({"Elm House"}, Tree(Main.TreeView1))
         Detail = ShowHouse(Id)
         Detail.CheckDiscountinue.Checked = True
-        Answer(Sub() Detail.SaveBut.PerformClick())
+        MoneyTests.Modal(Sub() Detail.SaveBut.PerformClick())
         Assert.True(TheDataSet.Tables("H").Rows(0)("House_CloseYn"))
         Assert.True(TheDataSet.Tables("P").Select("Peop_Id='L" & Id & "'").Single()("Peop_CloseYn"))
         Assert.Empty(Tree(Main.TreeView1))
@@ -130,8 +102,8 @@ Public Class PropertyTests
                                                                                     Add.SaveBut.PerformClick()
                                                                                 End Sub)
         Dim Detail As House_Detail = ShowHouse(Id)
-        Answer(Sub() Detail.ButAdd.PerformClick(), Room("Flat A", "300"))
-        Answer(Sub() Main.ContextAddRoomMenuItem.PerformClick(), Room("Flat B", "350"))
+        MoneyTests.Modal(Sub() Detail.ButAdd.PerformClick(), Room("Flat A", "300"))
+        MoneyTests.Modal(Sub() Main.ContextAddRoomMenuItem.PerformClick(), Room("Flat B", "350"))
         Dim Grid As DataGridView = Detail.DataGridView1
         Dim Names = Function() Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(R) CStr(R.Cells("Room_Name").Value)).ToArray()
         Dim Before As String() = Names()
@@ -142,10 +114,10 @@ Public Class PropertyTests
         Assert.Equal(Before.Reverse().ToArray(), TheDataSet.Tables("R").Select("", "Room_Order").Select(Function(R) R("Room_Name")).ToArray())
         Grid.ClearSelection()
         Grid.Rows(Array.IndexOf(Names(), "Flat A")).Selected = True
-        Answer(Sub() Detail.ButEdit.PerformClick(), Room("Flat 1", "320"))
+        MoneyTests.Modal(Sub() Detail.ButEdit.PerformClick(), Room("Flat 1", "320"))
         Grid.ClearSelection()
         Grid.Rows(Array.IndexOf(Names(), "Flat B")).Selected = True
-        Dim Boxes = Answer(Sub() Detail.ButMin.PerformClick())
+        Dim Boxes = MoneyTests.Modal(Sub() Detail.ButMin.PerformClick())
         Assert.Contains("Flat B", Boxes.Single())
         Dim Left As DataRow = TheDataSet.Tables("R").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({"Flat 1", "320", Id}, {Left("Room_Name"), CDec(Left("Room_DefaultRental")).ToString("0"), Left("House_Id")})
@@ -163,7 +135,7 @@ Public Class PropertyTests
         Dim Kept As String = MoneyTests.AddHouse("Oak Court")
         Dim Id As String = MoneyTests.AddHouse("Elm Court")
         ShowHouse(Id)
-        Dim Boxes = Answer(Sub() Main.ButMin.PerformClick())
+        Dim Boxes = MoneyTests.Modal(Sub() Main.ButMin.PerformClick())
         Assert.Contains("Elm Court", Boxes.Single())
         Assert.Equal(Kept, TheDataSet.Tables("H").Rows.Cast(Of DataRow)().Single()("House_Id"))
         Assert.Empty(TheDataSet.Tables("P").Select("Peop_Id='L" & Id & "'"))
@@ -241,11 +213,11 @@ Public Class PropertyTests
                                                                     Add.TxtName.Text = Name : Add.TxtBuyPrice.Text = "450"
                                                                     Add.SaveBut.PerformClick()
                                                                 End Sub)
-        Assert.Empty(Answer(Sub() Equipment.ButAddGrid.PerformClick(), Fill("Boiler")))
+        Assert.Empty(MoneyTests.Modal(Sub() Equipment.ButAddGrid.PerformClick(), Fill("Boiler")))
         Dim Row As DataRow = TheDataSet.Tables("HE").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({Id, "Boiler", "450"}, {Row("House_Id"), Row("Equ_name"), CDec(Row("Equ_Price")).ToString("0")})
         Assert.Equal("Boiler", Equipment.DataGridView1.Rows(0).Cells("Equ_name").Value)
-        Answer(Sub() Equipment.ButEditGrid.PerformClick(), Fill("Gas boiler"))
+        MoneyTests.Modal(Sub() Equipment.ButEditGrid.PerformClick(), Fill("Gas boiler"))
         Assert.Equal("Gas boiler", TheDataSet.Tables("HE").Rows(0)("Equ_name"))
         Assert.Equal("Gas boiler", Equipment.DataGridView1.Rows(0).Cells("Equ_name").Value)
     End Sub
@@ -261,13 +233,13 @@ Public Class PropertyTests
         Dim Id As String = MoneyTests.AddHouse("Elm Court")
         Dim Photos As House_Photos = ShowHouse(Id, 3)
         Dim Source As String = ""
-        Answer(Sub() Photos.ButAddPicture.PerformClick(), Sub(Open) Source = Picture(Open))
+        MoneyTests.Modal(Sub() Photos.ButAddPicture.PerformClick(), Sub(Open) Source = Picture(Open))
         Dim Row As DataRow = TheDataSet.Tables("HEP").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({Id, Source}, {Row("House_Id"), Row("HouPic_Path")})
         Assert.True(File.Exists(Path.Combine(Child.Beside("Pictures"), "House", Row("HouPic_Name"))))
         Assert.IsAssignableFrom(Of Image)(Photos.DataGridView2.Rows(0).Cells(0).Value)
         Dim Shown As Size
-        Answer(Sub() DoubleClick(Photos.DataGridView2, 0, Content:=True),
+        MoneyTests.Modal(Sub() DoubleClick(Photos.DataGridView2, 0, Content:=True),
                          Sub(Form)
                              Shown = CType(Form, ShownPicture).PictureBox1.Image.Size
                              Form.Close()
@@ -290,7 +262,7 @@ Public Class PropertyTests
         Assert.Equal(Oak, TheDataSet.Tables("Rec").Rows(0)("House_Id"))
         Dim Pine As String = MoneyTests.AddHouse("Pine House")
         ShowHouse(Pine)
-        Answer(Sub() Main.ContextAddRoomMenuItem.PerformClick(), Sub(Form)
+        MoneyTests.Modal(Sub() Main.ContextAddRoomMenuItem.PerformClick(), Sub(Form)
                                                                      CType(Form, Add_Room).TxtName.Text = "Flat 1"
                                                                      CType(Form, Add_Room).SaveBut.PerformClick()
                                                                  End Sub)
@@ -300,7 +272,7 @@ Public Class PropertyTests
         Main.ViewMenu_HoueList.PerformClick()
         Dim List As DataGridControl = MoneyTests.List()
         List.DGV_Up.SelectAll()
-        Dim Box As String = Answer(Sub() List.ContextDeleteMenuItem.PerformClick()).Single()
+        Dim Box As String = MoneyTests.Modal(Sub() List.ContextDeleteMenuItem.PerformClick()).Single()
         Dim Deletable As Integer = Box.IndexOf(TalroNex.My.Resources.MsgBoxGeneral.String57)
         Assert.InRange(Box.IndexOf("Elm House"), 0, Deletable)
         Assert.InRange(Box.IndexOf("Oak House"), 0, Deletable)

@@ -4,7 +4,7 @@ Imports System.Drawing
 Public Class TenantTests
     ''' <summary>Add > Tenant: BeforeAddTenant saves the tenant, and No declines a lease; returns its id.</summary>
     Friend Shared Function AddTenant(ByVal Name As String) As String
-        PropertyTests.Answer(Sub() App.Main().AddMenu_AddTenant.PerformClick(),
+        MoneyTests.Modal(Sub() App.Main().AddMenu_AddTenant.PerformClick(),
                              Sub(Form)
                                  CType(Form, BeforeAddTenant).TxtName.Text = Name
                                  CType(Form, BeforeAddTenant).SaveBut.PerformClick()
@@ -23,7 +23,7 @@ Public Class TenantTests
     ''' <summary>Ten_Detail's Add opens Rental_Detail, which leases Property (as its list shows it) at Rent.</summary>
     Friend Shared Function AddLease(ByVal Tenant As String, ByVal [Property] As String, ByVal Rent As String) As List(Of String)
         Dim Detail As Ten_Detail = ShowTenant(Tenant)
-        Return PropertyTests.Answer(Sub() Detail.ButAddHouse.PerformClick(),
+        Return MoneyTests.Modal(Sub() Detail.ButAddHouse.PerformClick(),
                                     Sub(Form)
                                         Dim Lease As Rental_Detail = Form
                                         Lease.CombHouse.SelectedIndex = Lease.CombHouse.FindStringExact([Property])
@@ -40,7 +40,7 @@ Public Class TenantTests
         Dim Detail As Ten_Detail = ShowTenant(Tenant)
         Detail.DataGridView1.ClearSelection()
         Detail.DataGridView1.Rows(Row).Selected = True
-        Return PropertyTests.Answer(Sub() Detail.ButEdit.PerformClick(), Reply)
+        Return MoneyTests.Modal(Sub() Detail.ButEdit.PerformClick(), Reply)
     End Function
 
     ''' <summary>Closes the tenant's lease of row Row: stopped today.</summary>
@@ -85,13 +85,13 @@ Public Class TenantTests
         Dim Id As String = AddTenant("Ann Lee")
         Dim Detail As Ten_Detail = ShowTenant(Id)
         Detail.TxtCompany.Text = "Ann Lee-Day" : Detail.TxtTel.Text = "555 0101"
-        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String33}, PropertyTests.Answer(Sub() Detail.SaveBut.PerformClick()))
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String33}, MoneyTests.Modal(Sub() Detail.SaveBut.PerformClick()))
         Dim Row As DataRow = TheDataSet.Tables("T").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({"Ann Lee-Day", "555 0101"}, {Row("Ten_Company"), Row("Ten_Tel")})
         Assert.Equal({"Ann Lee-Day"}, PropertyTests.Tree(Main.TreeView3))
         Detail = ShowTenant(Id)
         Detail.CheckClosed.Checked = True
-        PropertyTests.Answer(Sub() Detail.SaveBut.PerformClick())
+        MoneyTests.Modal(Sub() Detail.SaveBut.PerformClick())
         Assert.True(TheDataSet.Tables("T").Rows(0)("Ten_CloseYn"))
         Assert.Empty(PropertyTests.Tree(Main.TreeView3))
         Assert.Equal(Id, Main.TreeView3.Nodes(1).Nodes(0).Tag)
@@ -108,7 +108,7 @@ Public Class TenantTests
         Dim Kept As String = AddTenant("Bob Day")
         Dim Id As String = AddTenant("Ann Lee")
         ShowTenant(Id)
-        Assert.Contains("Ann Lee", PropertyTests.Answer(Sub() Main.ButMin.PerformClick()).Single())
+        Assert.Contains("Ann Lee", MoneyTests.Modal(Sub() Main.ButMin.PerformClick()).Single())
         Assert.Equal(Kept, TheDataSet.Tables("T").Rows.Cast(Of DataRow)().Single()("Ten_Id"))
         Assert.Equal({"Bob Day"}, PropertyTests.Tree(Main.TreeView3))
     End Sub
@@ -165,7 +165,7 @@ Public Class TenantTests
         Assert.Equal(Before.Reverse().ToArray(), Ids())
         Detail.DataGridView1.ClearSelection()
         Detail.DataGridView1.Rows(0).Selected = True
-        Assert.Contains(TalroNex.My.Resources.MsgBoxGeneral.String57, PropertyTests.Answer(Sub() Detail.ButMin.PerformClick()).Single())
+        Assert.Contains(TalroNex.My.Resources.MsgBoxGeneral.String57, MoneyTests.Modal(Sub() Detail.ButMin.PerformClick()).Single())
         Assert.Equal(Before(0), TheDataSet.Tables("HR").Rows.Cast(Of DataRow)().Single()("HR_Id"))
         Assert.Equal({Before(0)}, ShowTenant(Tenant).DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(R) CStr(R.Cells("HR_Id").Value)).ToArray())
     End Sub
@@ -272,7 +272,7 @@ Public Class TenantTests
         Chart.DataGridView1.ClearSelection()
         Row.Cells(Today.Day - 1).Selected = True
         Dim Opened As String = ""
-        PropertyTests.Answer(Sub() Chart.MenuItem_Edit.PerformClick(),
+        MoneyTests.Modal(Sub() Chart.MenuItem_Edit.PerformClick(),
                              Sub(Form)
                                  Opened = CType(Form, Rental_Detail).UpdateId & " " & CType(Form, Rental_Detail).LblTenant.Text
                                  CType(Form, Rental_Detail).CancelBut.PerformClick()
@@ -290,7 +290,7 @@ Public Class TenantTests
         Made.Tenant()
         MoneyTests.AddHouse("Oak House")
         Dim Detail As Ten_Detail = ShowTenant(Ann())
-        Dim Boxes = PropertyTests.Answer(Sub() Detail.ButAddHouse.PerformClick(),
+        Dim Boxes = MoneyTests.Modal(Sub() Detail.ButAddHouse.PerformClick(),
                                      Sub(Form)
                                          Dim Lease As Rental_Detail = Form
                                          Lease.CombHouse.SelectedIndex = Lease.CombHouse.FindStringExact("Elm House")
@@ -329,7 +329,7 @@ Public Class TenantTests
         App.Main().ViewMenu_TenantList.PerformClick()
         Dim List As DataGridControl = MoneyTests.List()
         List.DGV_Up.SelectAll()
-        Dim Box As String = PropertyTests.Answer(Sub() List.ContextDeleteMenuItem.PerformClick()).Single()
+        Dim Box As String = MoneyTests.Modal(Sub() List.ContextDeleteMenuItem.PerformClick()).Single()
         Dim Deletable As Integer = Box.IndexOf(TalroNex.My.Resources.MsgBoxGeneral.String57)
         Assert.InRange(Box.IndexOf("Ann Lee"), 0, Deletable)
         Assert.InRange(Box.IndexOf("Bob Day"), 0, Deletable)
@@ -356,7 +356,7 @@ Public Class TenantTests
                          Lines(0) = Last
                          File.WriteAllLines(Child.Beside("AN.mta"), Lines)
                          Dim Id As String = ""
-                         Boxes.AddRange(PropertyTests.Answer(Sub() App.Main().AddMenu_Receive.PerformClick(),
+                         Boxes.AddRange(MoneyTests.Modal(Sub() App.Main().AddMenu_Receive.PerformClick(),
                                                              Sub(Form)
                                                                  Id = CType(Form, Received).TxtId.Text
                                                                  CType(Form, Received).ButCancel.PerformClick()
