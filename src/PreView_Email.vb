@@ -39,6 +39,9 @@ Public Class PreView_Email
                 'Define the Body of the Message
                 sendMessage.Body = TheBodyString
                 sendMessage.IsBodyHtml = True
+                ' The page is one long line. Mono sends an ASCII body as it stands, which SMTP
+                ' servers refuse past 998 characters a line; a UTF-8 body goes in base64 lines.
+                sendMessage.BodyEncoding = System.Text.Encoding.UTF8
 
                 'Define the SMTP Client
                 Try

@@ -37,7 +37,7 @@ Public Class DatabaseTests
     Public Sub ReceiptNumberChangedOnEditRenamesTheReceipt()
         If Child.InParent(Me) Then Return
         Dim Main As MDI_Main = App.Main()
-        Steps.AddHouse(Main, "Elm House")
+        MoneyTests.AddHouse("Elm House")
         Dim NewReceipt As New Dialogs With {.Reply = Sub(F)
                                                          If TypeOf F Is Received Then
                                                              Dim Receipt As Received = F

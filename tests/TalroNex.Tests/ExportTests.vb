@@ -60,8 +60,23 @@ Friend Module Made
         If Invoice IsNot Nothing Then Answer(Sub() Main.AddMenu_Receive.PerformClick(), Fill)
     End Sub
 
-    ''' <summary>Answers Mono's Open or Save As window as a user does: the file name typed, then OK.</summary>
+    ''' <summary>
+    ''' Answers Mono's Open or Save As window as a user does: the file name typed, then OK. A folder
+    ''' still selected in its list would be opened instead, so nothing there is selected. The list
+    ''' draws thumbnails of pictures on a thread that holds a lock while it waits for the window's
+    ''' loop, and OK takes that lock: so they are stopped first, with the loop running.
+    ''' </summary>
     Public Sub FileDialog(ByVal Dialog As Form, ByVal FileName As String)
+        Dim Inside As Func(Of Control, IEnumerable(Of Control)) = Nothing
+        Inside = Function(Parent) Parent.Controls.Cast(Of Control)().SelectMany(Function(One) {One}.Concat(Inside(One)))
+        For Each Files As ListView In Inside(Dialog).OfType(Of ListView)()
+            Files.SelectedItems.Clear()
+            Dim StopThumbnails As Reflection.MethodInfo = Files.GetType().GetMethod("StopThumbnailCreation", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim Stopping As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() StopThumbnails.Invoke(Files, Nothing))
+            Do Until Stopping.IsCompleted
+                Application.DoEvents()
+            Loop
+        Next
         Dialog.Controls.OfType(Of ComboBox)().First(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
         Dialog.AcceptButton.PerformClick()
     End Sub

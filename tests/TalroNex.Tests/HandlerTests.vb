@@ -10,14 +10,6 @@ Public Class HandlerTests
         Return New Dialogs With {.Result = Result, .Reply = Reply}.Answer(Sub() Item.PerformClick())
     End Function
 
-    Private Shared Sub AddHouse(ByVal Name As String)
-        Run(App.Main().AddMenu_AddHouse, Sub(Window)
-                                             Dim House As BeforeAddProperty = Window
-                                             House.TxtName.Text = Name : House.TxtLandlord.Text = "Owner"
-                                             House.SaveBut.PerformClick()
-                                         End Sub)
-    End Sub
-
     ''' <summary>
     ''' Opens the report of Item, lets Look use it, then closes it. The report is read from the HTML
     ''' the window builds: Mono's WebBrowser has no engine here and shows nothing.
@@ -34,7 +26,7 @@ Public Class HandlerTests
     <Fact>
     Public Sub Report70FollowsTheEnteredValue()
         If Child.InParent(Me) Then Return
-        AddHouse("Hill House")
+        MoneyTests.AddHouse("Hill House")
         Dim Before As String = "", After As String = ""
         Report(App.Main().ReportMenu_70, Sub(Journal, Html)
                                              Before = Html()
@@ -50,8 +42,8 @@ Public Class HandlerTests
     <Fact>
     Public Sub ChoosingAnotherItemRebuildsTheReport()
         If Child.InParent(Me) Then Return
-        AddHouse("Hill House")
-        AddHouse("Lake House")
+        MoneyTests.AddHouse("Hill House")
+        MoneyTests.AddHouse("Lake House")
         Dim Html As String = ""
         Report(App.Main().ReportMenu_70, Sub(Journal, Body)
                                              Journal.CombItems.SelectedIndex = Journal.CombItems.FindStringExact("Hill House")
@@ -94,7 +86,7 @@ Public Class HandlerTests
     <Fact>
     Public Sub AutoInvoiceDeleteRemovesTheChosenTemplate()
         If Child.InParent(Me) Then Return
-        AddHouse("Hill House")
+        MoneyTests.AddHouse("Hill House")
         For Each Amount As String In {"50", "70"}
             Run(App.Main().AddMenu_Receive, Sub(Window)
                                                 Select Case Window.Name

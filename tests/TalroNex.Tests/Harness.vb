@@ -21,6 +21,8 @@ Public Module Child
         File.Delete(Path.Combine(Folder, "BG.mta"))
         If Directory.Exists(Path.Combine(Folder, "Pictures")) Then Directory.Delete(Path.Combine(Folder, "Pictures"), True)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Slash", False)
+        ' Mono's file dialogs remember the names chosen before, and offer them while a name is typed.
+        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "mwf_config"))
         Dim Parts() As String = Args(0).Split("."c)
         Dim Test As Type = GetType(Child).Assembly.GetType("TalroNex.Tests." & Parts(0))
         Try

@@ -31,7 +31,7 @@ Public Class MainWindowTests
     Public Sub SelectingAHouseNodeShowsItsDetail()
         If Child.InParent(Me) Then Return
         Dim Main As MDI_Main = App.Main()
-        Steps.AddHouse(Main, "Elm House")
+        MoneyTests.AddHouse("Elm House")
         Dim Node As TreeNode = Main.TreeView1.Nodes("Houses").Nodes(0)
         Main.TreeView1.SelectedNode = Node
         Dim Detail As House_Detail = Assert.IsType(Of House_Detail)(Main.SplitContainer1.Panel2.Controls(0))
@@ -68,16 +68,20 @@ Public Class MainWindowTests
         Assert.Equal("zh-TW", TheDataSet.Tables("S").Rows(0)("Language"))
         Assert.Equal("庫存現金", TheDataSet.Tables("A").Select("Acc_Id='0000000000'")(0)("Acc_Name"))
     End Sub
-End Class
 
-Friend Module Steps
-    ''' <summary>Adds a house through Add > House, as a user fills BeforeAddProperty in.</summary>
-    Public Sub AddHouse(ByVal Main As MDI_Main, ByVal Name As String)
-        Dim Add As New Dialogs With {.Reply = Sub(F)
-                                                  Dim House As BeforeAddProperty = F
-                                                  House.TxtName.Text = Name : House.TxtLandlord.Text = "Lee"
-                                                  House.SaveBut.PerformClick()
-                                              End Sub}
-        Assert.Empty(Add.Answer(Sub() Main.AddMenu_AddHouse.PerformClick()).Texts)
+    ''' <summary>
+    ''' Help > Help and the toolbar's Help open the help page; with no browser on this machine, the
+    ''' program gives its address.
+    ''' </summary>
+    <Fact>
+    Public Sub HelpItemsGiveTheHelpPage()
+        If Child.InParent(Me) Then Return
+        Dim Main As MDI_Main = App.Main()
+        Dim Boxes As Dialogs = New Dialogs().Answer(Sub()
+                                                         Main.HelpMenu_Help.PerformClick()
+                                                         Main.HelpBigButton.PerformClick()
+                                                     End Sub)
+        Assert.Equal(2, Boxes.Texts.Count)
+        Assert.All(Boxes.Texts, Sub(Text) Assert.EndsWith("RentalGuy_FAQ.aspx?Lan=", Text))
     End Sub
-End Module
+End Class

@@ -7,7 +7,7 @@ Public Class MoneyTests
 
     ''' <summary>Add > House: BeforeAddProperty saves the house and its landlord; returns the house id.</summary>
     Friend Shared Function AddHouse(ByVal Name As String) As String
-        Modal(Sub() App.Forms.MDI_Main.AddMenu_AddHouse.PerformClick(),
+        Modal(Sub() App.Main().AddMenu_AddHouse.PerformClick(),
               Sub(Form)
                   App.Forms.BeforeAddProperty.TxtName.Text = Name
                   App.Forms.BeforeAddProperty.TxtLandlord.Text = "Owner of " & Name
@@ -357,6 +357,27 @@ Public Class MoneyTests
         Dim Line As DataRow = TheDataSet.Tables("ITemplateD").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({Template("UBfield_01"), "PP_ManageFee", "120"}, {Line("UBfield_01"), Line("UBfield_03"), CDec(Line("UBfield_08")).ToString("0")})
         Assert.Single(TheDataSet.Tables("Rec").Rows)
+    End Sub
+
+    ''' <summary>
+    ''' View > Auto invoice lists the rent due on a lease; a double-click opens Received filled with
+    ''' it, whose Save invoices the tenant for the rent, and the lease is paid up to the next period.
+    ''' </summary>
+    <Fact>
+    Public Sub InvoicesARentDueFromTheAutoInvoiceList()
+        If Child.InParent(Me) Then Return
+        Made.Tenant()
+        App.Main().ViewMenu_AutoInvoice.PerformClick()
+        Dim List As DataGridControlAutoInvoice = Made.View(Of DataGridControlAutoInvoice)()
+        Dim Due As String = TheDataSet.Tables("HR").Rows(0)("HR_LastPaymentdate").ToString()
+        Modal(Sub() PropertyTests.DoubleClick(List.DGV_Rental, 0),
+              Sub(Form)
+                  If TypeOf Form Is Received Then CType(Form, Received).ButSave.PerformClick() Else CType(Form, MessagePrint).CancelBut.PerformClick()
+              End Sub)
+        Dim Invoice As DataRow = TheDataSet.Tables("Rec").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(TheDataSet.Tables("T").Rows(0)("Ten_Id"), Invoice("Rec_From"))
+        Assert.Equal(250D, CDec(TheDataSet.Tables("RecD").Rows.Cast(Of DataRow)().Single()("RD_Amount")))
+        Assert.NotEqual(Due, TheDataSet.Tables("HR").Rows(0)("HR_LastPaymentdate").ToString())
     End Sub
 
     ''' <summary>

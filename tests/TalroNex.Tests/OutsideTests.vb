@@ -68,6 +68,27 @@ Public Class OutsideTests
         Assert.Contains("180.00", Text.Encoding.UTF8.GetString(Convert.FromBase64String(Mail(1))))
     End Sub
 
+    ''' <summary>
+    ''' The reminder's E-mail button opens PreView_Email with the ticked invoices; its Send delivers
+    ''' the reminder through the SMTP server of table S to the tenant, with the amount owed.
+    ''' </summary>
+    <Fact>
+    Public Sub ReminderEmailReachesTheTenant()
+        If Child.InParent(Me) Then Return
+        Dim Mailbox As String = Child.Beside("Mailbox")
+        If Directory.Exists(Mailbox) Then Directory.Delete(Mailbox, True)
+        Made.Tenant(Sub(Bill) Bill.ButSave.PerformClick())
+        App.Main().ViewMenu_ReceivAble.PerformClick()
+        Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
+        Dim Boxes As Dialogs = Nothing
+        WithServer(2525, "/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox """ & Mailbox & """",
+                   Sub() Boxes = Made.Answer(Sub() Reminder.ButEMail.PerformClick(), Sub(Open) CType(Open, PreView_Email).Button2.PerformClick()))
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String19}, Boxes.Texts)
+        Dim Mail() As String = File.ReadAllText(Assert.Single(Directory.GetFiles(Path.Combine(Mailbox, "new")))).Split({vbLf & vbLf}, 2, StringSplitOptions.None)
+        Assert.Matches("(?m)^To: .*<ann@example\.com>", Mail(0))
+        Assert.Contains("180.00", Text.Encoding.UTF8.GetString(Convert.FromBase64String(Mail(1))))
+    End Sub
+
     ''' <summary>Runs Body with the web service stand-in on 127.0.0.1:8765, recording beside the program.</summary>
     Private Shared Sub WithWebServer(ByVal Options As String, ByVal Body As Action)
         File.Delete(Child.Beside("suggestions.txt"))
