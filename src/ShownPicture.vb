@@ -42,9 +42,9 @@ Public Class ShownPicture
         ' A path whose file has gone (or an empty slot of PicArr) shows LblNoImage instead.
         If File.Exists(PicArr(ArrIndex)) Then
             LblNoImage.Visible = False
-            ' Read from a byte copy: GDI+ opens a path itself and, off Windows, cannot follow the
-            ' backslashes of the callers' paths.
-            PictureBox1.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(PicArr(ArrIndex))))
+            ' Read from a byte copy, as Rental_ContractFiles does: GDI+ opens a path itself and,
+            ' off Windows, cannot follow the backslashes of the callers' paths.
+            PictureBox1.Image = Image.FromStream(New MemoryStream(MyGetBinaryFile(PicArr(ArrIndex))))
             Me.Text = Path.GetFileName(PicArr(ArrIndex))
         Else
             PictureBox1.Image = Nothing

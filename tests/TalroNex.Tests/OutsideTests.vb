@@ -58,12 +58,7 @@ Public Class OutsideTests
     <Fact>
     Public Sub InvoiceEmailReachesTheTenant()
         If Child.InParent(Me) Then Return
-        Dim Mailbox As String = Child.Beside("Mailbox")
-        If Directory.Exists(Mailbox) Then Directory.Delete(Mailbox, True)
-        WithServer(2525, "/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox """ & Mailbox & """",
-                   Sub() Made.Tenant(Sub(Bill) Bill.ButEMail.PerformClick()))
-        ' A Maildir message: the headers, a blank line, then the body, which is base64.
-        Dim Mail() As String = File.ReadAllText(Assert.Single(Directory.GetFiles(Path.Combine(Mailbox, "new")))).Split({vbLf & vbLf}, 2, StringSplitOptions.None)
+        Dim Mail() As String = Delivered(Sub() Made.Tenant(Sub(Bill) Bill.ButEMail.PerformClick()))
         Assert.Matches("(?m)^To: .*<ann@example\.com>", Mail(0))
         Assert.Contains("180.00", Text.Encoding.UTF8.GetString(Convert.FromBase64String(Mail(1))))
     End Sub
@@ -75,19 +70,26 @@ Public Class OutsideTests
     <Fact>
     Public Sub ReminderEmailReachesTheTenant()
         If Child.InParent(Me) Then Return
-        Dim Mailbox As String = Child.Beside("Mailbox")
-        If Directory.Exists(Mailbox) Then Directory.Delete(Mailbox, True)
         Made.Tenant(Sub(Bill) Bill.ButSave.PerformClick())
         App.Main().ViewMenu_ReceivAble.PerformClick()
         Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
         Dim Boxes As Dialogs = Nothing
-        WithServer(2525, "/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox """ & Mailbox & """",
-                   Sub() Boxes = Made.Answer(Sub() Reminder.ButEMail.PerformClick(), Sub(Open) CType(Open, PreView_Email).Button2.PerformClick()))
+        Dim Mail() As String = Delivered(Sub() Boxes = Made.Answer(Sub() Reminder.ButEMail.PerformClick(), Sub(Open) CType(Open, PreView_Email).Button2.PerformClick()))
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String19}, Boxes.Texts)
-        Dim Mail() As String = File.ReadAllText(Assert.Single(Directory.GetFiles(Path.Combine(Mailbox, "new")))).Split({vbLf & vbLf}, 2, StringSplitOptions.None)
         Assert.Matches("(?m)^To: .*<ann@example\.com>", Mail(0))
         Assert.Contains("180.00", Text.Encoding.UTF8.GetString(Convert.FromBase64String(Mail(1))))
     End Sub
+
+    ''' <summary>
+    ''' Runs Body with Debian's SMTP server on 127.0.0.1:2525, delivering to a Maildir beside the
+    ''' program, and returns the one message it received: its headers, then its body, which is base64.
+    ''' </summary>
+    Private Shared Function Delivered(ByVal Body As Action) As String()
+        Dim Mailbox As String = Child.Beside("Mailbox")
+        If Directory.Exists(Mailbox) Then Directory.Delete(Mailbox, True)
+        WithServer(2525, "/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox """ & Mailbox & """", Body)
+        Return File.ReadAllText(Assert.Single(Directory.GetFiles(Path.Combine(Mailbox, "new")))).Split({vbLf & vbLf}, 2, StringSplitOptions.None)
+    End Function
 
     ''' <summary>Runs Body with the web service stand-in on 127.0.0.1:8765, recording beside the program.</summary>
     Private Shared Sub WithWebServer(ByVal Options As String, ByVal Body As Action)
