@@ -206,6 +206,8 @@ Public Class PrintTests
         Made.Tenant()
         App.Main().ViewMenu_TenantList.PerformClick()
         Dim Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        ' The PDF printer makes the folder only when it first prints.
+        Directory.CreateDirectory(Folder)
         Dim Before As String() = Directory.GetFiles(Folder)
         Made.Answer(Sub() Made.View(Of DataGridControl)().ButPrint.PerformClick(),
                     Sub(Open)
