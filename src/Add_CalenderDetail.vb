@@ -51,7 +51,7 @@ Public Class Add_CalenderDetail
     End Sub
     Private Sub MonthCalendar1_DateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
         ' SetDate makes start and end the same day, so a drag always ends up as a single date.
-        MonthCalendar1.SetDate(e.Start)
+        If e.End <> e.Start Then MonthCalendar1.SetDate(e.Start)
     End Sub
 
     Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateSelected

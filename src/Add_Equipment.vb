@@ -229,7 +229,7 @@ Public Class Add_Equipment
     End Sub
     Private Sub MonthCalendar1_DateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
         ' Collapse a dragged range to its first day so only one date is ever picked.
-        MonthCalendar1.SetDate(e.Start)
+        If e.End <> e.Start Then MonthCalendar1.SetDate(e.Start)
     End Sub
     Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateSelected
         ' A "yyyy/MM/dd" setting is escaped so each slash stays a literal slash instead of

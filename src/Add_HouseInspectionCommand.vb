@@ -9,9 +9,9 @@ Public Class Add_HouseInspectionCommand
     End Sub
 
     Private Sub SaveBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveBut.Click
-        ' Puts the memo in column 6 of the first selected row of the House_Inspection grid, which
-        ' must have a row selected.
-        My.Forms.House_Inspection.DataGridView1.Rows(My.Forms.House_Inspection.DataGridView1.SelectedRows(0).Index).Cells(6).Value = Txtmemo.Text
+        ' Puts the memo in column 6 of the House_Inspection grid's row that was clicked, whose
+        ' index House_Inspection keeps in Tag.
+        My.Forms.House_Inspection.DataGridView1.Rows(Me.Tag).Cells(6).Value = Txtmemo.Text
         Me.Dispose()
     End Sub
 

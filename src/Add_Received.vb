@@ -840,7 +840,7 @@ Public Class Add_Received
 
     Private Sub MonthCalendar1_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
         ' Collapses any dragged range to its first day, since only one date is written back.
-        MonthCalendar1.SetDate(e.Start)
+        If e.End <> e.Start Then MonthCalendar1.SetDate(e.Start)
     End Sub
 
     Private Sub HelpBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpBut.Click

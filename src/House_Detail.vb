@@ -831,7 +831,7 @@ Public Class House_Detail
     ''' SetDate collapses a dragged range to one day.
     ''' </summary>
     Private Sub MonthCalendar1_DateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
-        MonthCalendar1.SetDate(e.Start)
+        If e.End <> e.Start Then MonthCalendar1.SetDate(e.Start)
     End Sub
 
     Private Sub ButAddH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButAddH.Click

@@ -437,6 +437,7 @@ Public Class House_Inspection
             ' dialog, then the row is re-encoded.
             If e.ColumnIndex = 6 Then
                 Add_HouseInspectionCommand.Txtmemo.Text = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+                Add_HouseInspectionCommand.Tag = e.RowIndex
                 Add_HouseInspectionCommand.ShowDialog()
                 HA_Table_Name.Rows(ListBox1.SelectedIndex)(e.RowIndex + 1) = DataGridView1.Rows(e.RowIndex).Cells("Check_Title").Value & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("MaintainYN").Value & ";" &
@@ -1506,7 +1507,7 @@ Public Class House_Inspection
     End Sub
     Private Sub DataGridView2_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellContentClick
     End Sub
-    Private Sub DataGridView2_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellContentDoubleClick
+    Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
         showimage()
     End Sub
     Private Sub showimage()

@@ -718,6 +718,8 @@ Module ModuleDelete
                         cmdA5.ExecuteNonQuery()
                         cmd.Parameters("@HRId").Value = theId(i)
                         cmd.ExecuteNonQuery()
+                        ' The lease's contract scans are kept in a folder named by its id.
+                        If Directory.Exists(Application.StartupPath & "\Pictures\" & theId(i)) Then Directory.Delete(Application.StartupPath & "\Pictures\" & theId(i), True)
 
                     End If
                 Next

@@ -114,7 +114,7 @@ Public Class Rental_ContractFiles
     Private Sub DataGridView2_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellContentClick
     End Sub
 
-    Private Sub DataGridView2_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellContentDoubleClick
+    Private Sub DataGridView2_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
         If DataGridView2.SelectedCells.Count > 0 AndAlso DataGridView2.SelectedCells(0).Tag IsNot Nothing Then
             ShownPicture.PicArr = BigPicArr
             ' Grid position maps to a list position as row * column count + column. Row 1, column
@@ -149,7 +149,7 @@ Public Class Rental_ContractFiles
                 End If
 
                 ReDim Preserve OrderArr(OrderArr.Length - 2)
-                File.WriteAllLines(PicPath & "\order.txt", OrderArr)
+                File.WriteAllLines(PicPath & "\Order.txt", OrderArr)
                 ' The order list is rewritten before the file is deleted. The grid is then
                 ' reloaded from it.
                 File.Delete(DataGridView2.SelectedCells(0).Tag)

@@ -927,7 +927,7 @@ Public Class Rental_Detail
 
     Private Sub MonthCalendar1_DateChanged(sender As System.Object, e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateChanged
         ' This collapses any dragged range to the single start date.
-        MonthCalendar1.SetDate(e.Start)
+        If e.End <> e.Start Then MonthCalendar1.SetDate(e.Start)
 
     End Sub
 
@@ -935,7 +935,8 @@ Public Class Rental_Detail
         ' The meter dialog becomes read-only whenever this form's fields are disabled.
         MeterSetting.TableLayoutPanel1.Enabled = Panel2.Enabled
         MeterSetting.SaveBut.Enabled = Panel2.Enabled
-        MeterSetting.ShowDialog()
+        ' A new agreement is saved first, as for the invoice template.
+        If UpdateId <> "" OrElse (MsgBox(My.Resources.MsgBoxGeneral.StrSaveLA, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Yes AndAlso SaveMe()) Then MeterSetting.ShowDialog()
     End Sub
 
     ''' <summary>

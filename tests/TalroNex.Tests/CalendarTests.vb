@@ -41,7 +41,7 @@ Public Class CalendarTests
         Dim Moved As String = "", Listed As New List(Of String)
         Dim Add As Action(Of Form) = AddEvent(New Queue(Of String)({"Boiler check", "Gas meter", "Meter read"}))
         Dim Boxes As New Dialogs With {.Reply = Sub(Open)
-                                                    If TypeOf Open Is Add_CalenderDetail Then Add(Open) : Return
+                                                    If TypeOf Open Is Add_CalenderDetail Then CType(Open, Add_CalenderDetail).MTxtDateFrom.Focus() : Add(Open) : Return
                                                     Dim Day As CalenderDetail = Open
                                                     Day.ButAddNew.PerformClick()
                                                     Day.ButAddNew.PerformClick()

@@ -34,7 +34,7 @@ Public Class MissingFormsTests
         Dim Seen As New List(Of Object)
         Photos.DataGridView2.CurrentCell = Photos.DataGridView2(0, 0)
         ' A double click on the first photo, which no public member of the grid makes.
-        Dim DoubleClick As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim DoubleClick As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Made.Answer(Sub() DoubleClick.Invoke(Photos.DataGridView2, {New DataGridViewCellEventArgs(0, 0)}),
                     Sub(Open)
                         Dim Viewer As ShownPicture = Open

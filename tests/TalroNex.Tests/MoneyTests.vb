@@ -18,9 +18,9 @@ Public Class MoneyTests
 
     ''' <summary>
     ''' Add > Receive, for the first house and the other party "Others": Add opens Add_Received for
-    ''' one line of Item (an expense when Expense); when Pay, entering the paid amount opens
-    ''' Received_Payment, whose OK pays the lot; then Extra, if any; Save, and MessagePrint's
-    ''' Cancel. Returns the boxes.
+    ''' one line of Item (an expense when Expense), going through its date box; when Pay, entering
+    ''' the paid amount opens Received_Payment, whose OK pays the lot; then Extra, if any; Save,
+    ''' and MessagePrint's Cancel. Returns the boxes.
     ''' </summary>
     Friend Shared Function NewReceipt(ByVal Item As String, ByVal Amount As String, Optional ByVal Expense As Boolean = False, Optional ByVal Pay As Boolean = True, Optional ByVal Extra As Action(Of Received) = Nothing) As List(Of String)
         Dim Boxes As New List(Of String)
@@ -29,6 +29,7 @@ Public Class MoneyTests
                   Dim Receipt As Received = Form
                   Boxes.AddRange(Modal(Sub() Receipt.ButAddNew.PerformClick(),
                                        Sub(Line)
+                                           App.Forms.Add_Received.MTxtDateFrom.Focus()
                                            App.Forms.Add_Received.CombPurpose.Text = Item
                                            App.Forms.Add_Received.RadioExpend.Checked = Expense
                                            App.Forms.Add_Received.TxtAmount.Text = Amount

@@ -17,11 +17,11 @@ Public Class PropertyTests
         Return View.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(Node) Node.Text).ToArray()
     End Function
 
-    ''' <summary>Double-clicks the first cell of the grid's row Row (its content when Content), as a user does.</summary>
-    Friend Shared Sub DoubleClick(ByVal Grid As DataGridView, ByVal Row As Integer, Optional ByVal Content As Boolean = False)
+    ''' <summary>Double-clicks the first cell of the grid's row Row, as a user does.</summary>
+    Friend Shared Sub DoubleClick(ByVal Grid As DataGridView, ByVal Row As Integer)
         Grid.ClearSelection()
         If Grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect Then Grid.Rows(Row).Selected = True Else Grid.Rows(Row).Cells(0).Selected = True
-        GetType(DataGridView).GetMethod(If(Content, "OnCellContentDoubleClick", "OnCellDoubleClick"), BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {New DataGridViewCellEventArgs(0, Row)})
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {New DataGridViewCellEventArgs(0, Row)})
     End Sub
 
     ''' <summary>Answers an open-file window with a small picture made beside the program; returns its path.</summary>
@@ -72,6 +72,7 @@ Public Class PropertyTests
         Dim Id As String = MoneyTests.AddHouse("Elm Court")
         Dim Detail As House_Detail = ShowHouse(Id)
         Detail.TxtHouseName.Text = "Elm House" : Detail.TxtAddress.Text = "1 Elm Street" : Detail.TxtLandlord.Text = "Ann Owner"
+        Detail.MTxtBuyDate.Focus()
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String33}, MoneyTests.Modal(Sub() Detail.SaveBut.PerformClick()))
         Dim Row As DataRow = TheDataSet.Tables("H").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({"Elm House", "1 Elm Street"}, {Row("House_Name"), Row("House_Address")})
@@ -200,7 +201,8 @@ Public Class PropertyTests
 
     ''' <summary>
     ''' The house's Equipment node shows House_Equipment; Add opens Add_Equipment, whose Save
-    ''' lists the equipment of the house, and Edit saves a new name.
+    ''' lists the equipment of the house, and Edit saves a new name. A photo added there is shown
+    ''' in ShownPicture on a double-click.
     ''' </summary>
     <Fact>
     Public Sub RecordsAndEditsEquipment()
@@ -211,6 +213,7 @@ Public Class PropertyTests
         Dim Fill = Function(Name As String) New Action(Of Form)(Sub(Form)
                                                                     Dim Add As Add_Equipment = Form
                                                                     Add.TxtName.Text = Name : Add.TxtBuyPrice.Text = "450"
+                                                                    Add.MTxtBuyDate.Focus()
                                                                     Add.SaveBut.PerformClick()
                                                                 End Sub)
         Assert.Empty(MoneyTests.Modal(Sub() Equipment.ButAddGrid.PerformClick(), Fill("Boiler")))
@@ -220,6 +223,13 @@ Public Class PropertyTests
         MoneyTests.Modal(Sub() Equipment.ButEditGrid.PerformClick(), Fill("Gas boiler"))
         Assert.Equal("Gas boiler", TheDataSet.Tables("HE").Rows(0)("Equ_name"))
         Assert.Equal("Gas boiler", Equipment.DataGridView1.Rows(0).Cells("Equ_name").Value)
+        MoneyTests.Modal(Sub() Equipment.ButAddPicture.PerformClick(), Sub(Open) Picture(Open))
+        Dim Shown As Size
+        MoneyTests.Modal(Sub() DoubleClick(Equipment.DataGridView2, 0), Sub(Form)
+                                                                          Shown = CType(Form, ShownPicture).PictureBox1.Image.Size
+                                                                          Form.Close()
+                                                                      End Sub)
+        Assert.Equal(New Size(60, 40), Shown)
     End Sub
 
     ''' <summary>
@@ -239,7 +249,7 @@ Public Class PropertyTests
         Assert.True(File.Exists(Path.Combine(Child.Beside("Pictures"), "House", Row("HouPic_Name"))))
         Assert.IsAssignableFrom(Of Image)(Photos.DataGridView2.Rows(0).Cells(0).Value)
         Dim Shown As Size
-        MoneyTests.Modal(Sub() DoubleClick(Photos.DataGridView2, 0, Content:=True),
+        MoneyTests.Modal(Sub() DoubleClick(Photos.DataGridView2, 0),
                          Sub(Form)
                              Shown = CType(Form, ShownPicture).PictureBox1.Image.Size
                              Form.Close()

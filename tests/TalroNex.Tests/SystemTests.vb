@@ -228,8 +228,9 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
-    ''' Add > Checkup records an inspection of Oak House with a new area and an item's comment
-    ''' (Add_HouseInspectionCommand); AN.mta takes its number and the next one is offered. In the
+    ''' Add > Checkup records an inspection of Oak House with a new area, a comment on an item that
+    ''' was not selected (Add_HouseInspectionCommand) and a photo, which the Photos tab's buttons
+    ''' add and a double-click shows; AN.mta takes its number and the next one is offered. In the
     ''' next inspection, of Ash House, Import (Add_HouseInspection) takes Oak House's areas.
     ''' </summary>
     <Fact>
@@ -238,7 +239,7 @@ Public Class SystemTests
         App.Main()
         MoneyTests.AddHouse("Oak House")
         MoneyTests.AddHouse("Ash House")
-        Dim Areas As New List(Of String), Offered As String = ""
+        Dim Areas As New List(Of String), Offered As String = "", Inside As Boolean, Shown As Drawing.Size
         Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
                     Sub(Open)
                         Select Case True
@@ -252,23 +253,35 @@ Public Class SystemTests
                                 Dim Import As Add_HouseInspection = Open
                                 Import.CombHouse.SelectedIndex = Import.CombHouse.FindStringExact("Oak House")
                                 Import.SaveBut.PerformClick()
-                            Case Else
+                            Case TypeOf Open Is ShownPicture
+                                Shown = CType(Open, ShownPicture).PictureBox1.Image.Size
+                                Open.Close()
+                            Case TypeOf Open Is House_Inspection
                                 Dim Inspection As House_Inspection = Open
                                 Inspection.CombHouse.SelectedIndex = Inspection.CombHouse.FindStringExact("Oak House")
                                 Inspection.TxtPerson.Text = "Lee"
                                 Inspection.ButAddListbox.PerformClick()
                                 Inspection.DataGridView1.Rows(0).Selected = True
-                                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Inspection.DataGridView1, {New DataGridViewCellEventArgs(6, 0)})
+                                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Inspection.DataGridView1, {New DataGridViewCellEventArgs(6, 1)})
+                                Inspection.TabControl1.SelectedTab = Inspection.TabPage2
+                                Inside = Inspection.TabPage2.ClientRectangle.Contains(Inspection.ButAddPicture.Bounds)
+                                Inspection.ButAddPicture.PerformClick()
+                                PropertyTests.DoubleClick(Inspection.DataGridView2, 0)
                                 Inspection.SaveBut.PerformClick()
                                 Offered = Inspection.TxtId.Text & " " & Inspection.CombHouse.Text
                                 Inspection.ButImport.PerformClick()
                                 Areas.AddRange(Inspection.ListBox1.Items.Cast(Of String)())
                                 Inspection.CancelBut.PerformClick()
+                            Case Else
+                                PropertyTests.Picture(Open)
                         End Select
                     End Sub)
         Dim Saved As DataRow = TheDataSet.Tables("HI").Rows.Cast(Of DataRow)().Single()
         Assert.Equal(New Object() {"HI000001", "Lee", TheDataSet.Tables("H").Select("House_Name='Oak House'").Single()("House_Id")}, {Saved("HI_Id"), Saved("CheckPerson"), Saved("House_Id")})
-        Assert.Equal("Leaking tap", TheDataSet.Tables("HIAI").Select("Item_Command<>''").Single()("Item_Command"))
+        Dim Commented As DataRow = TheDataSet.Tables("HIAI").Select("Item_Command<>''").Single()
+        Assert.Equal({"Floor", "Leaking tap"}, {Commented("Item_Name"), Commented("Item_Command")})
+        Assert.True(Inside)
+        Assert.Equal(New Drawing.Size(60, 40), Shown)
         Assert.Equal("HI000001", File.ReadAllLines(Child.Beside("AN.mta"))(2))
         Assert.Equal("HI000002 Ash House", Offered)
         Assert.Equal(TheDataSet.Tables("HIA").Select("", "Area_Order").Select(Function(Row) CStr(Row("Area_Name"))), Areas)

@@ -134,6 +134,7 @@ Public Class TenantTests
                                  Dim Edit As Rental_Detail = Form
                                  Shown = Edit.TxtRental.Text
                                  Edit.TxtRental.Text = "300" : Edit.TxtCountractNo.Text = "C-7"
+                                 Edit.MTxtCountractDate.Focus()
                                  Edit.SaveBut.PerformClick()
                              End Sub)
         Assert.Equal("250.00", Shown)
@@ -170,23 +171,30 @@ Public Class TenantTests
         Assert.Equal({Before(0)}, ShowTenant(Tenant).DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(R) CStr(R.Cells("HR_Id").Value)).ToArray())
     End Sub
 
-    ''' <summary>Rental_Detail's Meter opens MeterSetting, whose Save stores the lease's readings and unit prices.</summary>
+    ''' <summary>
+    ''' Rental_Detail's Meter on a new lease asks to save the lease first; Yes saves it and opens
+    ''' MeterSetting, whose Save stores the lease's readings and unit prices.
+    ''' </summary>
     <Fact>
     Public Sub SetsALeasesMeterReadings()
         If Child.InParent(Me) Then Return
-        Made.Tenant()
-        Dim Boxes = EditLease(Ann(), 0, Sub(Form)
-                                            If TypeOf Form Is Rental_Detail Then
-                                                CType(Form, Rental_Detail).ButMetter.PerformClick()
-                                                CType(Form, Rental_Detail).CancelBut.PerformClick()
-                                            Else
-                                                Dim Meter As MeterSetting = Form
-                                                Meter.TxtWaterMetter.Text = "12.5" : Meter.TxtWaterMetterUnit.Text = "2"
-                                                Meter.TxtElectMetter.Text = "300"
-                                                Meter.SaveBut.PerformClick()
-                                            End If
-                                        End Sub)
-        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String33}, Boxes)
+        MoneyTests.AddHouse("Elm House")
+        Dim Detail As Ten_Detail = ShowTenant(AddTenant("Ann Lee"))
+        Dim Boxes = MoneyTests.Modal(Sub() Detail.ButAddHouse.PerformClick(),
+                                     Sub(Form)
+                                         If TypeOf Form Is Rental_Detail Then
+                                             Dim Lease As Rental_Detail = Form
+                                             Lease.CombHouse.SelectedIndex = Lease.CombHouse.FindStringExact("Elm House")
+                                             Lease.ButMetter.PerformClick()
+                                             Lease.CancelBut.PerformClick()
+                                         Else
+                                             Dim Meter As MeterSetting = Form
+                                             Meter.TxtWaterMetter.Text = "12.5" : Meter.TxtWaterMetterUnit.Text = "2"
+                                             Meter.TxtElectMetter.Text = "300"
+                                             Meter.SaveBut.PerformClick()
+                                         End If
+                                     End Sub, DialogResult.Yes)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.StrSaveLA, TalroNex.My.Resources.MsgBoxGeneral.String33}, Boxes)
         Dim Row As DataRow = TheDataSet.Tables("HR").Rows(0)
         Assert.Equal({12.5, 2.0, 300.0}, {CDbl(Row("HR_WaterMetter")), CDbl(Row("HR_WaterMetterUnit")), CDbl(Row("HR_ElectMetter"))})
     End Sub
@@ -222,8 +230,9 @@ Public Class TenantTests
 
     ''' <summary>
     ''' Rental_Detail's Contract opens Rental_ContractFiles; Add picture copies a file chosen in
-    ''' the open-file window into the lease's folder and lists it, and a double-click shows it in
-    ''' ShownPicture.
+    ''' the open-file window into the lease's folder and lists it, a double-click shows it in
+    ''' ShownPicture, and Delete takes the newer of two out of the order list. Deleting the lease
+    ''' takes its folder.
     ''' </summary>
     <Fact>
     Public Sub AttachesAndShowsContractScans()
@@ -238,8 +247,11 @@ Public Class TenantTests
                                     Case TypeOf Form Is Rental_ContractFiles
                                         Dim Files As Rental_ContractFiles = Form
                                         Files.ButAddPicture.PerformClick()
+                                        ' The form keeps its open-file window, which a Modal of its own answers again.
+                                        MoneyTests.Modal(Sub() Files.ButAddPicture.PerformClick(), Sub(Open) PropertyTests.Picture(Open))
                                         Listed = TypeOf Files.DataGridView2.Rows(0).Cells(0).Value Is Image
-                                        PropertyTests.DoubleClick(Files.DataGridView2, 0, Content:=True)
+                                        PropertyTests.DoubleClick(Files.DataGridView2, 0)
+                                        MoneyTests.Modal(Sub() Files.ButMinPicture.PerformClick(), Result:=DialogResult.Yes)
                                         Files.CancelBut.PerformClick()
                                     Case TypeOf Form Is ShownPicture
                                         Shown = CType(Form, ShownPicture).PictureBox1.Image.Size
@@ -253,6 +265,10 @@ Public Class TenantTests
         Assert.True(File.Exists(Path.Combine(Folder, Order.Single())))
         Assert.True(Listed)
         Assert.Equal(New Size(60, 40), Shown)
+        Dim Detail As Ten_Detail = ShowTenant(Ann())
+        Detail.DataGridView1.Rows(0).Selected = True
+        MoneyTests.Modal(Sub() Detail.ButMin.PerformClick())
+        Assert.False(Directory.Exists(Folder))
     End Sub
 
     ''' <summary>
