@@ -351,6 +351,7 @@ Module ModuleFunction
             System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderString & "\" & "mta6.mta")
             System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderString & "\" & "mta7.mta")
             System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderString & "\" & "mta8.mta")
+            System.IO.File.WriteAllText(Application.StartupPath & "\" & "LastBK.mta", TranslateDateFromDB(Format(Today(), "yyyy\/MM\/dd")))
 
             'Updating Backup Path in DB
             Dim SqlCmd0 As New OleDb.OleDbCommand("	UPDATE [S]	SET [BackupPath] = @BackupPath", strConn)

@@ -46,6 +46,7 @@ Public Class Restore
                 MsgBox(My.Resources.MsgBoxGeneral.String42 & My.Resources.MsgBoxGeneral.String83, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                 End
             Else
+                PrograssBarMessage.Dispose()
                 MsgBox(My.Resources.MsgBoxGeneral.String34, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
             End If
         Else

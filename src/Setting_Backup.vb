@@ -52,6 +52,7 @@ Public Class Setting_Backup
         Finally
             UpdateSCommand.Dispose()
             strConn.Close()
+            Getsystem()
             MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal Or MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         End Try
 

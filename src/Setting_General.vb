@@ -127,6 +127,8 @@ Public Class Setting_General
     Finally
       sqlcmu.Dispose()
       strConn.Close()
+      Getsystem()
+      SettingSystem()
       MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
     End Try
 

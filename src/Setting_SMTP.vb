@@ -68,6 +68,7 @@ Public Class Setting_SMTP
         Finally
             CmdUpdateSql.Dispose()
             strConn.Close()
+            Getsystem()
 
             MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 

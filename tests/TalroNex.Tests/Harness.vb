@@ -19,6 +19,7 @@ Public Module Child
             File.Copy(Fresh, Path.Combine(Folder, Path.GetFileName(Fresh)), True)
         Next
         File.Delete(Path.Combine(Folder, "BG.mta"))
+        File.Delete(Path.Combine(Folder, "LastBK.mta"))
         If Directory.Exists(Path.Combine(Folder, "Pictures")) Then Directory.Delete(Path.Combine(Folder, "Pictures"), True)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Slash", False)
         ' Mono's file dialogs remember the names chosen before, and offer them while a name is typed.

@@ -60,8 +60,8 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
-    ''' Backup's automatic settings (Setting_Backup) are saved to S; with a backup every time and
-    ''' two kept, AutoBackup keeps only the two newest backup folders.
+    ''' Backup's automatic settings (Setting_Backup) are saved to S and in force at once; with a
+    ''' backup every time and two kept, AutoBackup keeps only the two newest backup folders.
     ''' </summary>
     <Fact>
     Public Sub AutoBackupKeepsAsManyBackupsAsSet()
@@ -74,7 +74,6 @@ Public Class SystemTests
                                                                         Auto.NumUDBackKeep.Value = 2
                                                                         Auto.SaveBut.PerformClick()
                                                                     End Sub)
-        Getsystem()
         Assert.Equal(New Object() {True, 2}, {TheDataSet.Tables("S").Rows(0)("AutoBackupEveryTime"), CInt(TheDataSet.Tables("S").Rows(0)("KeepBackUp"))})
         For i As Integer = 1 To 3
             AutoBackup()
@@ -82,13 +81,42 @@ Public Class SystemTests
         Assert.Equal(2, Backups(Child.Beside("")).Length)
     End Sub
 
-    ''' <summary>Backs up with Elm House, adds Oak House, then restores the backup File > Restore offers.</summary>
+    ''' <summary>
+    ''' With a backup every 2 days set in Setting_Backup, the first AutoBackup adds a dated backup
+    ''' folder beside its fixed one, and the next, the same day, adds none.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoBackupEveryFewDaysBacksUpOnceInThem()
+        If Child.InParent(Me) Then Return
+        NoBackups()
+        Made.Answer(Sub() App.Main().FileMenu_Backup.PerformClick(), Sub(Open)
+                                                                        If TypeOf Open Is Backup Then CType(Open, Backup).Button1.PerformClick() : Open.Close() : Return
+                                                                        CType(Open, Setting_Backup).RadioBakcupRegular.Checked = True
+                                                                        CType(Open, Setting_Backup).NumUDBackupDay.Value = 2
+                                                                        CType(Open, Setting_Backup).SaveBut.PerformClick()
+                                                                    End Sub)
+        AutoBackup()
+        Assert.Equal(2, Backups(Child.Beside("")).Length)
+        AutoBackup()
+        Assert.Equal(2, Backups(Child.Beside("")).Length)
+    End Sub
+
+    ''' <summary>
+    ''' Backs up with Elm House, adds Oak House, then restores from the program's own folder, which
+    ''' is refused with no "Please wait" left open, and then the backup File > Restore offers.
+    ''' </summary>
     Public Shared Sub BackUpAndRestore()
         NoBackups()
         App.Main()
         MoneyTests.AddHouse("Elm House")
         BackUp()
         MoneyTests.AddHouse("Oak House")
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String34}, Made.Answer(Sub() App.Main().FileMenu_Restore.PerformClick(), Sub(Open)
+                                                                                                                                 CType(Open, Restore).LblPath.Text = Child.Beside("")
+                                                                                                                                 CType(Open, Restore).Button4.PerformClick()
+                                                                                                                                 CType(Open, Restore).Button1.PerformClick()
+                                                                                                                             End Sub).Texts)
+        Assert.Empty(Application.OpenForms.OfType(Of PrograssBarMessage)())
         Made.Answer(Sub() App.Main().FileMenu_Restore.PerformClick(), Sub(Open) CType(Open, Restore).Button4.PerformClick())
     End Sub
 
@@ -170,8 +198,8 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
-    ''' Settings > Normal saves the date format and currency to S; once they are loaded, as the next
-    ''' start loads them, the day view shows its day in that format.
+    ''' Settings > Normal saves the date format and currency to S and puts them in force at once:
+    ''' the date boxes take the format's mask, and the day view shows its day in that format.
     ''' </summary>
     <Fact>
     Public Sub GeneralSettingsChangeHowDatesShow()
@@ -184,14 +212,12 @@ Public Class SystemTests
                                                                                               General.SaveBut.PerformClick()
                                                                                           End Sub)
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String49}, Boxes.Texts)
-        Getsystem()
-        SettingSystem()
-        Assert.Equal({"dd.MM.yyyy", "€"}, {TheDataSet.Tables("S").Rows(0)("Dateformat"), TheDataSet.Tables("S").Rows(0)("CurrenceTitle")})
+        Assert.Equal({"dd.MM.yyyy", "€", "00.00.0000"}, {TheDataSet.Tables("S").Rows(0)("Dateformat"), TheDataSet.Tables("S").Rows(0)("CurrenceTitle"), MaskDateformatStr})
         Made.View(Of Calender)().Button1.PerformClick()
         Assert.StartsWith(Format(Today, "dd.MM.yyyy") & " ", Made.View(Of Calender_Day)().LblTheDay.Text)
     End Sub
 
-    ''' <summary>Settings > SMTP saves the server, port, SSL, user, sender and time-out to S.</summary>
+    ''' <summary>Settings > SMTP saves the server, port, SSL, user, sender and time-out to S, in force at once.</summary>
     <Fact>
     Public Sub SmtpSettingsAreSaved()
         If Child.InParent(Me) Then Return
@@ -205,7 +231,6 @@ Public Class SystemTests
                                                                           Smtp.NumericTime.Value = 5
                                                                           Smtp.SaveBut.PerformClick()
                                                                       End Sub)
-        Getsystem()
         Dim S As DataRow = TheDataSet.Tables("S").Rows(0)
         Assert.Equal(New Object() {"mail.example.com", 587, True, "ann", "ann@example.com", 5}, {S("SMTPServer"), CInt(S("SmtpPort")), S("SSLYn"), S("UserName"), S("EmailAddressFrom"), CInt(S("Timeout"))})
     End Sub
