@@ -280,11 +280,11 @@ Partial Public Class DataGridControl
                 Writerresolution = ""
                 For j = 0 To DGV_Up.ColumnCount - 1
                     If DGV_Up.Columns(j).Visible = True Then
-                        If DGV_Up.Rows(I).Cells(j).ValueType Is GetType(System.Decimal) Then
+                        If DGV_Up.Columns(j).ValueType Is GetType(System.Decimal) Then
                             ' Commas are stripped from the formatted amount so it stays one field,
                             ' e.g. "1,250.00" becomes "1250.00".
                             Writerresolution = Writerresolution & CheckNegativeWithCurrence(DGV_Up.Rows(I).Cells(j).Value).Replace(",", "") & ","
-                        ElseIf DGV_Up.Rows(I).Cells(j).ValueType Is GetType(System.DateTime) Then
+                        ElseIf DGV_Up.Columns(j).ValueType Is GetType(System.DateTime) Then
                             ' Dates use the Dateformat setting from the first row of table S.
                             Writerresolution = Writerresolution & Format(DGV_Up.Rows(I).Cells(j).Value, TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString) & ","
                         ElseIf ActiveFormName = "AutoInvoice" AndAlso j = 2 AndAlso DGV_Up.Rows(I).Cells(j).Value <> "----------" Then
@@ -302,7 +302,7 @@ Partial Public Class DataGridControl
                 ' Totals are read from each cell's Tag, not its Value, and from the first totals
                 ' row only; every totals column is written, visible or not.
                 For j = 0 To DGV_Total.ColumnCount - 1
-                    Writerresolution = Writerresolution & DGV_Total.Rows(0).Cells(j).Tag.ToString & ","
+                    Writerresolution = Writerresolution & DGV_Total.Rows(0).Cells(j).Tag.ToString.Replace(",", "") & ","
                 Next
                 Scv_writer.WriteLine(Writerresolution)
 

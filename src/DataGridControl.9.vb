@@ -93,11 +93,11 @@ Partial Public Class DataGridControl
                         ' counted, so the text is never clipped.
                         Do
 
-                            If DGV_Up.Rows(RowCount).Cells(index1).ValueType Is GetType(Decimal) Then
+                            If DGV_Up.Columns(index1).ValueType Is GetType(Decimal) Then
                                 'The Money Column
                                 CellContent = CheckNegativeWithCurrence(CDec(DGV_Up.Rows(RowCount).Cells(index1).Value))
 
-                            ElseIf DGV_Up.Rows(RowCount).Cells(index1).ValueType Is GetType(Date) Then
+                            ElseIf DGV_Up.Columns(index1).ValueType Is GetType(Date) Then
                                 'The Date Column
                                 CellContent = Format(DGV_Up.Rows(RowCount).Cells(index1).Value, TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)
 

@@ -99,6 +99,23 @@ Public Class ExportTests
         AssertHolds("Tenants.doc", Shown(List.DGV_Up), "Ann Lee")
     End Sub
 
+    ''' <summary>
+    ''' The statement's CSV export writes a paid receipt of 1,250.00 with its date in the date
+    ''' format set and its amount as one field, and so the amounts of the totals row.
+    ''' </summary>
+    <Fact>
+    Public Sub StatementExportsDatesAndAmountsToCsv()
+        If Child.InParent(Me) Then Return
+        MoneyTests.AddHouse("Elm House")
+        MoneyTests.NewReceipt("Management Fee", "1250")
+        App.Main().ViewMenu_Receive.PerformClick()
+        Made.Answer(Sub() Made.View(Of DataGridControl)().SaveBut.PerformClick(), SaveAs("Statement.csv"))
+        Dim Lines As String() = File.ReadAllLines(Child.Beside("Statement.csv"))
+        Assert.StartsWith("Elm House," & Format(Today, "yyyy\/MM\/dd") & ",", Lines(Lines.Length - 2))
+        Assert.Contains(",$1250.00,", Lines(Lines.Length - 2))
+        Assert.Equal("Total,,$1250.00,$1250.00,$0.00,", Lines.Last())
+    End Sub
+
     ''' <summary>The auto-invoice list's Word export holds the rent it shows due.</summary>
     <Fact>
     Public Sub DueRentsExportToWord()

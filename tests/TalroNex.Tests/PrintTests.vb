@@ -137,6 +137,29 @@ Public Class PrintTests
                                        End Sub), "T", 60)
     End Sub
 
+    ''' <summary>
+    ''' The statement list prints its dates and amounts as set: after Settings > Normal sets another
+    ''' date format, and then another currency sign, the same list prints otherwise each time.
+    ''' </summary>
+    <Fact>
+    Public Sub ListPrintsDatesAndAmountsAsSet()
+        If Child.InParent(Me) Then Return
+        Invoice()
+        App.Main().ViewMenu_Receive.PerformClick()
+        Dim Print As Func(Of Integer()) = Function() Preview(Sub() Made.View(Of DataGridControl)().ButPrint.PerformClick()).Single().SelectMany(Function(Line) Line).ToArray()
+        Dim Setting As Action(Of Action(Of Setting_General)) = Sub(Change) Made.Answer(Sub() App.Main().SettingsMenu_Normal.PerformClick(), Sub(Open)
+                                                                                                                                              Change(Open)
+                                                                                                                                              CType(Open, Setting_General).SaveBut.PerformClick()
+                                                                                                                                          End Sub)
+        Dim Pages As New List(Of Integer()) From {Print()}
+        Setting(Sub(General) General.CombFormatDate.SelectedIndex = General.CombFormatDate.FindStringExact("dd.MM.yyyy"))
+        Pages.Add(Print())
+        Setting(Sub(General) General.TxtCurrenceTitle.Text = "EUR")
+        Pages.Add(Print())
+        Assert.False(Pages(0).SequenceEqual(Pages(1)), "date format")
+        Assert.False(Pages(1).SequenceEqual(Pages(2)), "currency sign")
+    End Sub
+
     ''' <summary>The list of repeating invoices goes on to a second page when its rows do not fit.</summary>
     <Fact>
     Public Sub AutoInvoiceListGoesOnToASecondPageWhenItsRowsDoNotFit()
