@@ -398,6 +398,7 @@ Public Class Account
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         AccountTransfer.UpdateId = ""
         AccountTransfer.ShowDialog()
+        FillInDatagrid()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

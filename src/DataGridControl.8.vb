@@ -148,7 +148,7 @@ Partial Public Class DataGridControl
                 Case "AccountTransfer"
                     Dim StrTr(DGV_Up.SelectedRows.Count - 1) As String
                     For i = 0 To DGV_Up.SelectedRows.Count - 1
-                        StrTr(i) = DGV_Up.SelectedRows(i).Cells(3).Value
+                        StrTr(i) = DGV_Up.SelectedRows(i).Cells(0).Value
                     Next
                     DeleteAccountTransfer(StrTr)
 

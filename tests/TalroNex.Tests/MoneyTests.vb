@@ -57,9 +57,12 @@ Public Class MoneyTests
         Return TheDataSet.Tables("A").Select("Acc_Name='" & Name & "'").Single()("Acc_Id")
     End Function
 
-    ''' <summary>Add > Transfer: AccountTransfer saves Amount from "Cash on hand" to Bank, after Check; returns the boxes.</summary>
-    Friend Shared Function NewTransfer(ByVal Amount As String, Optional ByVal Check As Action(Of AccountTransfer) = Nothing) As List(Of String)
-        Return Modal(Sub() App.Forms.MDI_Main.AddMenu_Transfer.PerformClick(),
+    ''' <summary>
+    ''' Add > Transfer, or Open if given: AccountTransfer saves Amount from "Cash on hand" to Bank,
+    ''' after Check; returns the boxes.
+    ''' </summary>
+    Friend Shared Function NewTransfer(ByVal Amount As String, Optional ByVal Check As Action(Of AccountTransfer) = Nothing, Optional ByVal Open As Action = Nothing) As List(Of String)
+        Return Modal(If(Open, New Action(AddressOf App.Forms.MDI_Main.AddMenu_Transfer.PerformClick)),
                      Sub(Form)
                          Dim Transfer As AccountTransfer = Form
                          Transfer.CombAccountFrom.Text = "Cash on hand"
@@ -230,27 +233,35 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
-    ''' Add > Transfer saves a transfer between two accounts with its next number (AN.mta's second
-    ''' line); View > Account transfer lists it, and its Delete, confirmed, removes it.
+    ''' The Account window's Transfer saves a transfer between two accounts with its next number
+    ''' (AN.mta's second line), and the window then shows the new balance; View > Account transfer
+    ''' lists it, and its Delete, confirmed, removes it.
     ''' </summary>
     <Fact>
     Public Sub TransfersBetweenAccountsListsAndDeletes()
         If Child.InParent(Me) Then Return
         App.Main()
         Dim Bank As String = AddAccount("Bank")
-        Dim Boxes = NewTransfer("50", Sub(Transfer)
-                                          Assert.Equal({"-50.00", "50.00"}, {Transfer.BalanceFrom.Text, Transfer.BalanceTo.Text})
-                                          Transfer.TxtMemo.Text = "Float"
-                                      End Sub)
+        Dim Boxes As List(Of String) = Nothing, Balance As Object = Nothing
+        Modal(Sub() App.Forms.MDI_Main.SettingsMenu_ManagerAccount.PerformClick(),
+              Sub(Accounts)
+                  Boxes = NewTransfer("50", Sub(Transfer)
+                                                Assert.Equal({"-50.00", "50.00"}, {Transfer.BalanceFrom.Text, Transfer.BalanceTo.Text})
+                                                Transfer.TxtMemo.Text = "Float"
+                                            End Sub, AddressOf App.Forms.Account.Button1.PerformClick)
+                  Balance = App.Forms.Account.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(R) R.Cells("Account_Name").Value = "Bank").Cells("Balance").Value
+                  App.Forms.Account.CancelBut.PerformClick()
+              End Sub)
         Assert.Empty(Boxes)
+        Assert.Equal(50D, Balance)
         Dim Tran As DataRow = TheDataSet.Tables("Tran").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({"AT000001", "0000000000", Bank, "Float"}, {Tran("Tran_Id"), Tran("Tran_FromAccount"), Tran("Tran_ToAccount"), Tran("Tran_Memo")})
         Assert.Equal(50D, CDec(Tran("Tran_Amount")))
         Assert.Equal("AT000001", File.ReadAllLines(Child.Beside("AN.mta"))(1))
         App.Forms.MDI_Main.ViewMenu_AccounTransfer.PerformClick()
         Assert.Equal("AT000001", List().DGV_Up.Rows.Cast(Of DataGridViewRow)().Single().Cells(0).Value)
-        OpenFromList(0, Sub(Form) Boxes = Modal(Sub() CType(Form, AccountTransfer).ButDeleteMe.PerformClick(), Result:=DialogResult.Yes))
-        Assert.Single(Boxes)
+        List().DGV_Up.Rows(0).Selected = True
+        Assert.Single(Modal(Sub() List().ContextDeleteMenuItem.PerformClick(), Result:=DialogResult.Yes))
         Assert.Equal(0, TheDataSet.Tables("Tran").Rows.Count)
         Assert.Equal(0, List().DGV_Up.RowCount)
     End Sub
