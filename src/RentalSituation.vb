@@ -604,6 +604,7 @@ Public Class RentalSituation
                 CompanyView.Sort = "Ten_Id"
                 Dim CompanyIndex As Integer = -1
                 MessageViewRentalDetail.ComboBox1.Items.Clear()
+                ReDim HRArr(0)
                 ' Entries with no HR row, or whose tenant is missing from T, are left out of both
                 ' the list and HRArr.
                 For j = 0 To TagArr.Length - 1

@@ -257,27 +257,45 @@ Public Class TenantTests
 
     ''' <summary>
     ''' View > Booking shows RentalSituation, whose row of the leased house marks the days from
-    ''' today with the lease; the cell's Edit opens that lease in Rental_Detail.
+    ''' today with the lease; the cell's Edit opens that lease in Rental_Detail. With both Elm and
+    ''' Oak House let to Ann and Bob, Edit on Elm House's cell and then on Oak House's opens, for
+    ''' Ann chosen in MessageViewRentalDetail, her lease of that house.
     ''' </summary>
     <Fact>
     Public Sub ShowsALeaseInTheBookingChart()
         If Child.InParent(Me) Then Return
         Made.Tenant()
         Dim HR As String = TheDataSet.Tables("HR").Rows(0)("HR_Id")
-        App.Main().ViewMenu_Booking.PerformClick()
-        Dim Chart As RentalSituation = App.Main().SplitContainer1.Panel2.Controls(0)
-        Dim Row As DataGridViewRow = Chart.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(R) Equals(R.HeaderCell.Value, "Elm House"))
-        Assert.Equal(HR & ";", Row.Cells(Today.Day - 1).Tag)
-        Assert.Equal(Today.Day - 1, Row.Cells.Cast(Of DataGridViewCell)().Count(Function(Cell) Cell.Tag Is Nothing))
-        Chart.DataGridView1.ClearSelection()
-        Row.Cells(Today.Day - 1).Selected = True
-        Dim Opened As String = ""
-        MoneyTests.Modal(Sub() Chart.MenuItem_Edit.PerformClick(),
-                             Sub(Form)
-                                 Opened = CType(Form, Rental_Detail).UpdateId & " " & CType(Form, Rental_Detail).LblTenant.Text
-                                 CType(Form, Rental_Detail).CancelBut.PerformClick()
-                             End Sub)
-        Assert.Equal(HR & " Ann Lee", Opened)
+        Dim Row As Func(Of String, DataGridViewRow) = Function(House)
+                                                          App.Main().ViewMenu_Booking.PerformClick()
+                                                          Dim Chart As RentalSituation = App.Main().SplitContainer1.Panel2.Controls(0)
+                                                          Return Chart.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(R) Equals(R.HeaderCell.Value, House))
+                                                      End Function
+        Dim Edit As Func(Of String, String) = Function(House)
+                                                  Dim Cell As DataGridViewCell = Row(House).Cells(Today.Day - 1)
+                                                  Dim Opened As String = ""
+                                                  Cell.DataGridView.ClearSelection()
+                                                  Cell.Selected = True
+                                                  MoneyTests.Modal(Sub() CType(Cell.DataGridView.Parent, RentalSituation).MenuItem_Edit.PerformClick(),
+                                                                   Sub(Form)
+                                                                       If TypeOf Form Is MessageViewRentalDetail Then
+                                                                           Dim Choice As ComboBox = CType(Form, MessageViewRentalDetail).ComboBox1
+                                                                           Choice.SelectedIndex = Choice.FindStringExact("Ann Lee")
+                                                                           CType(Form, MessageViewRentalDetail).SaveBut.PerformClick()
+                                                                           Return
+                                                                       End If
+                                                                       Opened = CType(Form, Rental_Detail).UpdateId & " " & CType(Form, Rental_Detail).LblTenant.Text
+                                                                       CType(Form, Rental_Detail).CancelBut.PerformClick()
+                                                                   End Sub)
+                                                  Return Opened
+                                              End Function
+        Assert.Equal(HR & ";", Row("Elm House").Cells(Today.Day - 1).Tag)
+        Assert.Equal(Today.Day - 1, Row("Elm House").Cells.Cast(Of DataGridViewCell)().Count(Function(Cell) Cell.Tag Is Nothing))
+        Assert.Equal(HR & " Ann Lee", Edit("Elm House"))
+        Dim Oak As String = MoneyTests.AddHouse("Oak House"), Bob As String = AddTenant("Bob Roe")
+        AddLease(Bob, "Elm House", "100") : AddLease(Ann, "Oak House", "100") : AddLease(Bob, "Oak House", "100")
+        Assert.Equal(HR & " Ann Lee", Edit("Elm House"))
+        Assert.Equal(TheDataSet.Tables("HR").Select("Ten_Id='" & Ann() & "' AND House_Id='" & Oak & "'").Single()("HR_Id") & " Ann Lee", Edit("Oak House"))
     End Sub
 
     ''' <summary>
