@@ -34,6 +34,46 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
+    ''' The program as Program.Main starts it, with a button in its main window whose click fails:
+    ''' the button is clicked twice through its window, and the window each click opens is
+    ''' answered Ignore, then Abort (Quit). Writes the windows and how far it came.
+    ''' </summary>
+    Public Shared Sub FailAClickTwice()
+        Dim Start As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler Start.Tick, Sub()
+                                   Start.Dispose()
+                                   Dim Failing As New Button
+                                   AddHandler Failing.Click, Sub() Throw New InvalidOperationException("The click failed")
+                                   App.Main().Controls.Add(Failing)
+                                   Dim Send As Reflection.MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), GetType(Control).Assembly.GetType("System.Windows.Forms.Msg"), GetType(IntPtr), GetType(IntPtr)}, Nothing)
+                                   For Each Choice As DialogResult In {DialogResult.Ignore, DialogResult.Abort}
+                                       ' The mouse's press and release, as the window gets them.
+                                       Made.Answer(Sub() Array.ForEach({&H201, &H202}, Sub(Message) Send.Invoke(Nothing, {Failing.Handle, [Enum].ToObject(Send.GetParameters()(1).ParameterType, Message), IntPtr.Zero, New IntPtr(&H50005)})),
+                                                   Sub(Open)
+                                                       Console.WriteLine(Open.GetType().Name & ": " & String.Join(" ", Open.Controls.OfType(Of Label)().Select(Function(Text) Text.Text)))
+                                                       Open.Controls.OfType(Of Button)().Single(Function(Answer) Answer.DialogResult = Choice).PerformClick()
+                                                   End Sub)
+                                       Console.WriteLine("Going on after " & Choice.ToString())
+                                   Next
+                               End Sub
+        TalroNex.Program.Main()
+    End Sub
+
+    ''' <summary>
+    ''' An exception that a click's handler leaves is shown in the exception dialog .NET shows;
+    ''' after Ignore the program goes on, and Abort (Quit) ends it.
+    ''' </summary>
+    <Fact>
+    Public Sub FailedClickShowsTheExceptionDialogAndQuitEnds()
+        If Child.InParent(Me) Then Return
+        Dim Output As String() = Child.Run("StartTests.FailAClickTwice").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(3, Output.Length)
+        Assert.StartsWith("ThreadExceptionDialog: ", Output(0))
+        Assert.Contains("The click failed", Output(0))
+        Assert.Equal({"Going on after Ignore", Output(0)}, Output.Skip(1))
+    End Sub
+
+    ''' <summary>
     ''' With a user name and password set and automatic login off (Settings > Login), the login
     ''' window that File > Log out shows refuses a wrong password, with its message and the main
     ''' window hidden, and lets the right one in to a usable main window.
