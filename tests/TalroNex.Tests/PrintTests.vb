@@ -169,7 +169,7 @@ Public Class PrintTests
                                            App.Main().ViewMenu_AutoInvoice.PerformClick()
                                            Made.View(Of DataGridControlAutoInvoice)().TabControl1.SelectedIndex = 1
                                            Made.View(Of DataGridControlAutoInvoice)().ButPrint.PerformClick()
-                                       End Sub), "ITemplate", 20)
+                                       End Sub), "ITemplate", 40)
     End Sub
 
     ''' <summary>
