@@ -47,8 +47,8 @@ Public Class Add_Target
                 Txtmemo.Text = DV(0)("Peop_Note").ToString
                 CheckClosed.Checked = CBool(DV(0)("Peop_CloseYn"))
                 CheckClosed.Tag = CheckClosed.Checked
-                ' The balance shown is the opening balance plus the running balance.
-                LblBalance.Tag = CDec(DV(0)("Peop_BeginBalance")) + CDec(DV(0)("Peop_Balance"))
+                ' Peop_Balance is the whole balance, the opening balance included.
+                LblBalance.Tag = CDec(DV(0)("Peop_Balance"))
                 LblBalance.Text = CheckNegative(LblBalance.Tag)
 
                 FillInPyament(DV(0)("HW_Id").ToString)

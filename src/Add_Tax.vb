@@ -221,7 +221,7 @@ Public Class Add_Tax
                            ' If no entry qualifies, the line keeps its stored tax and adds nothing
                            ' to TaxTotal.
                            For kkn = mydvTaxDate.Count - 1 To 0 Step -1
-                              If mydvTaxDate(kkn).Item("Tax_Date").ToString > dvRec(iin).Item("Rec_Date").ToString Then Exit For
+                              If mydvTaxDate(kkn).Item("Tax_Date").ToString > dvRec(iin).Item("Rec_Date").ToString Then Continue For
                               ' RD_Total includes tax, so the tax is backed out: 110 at a rate of
                               ' 0.10 gives 110 / 1.1 * 0.1 = 10.
                               TotalPersen = (CDec(dvRecD(jjn).Item("RD_Total")) / (1 + CDec(mydvTaxDate(kkn).Item("Tax_Persen")))) * CDec(mydvTaxDate(kkn).Item("Tax_Persen"))
@@ -229,13 +229,15 @@ Public Class Add_Tax
                               CmdUDD.Parameters("@Rec_Id").Value = dvRec(iin).Item("Rec_Id").ToString
                               CmdUDD.Parameters("@RD_Id").Value = dvRecD(jjn).Item("RD_Id").ToString
                               CmdUDD.ExecuteNonQuery()
-                              TaxTotal = TaxTotal + TotalPersen
+                              ' RD_Tax is kept without its sign; an expense line's tax is
+                              ' taken off the receipt's tax.
+                              TaxTotal = TaxTotal + IIf(CBool(dvRecD(jjn).Item("RD_RecOrExp")), TotalPersen, -TotalPersen)
                               Exit For
                            Next
                         Else
                            ' Lines under other taxes keep their stored tax but still count toward
                            ' the receipt total.
-                           TaxTotal = TaxTotal + CDec(dvRecD(jjn).Item("RD_Tax"))
+                           TaxTotal = TaxTotal + IIf(CBool(dvRecD(jjn).Item("RD_RecOrExp")), CDec(dvRecD(jjn).Item("RD_Tax")), -CDec(dvRecD(jjn).Item("RD_Tax")))
                         End If
                      Next
                   End If

@@ -53,6 +53,9 @@ Public Class BeforeAddProperty
         TxtName.Text = TxtName.Text.Trim
         TxtId.Text = TxtId.Text.Trim
         TxtLandlord.Text = TxtLandlord.Text.Trim
+        ' A typed room count may not have reached Value yet (Mono); it is taken from the text as
+        ' the box itself would take it, within its bounds.
+        UnitNumber.Value = Math.Max(UnitNumber.Minimum, Math.Min(UnitNumber.Maximum, CDec(Val(UnitNumber.Text))))
         If TxtName.Text = "" Or TxtId.Text = "" Or TxtLandlord.Text = "" Then InsertString = My.Resources.MsgBoxGeneral.String5 + vbCrLf + vbCrLf
         Dim CheckDv As New DataView(TheDataSet.Tables("H"))
         If CheckDv.Count > 0 Then

@@ -130,7 +130,7 @@ Public Class PreView_Email
                 TheBodyString = TheBodyString & "<td width='100px'>" & DataGridView1.Rows(I).Cells("TheDate").Value & "</td>"
                 TheBodyString = TheBodyString & "<td width='100px'>" & DataGridView1.Rows(I).Cells("PropertyArea").Value & "</td>"
                 TheBodyString = TheBodyString & "<td width='150px'>" & DataGridView1.Rows(I).Cells("TheReference").Value & "</td>"
-                TheBodyString = TheBodyString & "<td width='150px'>" & TheDataSet.Tables("S").Rows(0).Item("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells("Amount").Value & "</td>"
+                TheBodyString = TheBodyString & "<td width='150px'>" & DataGridView1.Rows(I).Cells("Amount").Value & "</td>"
                 TheBodyString = TheBodyString & "<td width='300px'>" & DataGridView1.Rows(I).Cells("Memo").Value & "</td>"
                 TheBodyString = TheBodyString & "</tr>"
             Next

@@ -885,9 +885,10 @@ Partial Public Class ReceivAble
     End Sub
 
     Private Sub DataGridView1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
-        ' Recounts when a tick box is clicked. The commit in CurrentCellDirtyStateChanged makes
-        ' the new tick value visible to CountingAmount.
+        ' Recounts when a tick box is clicked. The tick is committed first: under Mono this comes
+        ' before any commit in CurrentCellDirtyStateChanged, and CountingAmount reads Value.
         If e.ColumnIndex = 5 Then
+            DataGridView1.CommitEdit(DataGridViewDataErrorContexts.Commit)
             CountingAmount()
         End If
     End Sub

@@ -433,6 +433,9 @@ Partial Public Class Received
             ' deposit.
             If P(CombFrom.SelectedIndex).Substring(0, 1) = "T" Then
                 Call FindingBoneDeposit()
+            Else
+                ' Only a tenant's receipt belongs to a lease.
+                HR_Id = ""
             End If
             Call FindingTenantBalance()
         End If

@@ -2,8 +2,10 @@ Imports System.Drawing.Printing
 Partial Public Class Received
     Inherits System.Windows.Forms.Form
 
-    Private Sub TxtTruly_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTruly.GotFocus
-
+    Private Sub TxtTruly_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTruly.GotFocus, TxtTruly.Click
+        ' A mouse press waits for its Click: under Mono a dialog opened while the button is still
+        ' down leaves this box holding the mouse, and every later click comes back to it.
+        If Control.MouseButtons <> MouseButtons.None Then Exit Sub
 
         If CombFrom.Items.Count = 0 OrElse CombHouse.Items.Count = 0 Then
             ButSave.Focus()

@@ -440,11 +440,10 @@ Public Class Settlement
             dv_P.RowFilter = ""
             If dv_P.Count > 0 Then
                 For i As Integer = 0 To dv_P.Count - 1
-                    ' People carry forward as begin + balance into both fields. For example, begin
-                    ' 100 and balance 20 give 120 and 120. This differs from the tenant rule
-                    ' above.
-                    Newcommand_Pupdate.Parameters("@Peop_BeginBalance").Value = CDec(dv_P(i)("Peop_BeginBalance")) + CDec(dv_P(i)("Peop_Balance"))
-                    Newcommand_Pupdate.Parameters("@Peop_Balance").Value = CDec(dv_P(i)("Peop_BeginBalance")) + CDec(dv_P(i)("Peop_Balance"))
+                    ' People carry forward as tenants do: the current balance becomes the new begin
+                    ' balance, and Peop_Balance is written back unchanged.
+                    Newcommand_Pupdate.Parameters("@Peop_BeginBalance").Value = CDec(dv_P(i)("Peop_Balance"))
+                    Newcommand_Pupdate.Parameters("@Peop_Balance").Value = CDec(dv_P(i)("Peop_Balance"))
                     Newcommand_Pupdate.Parameters("@Peop_Id").Value = dv_P(i)("Peop_Id").ToString
                     Newcommand_Pupdate.ExecuteNonQuery()
                 Next

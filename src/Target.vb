@@ -27,9 +27,8 @@ Public Class Target
                 Else
                     DataGridView1.Rows(rowIndex).Cells("Peop_CloseYn").Value = ""
                 End If
-                ' The shown balance is opening balance plus running balance, for example 100 +
-                ' 25.50 = 125.50.
-                Dim bal As Decimal = CDec(dv_list(cnt).Item("Peop_BeginBalance")) + CDec(dv_list(cnt).Item("Peop_Balance"))
+                ' Peop_Balance is the whole balance, the opening balance included.
+                Dim bal As Decimal = CDec(dv_list(cnt).Item("Peop_Balance"))
                 DataGridView1.Rows(rowIndex).Cells("Balance").Value = bal
                 DataGridView1.Rows(rowIndex).Cells("DeleteYN").Value = dv_list(cnt).Item("Peop_DeleteYN")
             Next

@@ -81,6 +81,31 @@ Friend Module Made
         Dialog.AcceptButton.PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Clicks the middle of Area of the control (all of it when none is given) with the pointer,
+    ''' as a user does: xdotool presses and releases the left button there on the display, and the
+    ''' window's loop takes the events as they come, for a second after. That loop is DoEvents,
+    ''' which raises no Idle, nor does a dialog's loop inside it; a timer raises Idle there, so that
+    ''' Dialogs answers a window the click opens. The window clicked must stay open: a dialog that
+    ''' disposes itself while DoEvents takes the events in leaves its ShowDialog waiting (Mono).
+    ''' </summary>
+    Public Sub Click(ByVal Target As Control, Optional ByVal Area As Drawing.Rectangle = Nothing)
+        If Area.IsEmpty Then Area = Target.ClientRectangle
+        Dim At As Drawing.Point = Target.PointToScreen(New Drawing.Point(Area.X + Area.Width \ 2, Area.Y + Area.Height \ 2))
+        Using Pointer As Process = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & At.X & " " & At.Y & " click 1") With {.UseShellExecute = False})
+            Pointer.WaitForExit()
+        End Using
+        Using Idle As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler Idle.Tick, Sub() Application.RaiseIdle(EventArgs.Empty)
+            Idle.Start()
+            Dim Settled As Date = Now.AddSeconds(1)
+            Do While Now < Settled
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+        End Using
+    End Sub
+
     ''' <summary>The main window's docked view of type T.</summary>
     Public Function View(Of T As Control)() As T
         Return App.Main().SplitContainer1.Panel2.Controls.OfType(Of T)().First()
@@ -110,7 +135,10 @@ Public Class ExportTests
         AssertHolds("Due.doc", Shown(List.DGV_Rental), "250.00")
     End Sub
 
-    ''' <summary>The reminder's Word export holds the unpaid invoice and rent it shows.</summary>
+    ''' <summary>
+    ''' The reminder's Word export holds the unpaid invoice and rent it shows; with the rent's tick
+    ''' clicked off, it holds the invoice alone and the balance of it alone.
+    ''' </summary>
     <Fact>
     Public Sub RemindersExportToWord()
         If Child.InParent(Me) Then Return
@@ -119,6 +147,12 @@ Public Class ExportTests
         Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
         Made.Answer(Sub() Reminder.ButExport.PerformClick(), SaveAs("Reminder.doc"))
         AssertHolds("Reminder.doc", Shown(Reminder.DataGridView1), "180.00", "Rent Due")
+        Dim Rent As Integer = Reminder.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(Row) Row.Cells("TheReference").Value = "Rent Due").Index
+        Made.Click(Reminder.DataGridView1, Reminder.DataGridView1.GetCellDisplayRectangle(Reminder.DataGridView1.Columns("CheckPrint").Index, Rent, False))
+        Made.Answer(Sub() Reminder.ButExport.PerformClick(), SaveAs("Reminder.doc"))
+        Dim Doc As String = File.ReadAllText(Child.Beside("Reminder.doc"))
+        Assert.Contains(Reminder.LblBalanceTitle.Text & ": $180.00 ", Doc)
+        Assert.DoesNotContain("Rent Due", Doc)
     End Sub
 
     ''' <summary>

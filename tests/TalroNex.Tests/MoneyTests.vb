@@ -18,15 +18,17 @@ Public Class MoneyTests
 
     ''' <summary>
     ''' Add > Receive, for the first house and the other party "Others": Add opens Add_Received for
-    ''' one line of Item (an expense when Expense); when Pay, entering the paid amount opens
-    ''' Received_Payment, whose OK pays the lot; then Extra, if any; Save, and MessagePrint's
-    ''' Cancel. Returns the boxes.
+    ''' one line of Item (an expense when Expense); when Pay, a click into the paid amount opens
+    ''' Received_Payment, whose OK pays the lot; then Extra, if any; a click on Save (pressed on a
+    ''' receipt made a template, whose window closes itself then), and MessagePrint's Cancel.
+    ''' Returns the boxes.
     ''' </summary>
     Friend Shared Function NewReceipt(ByVal Item As String, ByVal Amount As String, Optional ByVal Expense As Boolean = False, Optional ByVal Pay As Boolean = True, Optional ByVal Extra As Action(Of Received) = Nothing) As List(Of String)
         Dim Boxes As New List(Of String)
         Modal(Sub() App.Forms.MDI_Main.AddMenu_Receive.PerformClick(),
               Sub(Form)
                   Dim Receipt As Received = Form
+                  Receipt.CombFrom.SelectedIndex = Receipt.CombFrom.FindStringExact("Others")
                   Boxes.AddRange(Modal(Sub() Receipt.ButAddNew.PerformClick(),
                                        Sub(Line)
                                            App.Forms.Add_Received.CombPurpose.Text = Item
@@ -34,9 +36,10 @@ Public Class MoneyTests
                                            App.Forms.Add_Received.TxtAmount.Text = Amount
                                            App.Forms.Add_Received.SaveBut.PerformClick()
                                        End Sub))
-                  If Pay Then Modal(Sub() Receipt.TxtTruly.Focus(), Sub(Payment) App.Forms.Received_Payment.Button3.PerformClick())
+                  If Pay Then Modal(Sub() Made.Click(Receipt.TxtTruly), Sub(Payment) App.Forms.Received_Payment.Button3.PerformClick())
                   If Extra IsNot Nothing Then Extra(Receipt)
-                  Boxes.AddRange(Modal(Sub() Receipt.ButSave.PerformClick(), Sub(Print) App.Forms.MessagePrint.CancelBut.PerformClick()))
+                  Boxes.AddRange(Modal(Sub() If Receipt.TemplateSaveYN Then Receipt.ButSave.PerformClick() Else Made.Click(Receipt.ButSave),
+                                       Sub(Print) CType(Print, MessagePrint).CancelBut.PerformClick()))
                   Receipt.ButCancel.PerformClick()
               End Sub)
         Return Boxes
@@ -134,18 +137,18 @@ Public Class MoneyTests
     End Function
 
     ''' <summary>
-    ''' Add > Receive opens Received for the first house; a line and its payment are entered and
-    ''' saved as a receipt from the other party "Others": Rec, RecD, RecP and AN.mta get it, and
-    ''' the balance is zero.
+    ''' Add > Receive opens Received for the first house, let to a tenant; a line and its payment
+    ''' are entered and saved as a receipt from the other party "Others": Rec, RecD, RecP and
+    ''' AN.mta get it, without the tenant's lease, and the balance is zero.
     ''' </summary>
     <Fact>
     Public Sub RecordsAReceiptWithItsLineAndPayment()
         If Child.InParent(Me) Then Return
-        App.Main()
-        Dim House As String = AddHouse("Elm Court")
+        Made.Tenant()
+        Dim House As String = TheDataSet.Tables("H").Rows(0)("House_Id")
         Assert.Empty(NewReceipt("Management Fee", "120"))
         Dim Rec As DataRow = TheDataSet.Tables("Rec").Rows.Cast(Of DataRow)().Single()
-        Assert.Equal({"Rec000001", "Others", House, Format(Today, "yyyy\/MM\/dd")}, {Rec("Rec_Id"), Rec("Rec_From"), Rec("House_Id"), Rec("Rec_Date")})
+        Assert.Equal({"Rec000001", "Others", House, Format(Today, "yyyy\/MM\/dd"), ""}, {Rec("Rec_Id"), Rec("Rec_From"), Rec("House_Id"), Rec("Rec_Date"), Rec("HR_Id").ToString()})
         Assert.Equal({120D, 0D, 120D, 0D}, {CDec(Rec("Rec_Received")), CDec(Rec("Rec_Expend")), CDec(Rec("Rec_Truly")), CDec(Rec("Rec_Balance"))})
         Dim Line As DataRow = TheDataSet.Tables("RecD").Select("Rec_Id='Rec000001'").Single()
         Assert.Equal({"PP_ManageFee", "120"}, {Line("PP_Id"), CDec(Line("RD_Amount")).ToString("0")})
@@ -281,8 +284,8 @@ Public Class MoneyTests
     ''' <summary>
     ''' Edit > Tax opens Tax; Add_Tax saves a 10% rate in force from the earliest date. Edited to
     ''' 20%, MessageTax asks from when (today): the rate is added to its history and the lines
-    ''' taxed at it from then on are taxed again, each receipt's tax from its own lines; Add_Tax
-    ''' opens again usable.
+    ''' taxed at it are taxed again at the rate of their receipt's date, each receipt's tax from its
+    ''' own lines, an expense's taken off (also under another tax, VAT); Add_Tax opens again usable.
     ''' </summary>
     <Fact>
     Public Sub AddsATaxRateAndChangesItFromADate()
@@ -293,9 +296,13 @@ Public Class MoneyTests
         Dim GST As String = TheDataSet.Tables("Tax").Select("Tax_Name='GST'").Single()("Tax_Id")
         Assert.Equal({"1753/01/01", "0.1"}, {TheDataSet.Tables("TaxDate").Select("Tax_Id='" & GST & "'").Single()("Tax_Date"), TheDataSet.Tables("TaxDate").Select("Tax_Id='" & GST & "'").Single()("Tax_Persen").ToString()})
         SetItemTax("Management Fee", "GST")
-        NewReceipt("Management Fee", "110")
+        AddToList(App.Forms.MDI_Main.EditMenu_Tax, "CancelBut", "VAT", Sub(Form) App.Forms.Add_Tax.TxtPersent.Text = "10")
+        SetItemTax("Repair and Maintenance", "VAT")
+        NewReceipt("Management Fee", "110", Extra:=Sub(Receipt) Receipt.DateTimePicker1.Value = Today.AddDays(-1))
         NewReceipt("Management Fee", "220")
-        Assert.Equal({10D, 20D}, TheDataSet.Tables("Rec").Select("", "Rec_Id").Select(Function(R) CDec(R("Rec_Tax"))))
+        NewReceipt("Management Fee", "330", Expense:=True, Pay:=False)
+        NewReceipt("Repair and Maintenance", "110", Expense:=True, Pay:=False)
+        Assert.Equal({10D, 20D, -30D, -10D}, TheDataSet.Tables("Rec").Select("", "Rec_Id").Select(Function(R) CDec(R("Rec_Tax"))))
         Dim Edit = Sub(Rate As String)
                        InList(App.Forms.MDI_Main.EditMenu_Tax,
                               Sub(List)
@@ -313,8 +320,8 @@ Public Class MoneyTests
         Edit("20")
         Assert.Equal({"0.1", "0.2"}, TheDataSet.Tables("TaxDate").Select("Tax_Id='" & GST & "'", "NoId").Select(Function(R) R("Tax_Persen").ToString()))
         Assert.Equal(Format(Today, "yyyy\/MM\/dd"), TheDataSet.Tables("TaxDate").Select("Tax_Id='" & GST & "'", "NoId").Last()("Tax_Date"))
-        Assert.Equal({18.33D, 36.67D}, TheDataSet.Tables("RecD").Select("", "Rec_Id").Select(Function(R) CDec(R("RD_Tax"))))
-        Assert.Equal({18.33D, 36.67D}, TheDataSet.Tables("Rec").Select("", "Rec_Id").Select(Function(R) CDec(R("Rec_Tax"))))
+        Assert.Equal({10D, 36.67D, 55D, 10D}, TheDataSet.Tables("RecD").Select("", "Rec_Id").Select(Function(R) CDec(R("RD_Tax"))))
+        Assert.Equal({10D, 36.67D, -55D, -10D}, TheDataSet.Tables("Rec").Select("", "Rec_Id").Select(Function(R) CDec(R("Rec_Tax"))))
         Edit("20")
     End Sub
 
@@ -396,6 +403,16 @@ Public Class MoneyTests
               Sub(Form) Modal(Sub() App.Forms.Settlement.ButSave.PerformClick(), Result:=DialogResult.Yes))
     End Sub
 
+    ''' <summary>File > Yearly's Settlement once more, on the databases kept in the folder Closed.</summary>
+    Public Shared Sub CloseTheYearAgain()
+        For Each Kept As String In Directory.GetFiles(Child.Beside("Closed"))
+            File.Copy(Kept, Child.Beside(Path.GetFileName(Kept)), True)
+        Next
+        App.Main()
+        Modal(Sub() App.Forms.MDI_Main.FileMenu_Yearly.PerformClick(),
+              Sub(Form) Modal(Sub() App.Forms.Settlement.ButSave.PerformClick(), Result:=DialogResult.Yes))
+    End Sub
+
     ''' <summary>Runs the sqlite3 program on a database file beside the program; returns its output lines.</summary>
     Friend Shared Function Sql(ByVal Database As String, ByVal Query As String) As String()
         Dim Info As New ProcessStartInfo("sqlite3", """" & Child.Beside(Database) & """ """ & Query & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
@@ -409,8 +426,10 @@ Public Class MoneyTests
     ''' <summary>
     ''' File > Yearly closes the period: the settled receipts (balance 0, paid in the period) and
     ''' the period's transfers are deleted, the unpaid one stays; account balances become begin +
-    ''' received - paid + transfers in - out, the others' balances begin + balance; S.BeginDate is
-    ''' the period's end; NewPiror and the period's archive tables record it; the program ends.
+    ''' received - paid + transfers in - out, the others' begin balances their balances; S.BeginDate
+    ''' is the period's end; NewPiror and the period's archive tables record it; the program ends.
+    ''' Edit > Target and its edit window then show the others' balance as it is, and keep it when
+    ''' saved; a second close leaves it as it is.
     ''' </summary>
     <Fact>
     Public Sub ClosesTheYear()
@@ -432,5 +451,24 @@ Public Class MoneyTests
         Dim House As String = TheDataSet.Tables("H").Rows(0)("House_Id")
         Assert.Equal({"PP_Account|30.0|0.0", "PP_ManageFee|120.0|0.0"}, Sql("RentalGuyP.mta", "select PP_Id, " & House & "ReceivedAmount, " & House & "ExpendAmount from [" & Period & "PP] where " & House & "ReceivedAmount <> 0 order by PP_Id"))
         Assert.Equal({"Cash|150.0|0.0"}, Sql("RentalGuyP.mta", "select How_Name, ReceivedAmount, ExpendAmount from [" & Period & "How]"))
+        InList(App.Forms.MDI_Main.EditMenu_Target,
+               Sub(List)
+                   Dim Parties As Target = List
+                   Dim Row As DataGridViewRow = Parties.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(R) R.Cells("Peop_Id").Value = "Others")
+                   Assert.Equal(30D, CDec(Row.Cells("Balance").Value))
+                   Parties.DataGridView1.ClearSelection()
+                   Row.Selected = True
+                   Modal(Sub() Parties.ButEdit.PerformClick(),
+                         Sub(Form)
+                             Assert.Equal(30D, CDec(App.Forms.Add_Target.LblBalance.Tag))
+                             App.Forms.Add_Target.SaveBut.PerformClick()
+                         End Sub)
+               End Sub, "CancelBut")
+        Directory.CreateDirectory(Child.Beside("Closed"))
+        For Each Database As String In Directory.GetFiles(Child.Beside(""), "*.mta")
+            File.Copy(Database, Path.Combine(Child.Beside("Closed"), Path.GetFileName(Database)), True)
+        Next
+        Child.Run("MoneyTests.CloseTheYearAgain")
+        Assert.Equal({"30|30"}, Sql("RentalGuyD.mta", "select Peop_BeginBalance, Peop_Balance from P where Peop_Id = 'Others'"))
     End Sub
 End Class

@@ -65,7 +65,8 @@ Public Class OutsideTests
 
     ''' <summary>
     ''' The reminder's E-mail button opens PreView_Email with the ticked invoices; its Send delivers
-    ''' the reminder through the SMTP server of table S to the tenant, with the amount owed.
+    ''' the reminder through the SMTP server of table S to the tenant, with the amount owed, each
+    ''' amount with one currency sign.
     ''' </summary>
     <Fact>
     Public Sub ReminderEmailReachesTheTenant()
@@ -77,7 +78,7 @@ Public Class OutsideTests
         Dim Mail() As String = Delivered(Sub() Boxes = Made.Answer(Sub() Reminder.ButEMail.PerformClick(), Sub(Open) CType(Open, PreView_Email).Button2.PerformClick()))
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String19}, Boxes.Texts)
         Assert.Matches("(?m)^To: .*<ann@example\.com>", Mail(0))
-        Assert.Contains("180.00", Text.Encoding.UTF8.GetString(Convert.FromBase64String(Mail(1))))
+        Assert.Contains(">$180.00<", Text.Encoding.UTF8.GetString(Convert.FromBase64String(Mail(1))))
     End Sub
 
     ''' <summary>

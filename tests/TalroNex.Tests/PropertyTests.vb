@@ -36,8 +36,8 @@ Public Class PropertyTests
 
     ''' <summary>
     ''' The toolbar's Property button opens BeforeAddProperty; saving a name, a landlord and two
-    ''' units writes the house, its landlord and two rooms, and puts the house at the top of the
-    ''' property tree with its four child nodes.
+    ''' units typed into the box writes the house, its landlord and two rooms, and puts the house
+    ''' at the top of the property tree with its four child nodes.
     ''' </summary>
     <Fact>
     Public Sub AddsAPropertyWithItsLandlordAndRooms()
@@ -48,7 +48,7 @@ Public Class PropertyTests
                                      Sub(Form)
                                          Dim House As BeforeAddProperty = Form
                                          House.TxtName.Text = "Elm Court" : House.TxtLandlord.Text = "Ann Owner"
-                                         House.UnitNumber.Value = 2
+                                         House.UnitNumber.Text = "2"
                                          House.SaveBut.PerformClick()
                                      End Sub)
         Assert.Empty(Boxes)
