@@ -411,6 +411,11 @@ Public Class MoneyTests
         NewReceipt("Credit", "30")
         NewReceipt("Repair and Maintenance", "80", Expense:=True, Pay:=False)
         NewTransfer("50")
+        Settle()
+    End Sub
+
+    ''' <summary>File > Yearly's Settlement for today, answered Yes.</summary>
+    Private Shared Sub Settle()
         Modal(Sub() App.Forms.MDI_Main.FileMenu_Yearly.PerformClick(),
               Sub(Form) Modal(Sub() App.Forms.Settlement.ButSave.PerformClick(), Result:=DialogResult.Yes))
     End Sub
@@ -421,8 +426,7 @@ Public Class MoneyTests
             File.Copy(Kept, Child.Beside(Path.GetFileName(Kept)), True)
         Next
         App.Main()
-        Modal(Sub() App.Forms.MDI_Main.FileMenu_Yearly.PerformClick(),
-              Sub(Form) Modal(Sub() App.Forms.Settlement.ButSave.PerformClick(), Result:=DialogResult.Yes))
+        Settle()
     End Sub
 
     ''' <summary>Runs the sqlite3 program on a database file beside the program; returns its output lines.</summary>

@@ -60,20 +60,29 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' With no backups yet, File > Backup's automatic settings open Setting_Backup, which Setting
+    ''' fills before its Save.
+    ''' </summary>
+    Private Shared Sub SetAutoBackup(ByVal Setting As Action(Of Setting_Backup))
+        NoBackups()
+        Made.Answer(Sub() App.Main().FileMenu_Backup.PerformClick(), Sub(Open)
+                                                                        If TypeOf Open Is Backup Then CType(Open, Backup).Button1.PerformClick() : Open.Close() : Return
+                                                                        Setting(Open)
+                                                                        CType(Open, Setting_Backup).SaveBut.PerformClick()
+                                                                    End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Backup's automatic settings (Setting_Backup) are saved to S and in force at once; with a
     ''' backup every time and two kept, AutoBackup keeps only the two newest backup folders.
     ''' </summary>
     <Fact>
     Public Sub AutoBackupKeepsAsManyBackupsAsSet()
         If Child.InParent(Me) Then Return
-        NoBackups()
-        Made.Answer(Sub() App.Main().FileMenu_Backup.PerformClick(), Sub(Open)
-                                                                        If TypeOf Open Is Backup Then CType(Open, Backup).Button1.PerformClick() : Open.Close() : Return
-                                                                        Dim Auto As Setting_Backup = Open
-                                                                        Auto.RadioBackOnLogout.Checked = True
-                                                                        Auto.NumUDBackKeep.Value = 2
-                                                                        Auto.SaveBut.PerformClick()
-                                                                    End Sub)
+        SetAutoBackup(Sub(Auto)
+                          Auto.RadioBackOnLogout.Checked = True
+                          Auto.NumUDBackKeep.Value = 2
+                      End Sub)
         Assert.Equal(New Object() {True, 2}, {TheDataSet.Tables("S").Rows(0)("AutoBackupEveryTime"), CInt(TheDataSet.Tables("S").Rows(0)("KeepBackUp"))})
         For i As Integer = 1 To 3
             AutoBackup()
@@ -88,13 +97,10 @@ Public Class SystemTests
     <Fact>
     Public Sub AutoBackupEveryFewDaysBacksUpOnceInThem()
         If Child.InParent(Me) Then Return
-        NoBackups()
-        Made.Answer(Sub() App.Main().FileMenu_Backup.PerformClick(), Sub(Open)
-                                                                        If TypeOf Open Is Backup Then CType(Open, Backup).Button1.PerformClick() : Open.Close() : Return
-                                                                        CType(Open, Setting_Backup).RadioBakcupRegular.Checked = True
-                                                                        CType(Open, Setting_Backup).NumUDBackupDay.Value = 2
-                                                                        CType(Open, Setting_Backup).SaveBut.PerformClick()
-                                                                    End Sub)
+        SetAutoBackup(Sub(Auto)
+                          Auto.RadioBakcupRegular.Checked = True
+                          Auto.NumUDBackupDay.Value = 2
+                      End Sub)
         AutoBackup()
         Assert.Equal(2, Backups(Child.Beside("")).Length)
         AutoBackup()
