@@ -298,9 +298,9 @@ Partial Public Class HistoryJournal
                     Next
                     CombName.SelectedIndex = 0
                 Else
-                    ' With no yearly period there is nothing to pick. The form is disposed right
-                    ' after the message, and the remaining Load steps still follow.
-                    MsgBox(My.Resources.MsgBoxGeneral.String81, MsgBoxStyle.Information, "ALVERO RentalGuy Message") : Me.Dispose()
+                    ' With no yearly period there is nothing to pick. No report window follows the
+                    ' message: the form disposes itself once ShowDialog runs it, as its Close button does.
+                    MsgBox(My.Resources.MsgBoxGeneral.String81, MsgBoxStyle.Information, "ALVERO RentalGuy Message") : BeginInvoke(New MethodInvoker(AddressOf Dispose))
                 End If
             Case 70
                 Text = MDI_Main.ReportMenu_70.Text

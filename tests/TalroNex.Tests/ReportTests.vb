@@ -50,4 +50,29 @@ Public Class ReportTests
         Assert.NotEqual(Before, Chart.LblReceive.BackColor.ToArgb())
         Assert.Equal(Chart.LblReceive.BackColor.ToArgb(), TheDataSet.Tables("S").Rows(0)("AnalyzeColourReceive"))
     End Sub
+
+    ''' <summary>
+    ''' With no year-end close made, Report > Income Statement says no settled period was found and
+    ''' opens no window, leaving none behind; Report > Income and Expense Summary then opens.
+    ''' </summary>
+    <Fact>
+    Public Sub IncomeStatementWithNoSettledPeriodOpensNoWindow()
+        If Child.InParent(Me) Then Return
+        Dim Main As MDI_Main = App.Main()
+        Dim Statement As HistoryJournal = App.Forms.HistoryJournal
+        Dim Others As New List(Of String)
+        Dim Boxes As Dialogs = Made.Answer(Sub() Main.ReportMenu_60.PerformClick(), Sub(Open)
+                                                                                      Others.Add(Open.Name)
+                                                                                      Open.Close()
+                                                                                  End Sub)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String81}, Boxes.Texts)
+        Assert.Empty(Others)
+        Assert.True(Statement.IsDisposed)
+        Dim Title As String = ""
+        Made.Answer(Sub() Main.ReportMenu_10.PerformClick(), Sub(Open)
+                                                                Title = Open.Text
+                                                                CType(Open, HistoryJournal).CancelBut.PerformClick()
+                                                            End Sub)
+        Assert.Equal(Main.ReportMenu_10.Text, Title)
+    End Sub
 End Class
