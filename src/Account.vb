@@ -176,6 +176,7 @@ Public Class Account
             GetAccount()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "AC_BULBC" & vbNewLine & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
+            Exit Sub
         Finally
             strConn.Close()
             OleDbCommand1.Dispose()
@@ -231,6 +232,7 @@ Public Class Account
             GetAccount()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "AC_BDLBC" & vbNewLine & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
+            Exit Sub
         Finally
             strConn.Close()
             OleDbCommand1.Dispose()

@@ -110,11 +110,12 @@ Public Class PaymentType
                 Next i
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "PT_BULBC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 cmd.Dispose()
                 ' GetPaymentType is in Finally, so it also runs after a failed update. The grid
-                ' row below is moved in either case.
+                ' row below is moved only when the update succeeded.
                 Call GetPaymentType()
             End Try
 
@@ -171,6 +172,7 @@ Public Class PaymentType
                 Next i
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "PT_BDLBC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 cmd.Dispose()

@@ -105,6 +105,7 @@ Public Class Purpose
                 Next
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "PP_BULBC" & vbCrLf & ex.Message, vbCritical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 SqlCmd.Dispose()
@@ -155,6 +156,7 @@ Public Class Purpose
                 Next
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "PP_BDLBC" & vbCrLf & ex.Message, vbCritical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 SqlCmd.Dispose()
