@@ -198,7 +198,9 @@ Public Class AccountTransfer
             Dim AllStartData() As String = Nothing
             Try
                 AllStartData = System.IO.File.ReadAllLines(Application.StartupPath & "\AN.mta")
+            Catch
             Finally
+                If AllStartData Is Nothing OrElse AllStartData.Length < 2 Then ReDim Preserve AllStartData(1)
                 ' The second line of AN.mta keeps the last id used. CleanDataRow reads it back to
                 ' offer the next id.
                 AllStartData(1) = TxtId.Text
@@ -225,7 +227,7 @@ Public Class AccountTransfer
         ElseIf TxtId.Text.Trim <> UpdateId Then
             Dim Dv As New DataView(TheDataSet.Tables("Tran"))
             Dv.RowFilter = "Tran_Id='" & TxtId.Text.Replace("'", "''") & "'"
-            If Dv.Count > 1 Then
+            If Dv.Count > 0 Then
                 CheckingMeg &= My.Resources.MsgBoxGeneral.String64 & vbCrLf & vbCrLf
             End If
             Dv.Dispose()
@@ -235,7 +237,8 @@ Public Class AccountTransfer
             Return False
         End If
 
-        Dim cmdA As New OleDb.OleDbCommand("UPDATE [Tran] SET Tran_Date=@tran_Date, Tran_FromAccount=@Tran_FromAccount, Tran_ToAccount=@Tran_ToAccount, Tran_Memo=@Tran_Memo, Tran_Amount=@Tran_Amount WHERE [Tran_Id] = @Tran_Id", strConnA)
+        Dim cmdA As New OleDb.OleDbCommand("UPDATE [Tran] SET Tran_Id=@New_Id, Tran_Date=@tran_Date, Tran_FromAccount=@Tran_FromAccount, Tran_ToAccount=@Tran_ToAccount, Tran_Memo=@Tran_Memo, Tran_Amount=@Tran_Amount WHERE [Tran_Id] = @Tran_Id", strConnA)
+        cmdA.Parameters.Add(New OleDbParameter("@New_Id", CType(TxtId.Text, String)))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Date", Format(DateTimePicker1.Value, "yyyy\/MM\/dd")))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_FromAccount", CType(Account(CombAccountFrom.SelectedIndex), String)))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_ToAccount", CType(Account(CombAccountTo.SelectedIndex), String)))
