@@ -46,10 +46,10 @@ Public Class Add_Account
                 TxtNumber.Text = MyView(0)("ACC_Number").ToString
                 TxtName.Text = MyView(0)("ACC_Name").ToString
                 Txtmemo.Text = MyView(0)("ACC_Detail").ToString
-                CheckClosed.Checked = MyView(0)("ACC_CloseYn")
                 ' Holds the saved closed state, so the closing check fires only when the box moves
                 ' away from what is stored.
-                CheckClosed.Tag = CheckClosed.Checked
+                CheckClosed.Tag = CBool(MyView(0)("ACC_CloseYn"))
+                CheckClosed.Checked = CheckClosed.Tag
                 ' Tag holds the Decimal balance that gets saved. Text is only its display form.
                 TxtBalance.Tag = Rounding45(MyView(0)("ACC_Balance"))
                 TxtBalance.Text = CheckNegative(TxtBalance.Tag)

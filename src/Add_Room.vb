@@ -70,8 +70,8 @@ Public Class Add_Room
                 TxtName.Tag = DVR(IndexR).Item("Room_name").ToString
                 TxtName.Text = DVR(IndexR).Item("Room_name").ToString
                 Txtmemo.Text = DVR(IndexR).Item("Room_Memo").ToString
-                CheckClosed.Checked = DVR(IndexR).Item("Room_CloseYn").ToString
-                CheckClosed.Tag = CheckClosed.Checked
+                CheckClosed.Tag = CBool(DVR(IndexR).Item("Room_CloseYn").ToString)
+                CheckClosed.Checked = CheckClosed.Tag
 
                 TxtRental.Tag = Rounding45(DVR(IndexR).Item("Room_DefaultRental"))
                 TxtRental.Text = FormatNumber(TxtRental.Tag, DecimalsInt)
