@@ -154,8 +154,8 @@ Public Class Add_Equipment
 
     End Function
     ''' <summary>
-    ''' This assigns Me.UpdateId as a side effect, so after it runs the form holds the new record's
-    ''' id.
+    ''' This assigns Me.UpdateId as a side effect, so after it succeeds the form holds the new
+    ''' record's id.
     ''' </summary>
     Private Function AddNewDataRow() As Boolean
         Dim TotalLength As Long = 0
@@ -169,6 +169,7 @@ Public Class Add_Equipment
             ' Ids longer than 30 characters stop the insert with a message and return False.
             If Me.UpdateId.Length > 30 Then
                 MsgBox(My.Resources.MsgBoxGeneral.String65, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Me.UpdateId = ""
                 Return False
             End If
             MyDataview.RowFilter = "Equ_Id='" & UpdateId & "'"
@@ -192,6 +193,7 @@ Public Class Add_Equipment
             AddNewDataRow = True
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "AE_ANDR" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Me.UpdateId = ""
             AddNewDataRow = False
         Finally
             strConn.Close()
