@@ -34,6 +34,7 @@ Public Class Add_HouseInspection
 
         ' The combo index picks the House_Id because H and the list were filled in the same sorted
         ' loop.
+        If CombHouse.SelectedIndex < 0 Then Exit Sub
         FoundingHouseArea(H(CombHouse.SelectedIndex))
 
         Me.Dispose()
