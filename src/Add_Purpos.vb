@@ -66,7 +66,7 @@ Public Class Add_Purpos
         End If
         ' TheFoundId stays 0 when no id matches, so the first open tax is selected in add mode or
         ' when the saved tax is closed.
-        CombTax.SelectedIndex = TheFoundId
+        If CombTax.Items.Count > 0 Then CombTax.SelectedIndex = TheFoundId
         TheDV.Dispose()
     End Sub
 
@@ -82,13 +82,17 @@ Public Class Add_Purpos
         TxtName.Text = TxtName.Text.Trim
         If TxtName.Text = "" Then TheErrorString = My.Resources.MsgBoxGeneral.String5
         If TheErrorString = "" Then
+            Dim TheSaved As Boolean
             If UpdateId = "" Then
                 AddNewDataRow()
+                TheSaved = (UpdateId <> "")
             Else
-                UpdateDataRow()
+                TheSaved = UpdateDataRow()
             End If
-            MDI_Main.CheckforReload()
-            Me.Close()
+            If TheSaved Then
+                MDI_Main.CheckforReload()
+                Me.Close()
+            End If
         Else
             MsgBox(TheErrorString, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
         End If
@@ -118,12 +122,13 @@ Public Class Add_Purpos
         cmdToRun.Parameters.Add(New OleDbParameter("@PP_Id", UpdateId))
         cmdToRun.Parameters.Add(New OleDbParameter("@PP_Name", TxtName.Text))
         cmdToRun.Parameters.Add(New OleDbParameter("@PP_Note", Txtmemo.Text))
-        cmdToRun.Parameters.Add(New OleDbParameter("@Tax_Id", TaxId(CombTax.SelectedIndex)))
+        cmdToRun.Parameters.Add(New OleDbParameter("@Tax_Id", If(CombTax.SelectedIndex >= 0, TaxId(CombTax.SelectedIndex), "")))
         Try
             strConn.Open()
             cmdToRun.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "APP_ANDR" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            UpdateId = ""
         Finally
             cmdToRun.Dispose()
             strConn.Close()
@@ -137,18 +142,20 @@ Public Class Add_Purpos
         Dim cmdToRun As OleDbCommand = New OleDbCommand("Update PP Set PP_Name=@PP_Name,PP_Note=@PP_Note,tax_Id=@Tax_Id where PP_Id=@PP_Id", strConn)
         cmdToRun.Parameters.Add(New OleDbParameter("@PP_Name", TxtName.Text))
         cmdToRun.Parameters.Add(New OleDbParameter("@PP_Note", Txtmemo.Text))
-        cmdToRun.Parameters.Add(New OleDbParameter("@Tax_Id", TaxId(CombTax.SelectedIndex)))
+        cmdToRun.Parameters.Add(New OleDbParameter("@Tax_Id", If(CombTax.SelectedIndex >= 0, TaxId(CombTax.SelectedIndex), "")))
         cmdToRun.Parameters.Add(New OleDbParameter("@PP_Id", UpdateId))
         Try
             strConn.Open()
             cmdToRun.ExecuteNonQuery()
+            UpdateDataRow = True
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "APP_UPDR" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            UpdateDataRow = False
         Finally
             cmdToRun.Dispose()
             strConn.Close()
             GetPurpose()
-            Me.Close()
+            If UpdateDataRow Then Me.Close()
 
 
         End Try
@@ -156,10 +163,10 @@ Public Class Add_Purpos
 
     Private Sub ButAddPP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButAddPP.Click
 
-        Dim CurrentValue As String
+        Dim CurrentValue As String = ""
         ' The id is kept rather than the index because FillInTax rebuilds the list after the tax
         ' dialog, and positions may shift.
-        CurrentValue = TaxId(CombTax.SelectedIndex)
+        If CombTax.SelectedIndex >= 0 Then CurrentValue = TaxId(CombTax.SelectedIndex)
         Tax.ShowDialog()
         FillInTax(CurrentValue)
 
