@@ -49,6 +49,9 @@ Public Class Add_Received
             ' Filling the purpose list selects an item, which runs SpecialItem and may prefill
             ' dates, meter and amount. The stored row values must be set after this call so they
             ' replace that prefill.
+            ' The income/expense flag lives in the Tag of the PP_Id cell, written by RealSave.
+            RadioIncome.Checked = CBool(Received.DataGridView1.Rows(CInt(RD_Id)).Cells("PP_Id").Tag)
+            RadioExpend.Checked = Not RadioIncome.Checked
             Call FillInPurpose(Received.DataGridView1.Rows(CInt(RD_Id)).Cells("PP_Id").Value)
             TxtMetter.Text = Received.DataGridView1.Rows(CInt(RD_Id)).Cells("Metter").Value
             TxtMetter.Tag = CDec(Received.DataGridView1.Rows(CInt(RD_Id)).Cells("Metter").Value)
@@ -59,9 +62,6 @@ Public Class Add_Received
             Me.MTxtDateto.Tag = Received.DataGridView1.Rows(CInt(RD_Id)).Cells("Perior_To").Value
             Me.MTxtDateto.Text = TranslateDateFromDB(Received.DataGridView1.Rows(CInt(RD_Id)).Cells("Perior_To").Value)
             TxtMetter.Text = Received.DataGridView1.Rows(CInt(RD_Id)).Cells("Metter").Value
-            ' The income/expense flag lives in the Tag of the PP_Id cell, written by RealSave.
-            RadioIncome.Checked = CBool(Received.DataGridView1.Rows(CInt(RD_Id)).Cells("PP_Id").Tag)
-            RadioExpend.Checked = Not RadioIncome.Checked
             ' Amounts are stored signed in the grid, negative for expenses, so the dialog shows
             ' and edits the absolute value.
             TxtAmount.Tag = Math.Abs(Received.DataGridView1.Rows(CInt(RD_Id)).Cells("Amount").Tag)
@@ -431,7 +431,7 @@ Public Class Add_Received
         If CombPurpose.Text = "" Then MessageCheRenew &= My.Resources.MsgBoxGeneral.String70 & vbCrLf
         ' This check uses the Tags kept current by the date TextChanged handler, before they are
         ' recomputed below.
-        If RadioIncome.Checked AndAlso PPStr(Me.CombPurpose.SelectedIndex) = "PP_Rental" AndAlso (MTxtDateFrom.Tag = "" Or MTxtDateto.Tag = "") Then
+        If RadioIncome.Checked AndAlso Me.CombPurpose.SelectedIndex >= 0 AndAlso PPStr(Me.CombPurpose.SelectedIndex) = "PP_Rental" AndAlso (MTxtDateFrom.Tag = "" Or MTxtDateto.Tag = "") Then
             MessageCheRenew &= My.Resources.MsgBoxGeneral.String72 & vbCrLf
         End If
         MTxtDateFrom.Tag = TranslateDateForDB(MTxtDateFrom.Text.ToString)
@@ -597,7 +597,7 @@ Public Class Add_Received
         Dim w As DataView
         ' Only rent is priced from the period. For other purposes the amount stays whatever was
         ' typed or prefilled.
-        If PPStr(CombPurpose.SelectedIndex) = "PP_Rental" Then
+        If CombPurpose.SelectedIndex >= 0 AndAlso PPStr(CombPurpose.SelectedIndex) = "PP_Rental" Then
             MTxtDateFrom.Tag = TranslateDateForDB(MTxtDateFrom.Text.ToString)
             MTxtDateto.Tag = TranslateDateForDB(MTxtDateto.Text.ToString)
             If MTxtDateFrom.Tag <> "False" AndAlso MTxtDateto.Tag <> "False" AndAlso MTxtDateFrom.Tag <> "" AndAlso MTxtDateto.Tag <> "" Then
@@ -742,11 +742,11 @@ Public Class Add_Received
     End Sub
 
     Private Sub ButAddPP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButAddPP.Click
-        Dim ThisPP_ID As String
+        Dim ThisPP_ID As String = ""
 
         ' The current purpose id is kept so the same purpose is selected again after the list is
         ' rebuilt. If that purpose was removed, the first item is selected.
-        ThisPP_ID = PPStr(CombPurpose.SelectedIndex)
+        If CombPurpose.SelectedIndex >= 0 Then ThisPP_ID = PPStr(CombPurpose.SelectedIndex)
         Purpose.ShowDialog()
         Call FillInPurpose(ThisPP_ID)
     End Sub
