@@ -79,7 +79,7 @@ Public Class Add_ReceivedMetter
     Private Sub Add_ReceivedMetter_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each obj In Me.Controls
-                obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
+                If obj.Font.Size <> 6.5 Then obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
             Next obj
         End If
     End Sub
