@@ -25,8 +25,8 @@ Public Class Add_ReceivedPayment
         End If
         DateTimePicker1.CustomFormat = TheDataSet.Tables("S").Rows(0).Item("Dateformat")
         If SelectRow = -1 Then
-            FillInPyament("")
             FillInaAccount("")
+            FillInPyament("")
             DateTimePicker1.Value = Today
         Else
             FillInPyament(Received_Payment.DataGridView1.Rows(SelectRow).Cells("Hw_Id").Value)
@@ -84,8 +84,10 @@ Public Class Add_ReceivedPayment
         ' The current method id is kept so the list, once rebuilt after the editor closes,
         ' reselects it.
         If CombHow.SelectedIndex >= 0 Then Id = HW(CombHow.SelectedIndex)
+        Dim AccId As String = ""
+        If CombAccount.SelectedIndex >= 0 Then AccId = A(CombAccount.SelectedIndex)
         PaymentType.ShowDialog()
-        FillInPyament(Id) : FillInaAccount("")
+        FillInPyament(Id) : FillInaAccount(AccId)
     End Sub
 
     Private Sub ButAddH_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButAddH.Click
@@ -186,7 +188,7 @@ Public Class Add_ReceivedPayment
         ' This runs on every paint and changes only the form's direct child controls.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each ctl In Me.Controls
-                ctl.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
+                If ctl.Font.Size <> 6.5 Then ctl.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub
