@@ -94,7 +94,7 @@ Public Class Add_Room
 
         If S = "" Then
             If UpdateId = "" Then
-                If AddNewDataRow() Then Me.Close()
+                If AddNewDataRow() Then Me.Close() Else UpdateId = ""
             Else
                 If UpdateDataRow() Then
                     ' The house and tenant trees are rebuilt only after a rename.
