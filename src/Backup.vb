@@ -51,15 +51,22 @@ Public Class Backup
                 i = i + 1
             Loop While Directory.Exists(BackupPath)
 
-            Directory.CreateDirectory(BackupPath)
-            File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupPath & "\" & "mta1.mta")
-            File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupPath & "\" & "mta2.mta")
-            File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupPath & "\" & "mta3.mta")
-            File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupPath & "\" & "mta4.mta")
-            File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupPath & "\" & "mta5.mta")
-            File.Copy(Application.StartupPath & "\" & "RA.mta", BackupPath & "\" & "mta6.mta")
-            File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupPath & "\" & "mta7.mta")
-            File.Copy(Application.StartupPath & "\" & "AN.mta", BackupPath & "\" & "mta8.mta")
+            Try
+                Directory.CreateDirectory(BackupPath)
+                File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupPath & "\" & "mta1.mta")
+                File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupPath & "\" & "mta2.mta")
+                File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupPath & "\" & "mta3.mta")
+                File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupPath & "\" & "mta4.mta")
+                File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupPath & "\" & "mta5.mta")
+                File.Copy(Application.StartupPath & "\" & "RA.mta", BackupPath & "\" & "mta6.mta")
+                File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupPath & "\" & "mta7.mta")
+                File.Copy(Application.StartupPath & "\" & "AN.mta", BackupPath & "\" & "mta8.mta")
+            Catch ex As Exception
+                PrograssBarMessage.Dispose()
+                If Directory.Exists(BackupPath) Then Directory.Delete(BackupPath, True)
+                MsgBox(My.Resources.MsgBoxGeneral.String31 & "BK_BC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
+            End Try
 
             ' Without a WHERE clause every row of S takes the new path; Load reads only row 0.
             Dim tempCmd As New OleDbCommand("	UPDATE [S]	SET [BackupPath] = @BackupPath", strConn)
