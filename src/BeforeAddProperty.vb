@@ -56,7 +56,7 @@ Public Class BeforeAddProperty
         ' A typed room count may not have reached Value yet (Mono); it is taken from the text as
         ' the box itself would take it, within its bounds.
         UnitNumber.Value = Math.Max(UnitNumber.Minimum, Math.Min(UnitNumber.Maximum, CDec(Val(UnitNumber.Text))))
-        If TxtName.Text = "" Or TxtId.Text = "" Or TxtLandlord.Text = "" Then InsertString = My.Resources.MsgBoxGeneral.String5 + vbCrLf + vbCrLf
+        If TxtName.Text = "" Or TxtId.Text = "" Or TxtLandlord.Text = "" Or ComboManager.SelectedIndex < 0 Then InsertString = My.Resources.MsgBoxGeneral.String5 + vbCrLf + vbCrLf
         Dim CheckDv As New DataView(TheDataSet.Tables("H"))
         If CheckDv.Count > 0 Then
             For i As Integer = 0 To CheckDv.Count - 1
@@ -116,8 +116,15 @@ Public Class BeforeAddProperty
         ' The landlord's id is the house id with an "L" in front.
         InsCMD2.Parameters.Add(New OleDb.OleDbParameter("@Peop_Id", "L" + IdinMe))
         InsCMD2.Parameters.Add(New OleDb.OleDbParameter("@Peop_Name", TxtLandlord.Text))
+        Dim Tran As OleDb.OleDbTransaction = Nothing
+        Dim Saved As Boolean = False
         Try
             strConn.Open()
+            Tran = strConn.BeginTransaction()
+            UpCMD.Transaction = Tran
+            InsCMD.Transaction = Tran
+            InsCMD1.Transaction = Tran
+            InsCMD2.Transaction = Tran
             CheckDv.RowFilter = ""
             For i As Integer = 0 To CheckDv.Count - 1
                 UpCMD.Parameters("@House_Order").Value = CInt(CheckDv(i)("House_Order")) + 1
@@ -128,7 +135,11 @@ Public Class BeforeAddProperty
             InsCMD2.ExecuteNonQuery()
             ' Return inside Try still runs Finally, so with zero units the connection is closed
             ' and the tables reloaded.
-            If UnitNumber.Value = 0 Then Return True
+            If UnitNumber.Value = 0 Then
+                Tran.Commit()
+                Saved = True
+                Return True
+            End If
             '----------Insert Room into Database---------
             Dim LengthString As String = ""
             ' One zero per digit of the unit count. For 12 units the pattern is "00", giving names
@@ -162,6 +173,8 @@ Public Class BeforeAddProperty
                 InsCMD1.ExecuteNonQuery()
             Next
             CheckRDV.Dispose()
+            Tran.Commit()
+            Saved = True
             Return True
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 + "BAP_ANDR1" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
@@ -169,6 +182,12 @@ Public Class BeforeAddProperty
         Finally
             ' Runs on both success and failure, so the house, room and people tables are reloaded
             ' either way.
+            If Tran IsNot Nothing AndAlso Not Saved Then
+                Try
+                    Tran.Rollback()
+                Catch
+                End Try
+            End If
             strConn.Close()
             InsCMD.Dispose()
             InsCMD1.Dispose()
@@ -265,7 +284,7 @@ Public Class BeforeAddProperty
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each crl In Me.Controls
-                    crl.Font = New Font(Me.Font.Name, 6.5)
+                    If crl.Font.Size <> 6.5 Then crl.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

@@ -18,6 +18,7 @@ Namespace Global.System.Data.OleDb
 
         Public Property CommandText As String
         Public ReadOnly Property Parameters As New OleDbParameterCollection
+        Public Property Transaction As OleDbTransaction
         Private ReadOnly Connection As OleDbConnection
 
         Public Sub New(ByVal CommandText As String, ByVal Connection As OleDbConnection)
@@ -35,6 +36,7 @@ Namespace Global.System.Data.OleDb
         ''' <summary>The statement in SQLite's dialect with the parameter values bound in order.</summary>
         Friend Function ToSqlite() As SqliteCommand
             Dim Command As New SqliteCommand(JetWords.Replace(CommandText, AddressOf Translate), Connection.Sqlite)
+            If Transaction IsNot Nothing Then Command.Transaction = Transaction.Sqlite
             For Each Parameter As OleDbParameter In Parameters.InOrder
                 Command.Parameters.Add(New SqliteParameter With {.Value = Parameter.SqliteValue()})
             Next

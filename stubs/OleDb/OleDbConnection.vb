@@ -40,6 +40,34 @@ Namespace Global.System.Data.OleDb
             Sqlite.Close()
         End Sub
 
+        ''' <summary>Needs the connection open; its commands take part once given it as their Transaction.</summary>
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(Sqlite.BeginTransaction())
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Sqlite.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>Writes of its connection that stand or fall together.</summary>
+    Public Class OleDbTransaction
+        Implements IDisposable
+
+        Friend ReadOnly Sqlite As SqliteTransaction
+
+        Friend Sub New(ByVal Sqlite As SqliteTransaction)
+            Me.Sqlite = Sqlite
+        End Sub
+
+        Public Sub Commit()
+            Sqlite.Commit()
+        End Sub
+
+        Public Sub Rollback()
+            Sqlite.Rollback()
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
             Sqlite.Dispose()
         End Sub
