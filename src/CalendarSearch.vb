@@ -99,6 +99,7 @@ Public Class CalendarSearch
                     End If
                 End If
             Next
+            DV.Dispose()
         End If
     End Sub
     Private Sub CalendarSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -133,7 +134,7 @@ Public Class CalendarSearch
         ' On screens above 96 DPI, every control on the form is set to 6.5 pt.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each c As Object In Me.Controls
-                c.Font = New Font(Me.Font.Name, 6.5F)
+                If c.Font.Size <> 6.5 Then c.Font = New Font(Me.Font.Name, 6.5F)
             Next
         End If
     End Sub
