@@ -208,7 +208,7 @@ Public Class Calender
                                 ' CE_Number 0 marks a one-off entry, shown on every day its filter
                                 ' matches. Otherwise it is the repeat step in CE_Unit.
                                 If CInt(viwNews(j2).Item("CE_Number")) = 0 Then
-                                    If Range.Height >= picRec.Height Then
+                                    If Range.Bottom > picRec.Bottom Then
                                         Exit For
                                     End If
                                     ImgBoxPic(viwNews(j2).Item("CE_Type")) = True
@@ -285,7 +285,7 @@ Public Class Calender
                                             blnConDate = False
                                         End If
                                         If blnConDate Then
-                                            If Range.Height < picRec.Height Then
+                                            If Range.Bottom <= picRec.Bottom Then
                                                 ImgBoxPic(viwNews(j2).Item("CE_Type")) = True
                                                 TooltipStr = viwNews(j2).Item("CE_Title").ToString.Replace("<%0%>", TheDataSet.Tables("S").Rows(0)("ReminRental").ToString)
                                                 TooltipStr = TooltipStr.Replace("<%4%>", TheDataSet.Tables("S").Rows(0)("ReminContract").ToString)
@@ -349,6 +349,9 @@ Public Class Calender
         Next
 
         Font6.Dispose()
+        backPic.Dispose()
+        SolidImg.Dispose()
+        AreaImg.Dispose()
 
         formatString.Dispose()
 
