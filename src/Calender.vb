@@ -163,18 +163,7 @@ Public Class Calender
                         ' p2 is the cell date moved back by the reminder lead. ReminUnit 0 means
                         ' days, 1 weeks, 2 months, 3 years and 4 half-years. E.g. Reminday 3 with
                         ' unit 1 turns 2024/03/25 into 2024/03/04.
-                        Select Case CType(TheDataSet.Tables("S").Rows(0)("ReminUnit"), Integer)
-                            Case 0
-                                DateTmp = DateTmp.AddDays(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
-                            Case 1
-                                DateTmp = DateTmp.AddDays(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single) * 7)
-                            Case 2
-                                DateTmp = DateTmp.AddMonths(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
-                            Case 3
-                                DateTmp = DateTmp.AddYears(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
-                            Case 4
-                                DateTmp = DateTmp.AddMonths(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single) * 6)
-                        End Select
+                        DateTmp = ReminderLeadBack(DateTmp)
                         Dim p2 As String = Format(DateTmp, "yyyy\/MM\/dd")
 
                         Dim viwNews As New DataView(TheDataSet.Tables("CE"))
@@ -265,11 +254,10 @@ Public Class Calender
                                         ' Overshooting means no reminder on this day.
                                         If Format(ComDate, "yyyy\/MM\/dd") = p2 Then
                                             Select Case CInt(viwNews(j2).Item("CE_Unit"))
-                                                ' For monthly and yearly steps, an occurrence
-                                                ' clamped to a shorter month (e.g. 04/30 from a 31st
-                                                ' start) is rejected. Half-year steps (unit 4) are
-                                                ' not checked.
-                                                Case 2, 3
+                                                ' For monthly, yearly and half-year steps, an
+                                                ' occurrence clamped to a shorter month (e.g. 04/30
+                                                ' from a 31st start) is rejected.
+                                                Case 2, 3, 4
                                                     If ComDate.Day = StartDate.Day Then
                                                         blnConDate = True
                                                     Else

@@ -30,6 +30,9 @@ Public Class CalenderDetail
             Dim ji As Integer = 0
             Dim y As Boolean
             TextLine = ""
+            ' Occurrences are matched against the day moved back by the reminder lead, Reminday
+            ' in ReminUnit (0 days, 1 weeks, 2 months, 3 years, 4 half-years), as the month view does.
+            Dim TheDay As String = Format(ReminderLeadBack(TranslateDate(Me.Tag)), "yyyy\/MM\/dd")
             For da As Integer = 0 To TheView.Count - 1
                 If CInt(TheView(da).Item("CE_Number")) = 0 Then
                     ' TheId runs parallel to ListBox1.Items. Growing it to Count makes index Count
@@ -48,24 +51,22 @@ Public Class CalenderDetail
                     Do
                         Select Case CInt(TheView(da).Item("CE_Unit"))
                             Case 0
-                                ' Reminday is added in the step's own unit: days for units 0 and
-                                ' 1, months for units 2 and 4, years for unit 3.
-                                DateCountTemp = DateCount.AddDays(CInt(TheView(da).Item("CE_Number")) * ji + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                DateCountTemp = DateCount.AddDays(CInt(TheView(da).Item("CE_Number")) * ji)
                             Case 1
-                                DateCountTemp = DateCount.AddDays(CInt(TheView(da).Item("CE_Number")) * 7 * ji + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                DateCountTemp = DateCount.AddDays(CInt(TheView(da).Item("CE_Number")) * 7 * ji)
                             Case 2
-                                DateCountTemp = DateCount.AddMonths(CInt(TheView(da).Item("CE_Number")) * ji + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                DateCountTemp = DateCount.AddMonths(CInt(TheView(da).Item("CE_Number")) * ji)
                             Case 3
-                                DateCountTemp = DateCount.AddYears(CInt(TheView(da).Item("CE_Number")) * ji + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                DateCountTemp = DateCount.AddYears(CInt(TheView(da).Item("CE_Number")) * ji)
                             Case 4
-                                DateCountTemp = DateCount.AddMonths(CInt(TheView(da).Item("CE_Number")) * 6 * ji + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                DateCountTemp = DateCount.AddMonths(CInt(TheView(da).Item("CE_Number")) * 6 * ji)
                         End Select
                         ji = ji + 1
-                    Loop While Format(DateCountTemp, "yyyy\/MM\/dd") < Me.Tag
+                    Loop While Format(DateCountTemp, "yyyy\/MM\/dd") < TheDay
                     y = True
-                    If Format(DateCountTemp, "yyyy\/MM\/dd") = Me.Tag Then
+                    If Format(DateCountTemp, "yyyy\/MM\/dd") = TheDay Then
                         Select Case CInt(TheView(da).Item("CE_Unit"))
-                            Case 2, 3
+                            Case 2, 3, 4
                                 ' AddMonths and AddYears clamp to the last valid day, so a start
                                 ' on the 31st gives the 30th in a shorter month. Such clamped
                                 ' dates differ in Day and are not shown.
@@ -172,8 +173,7 @@ Public Class CalenderDetail
     Private Sub ButUpListBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButUpListBox.Click
         Dim v As Integer = ListBox1.SelectedIndex
         Dim h As String = TheId(ListBox1.SelectedIndex)
-        ' TheId is swapped first, so both updates write each row's new list position. Only these
-        ' two rows are renumbered.
+        ' TheId is swapped first, so every listed row is written with its new list position.
         TheId(v) = TheId(v - 1)
         TheId(v - 1) = h
         Dim coms As New OleDb.OleDbCommand("Update Even Set CE_Important=@CE_Important where CE_Id=@CE_Id", strConnC)
@@ -181,12 +181,11 @@ Public Class CalenderDetail
         coms.Parameters.Add(New OleDb.OleDbParameter("@CE_Id", OleDb.OleDbType.Char))
         Try
             strConnC.Open()
-            coms.Parameters("@CE_Important").Value = v - 1
-            coms.Parameters("@CE_Id").Value = TheId(v - 1)
-            coms.ExecuteNonQuery()
-            coms.Parameters("@CE_Important").Value = v
-            coms.Parameters("@CE_Id").Value = TheId(v)
-            coms.ExecuteNonQuery()
+            For i As Integer = 0 To ListBox1.Items.Count - 1
+                coms.Parameters("@CE_Important").Value = i
+                coms.Parameters("@CE_Id").Value = TheId(i)
+                coms.ExecuteNonQuery()
+            Next
             Call GetCalendarEven()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "ACD_BDLB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
@@ -210,12 +209,11 @@ Public Class CalenderDetail
         coms.Parameters.Add(New OleDb.OleDbParameter("@CE_Id", OleDb.OleDbType.Char))
         Try
             strConnC.Open()
-            coms.Parameters("@CE_Important").Value = v
-            coms.Parameters("@CE_Id").Value = TheId(v)
-            coms.ExecuteNonQuery()
-            coms.Parameters("@CE_Important").Value = v + 1
-            coms.Parameters("@CE_Id").Value = TheId(v + 1)
-            coms.ExecuteNonQuery()
+            For i As Integer = 0 To ListBox1.Items.Count - 1
+                coms.Parameters("@CE_Important").Value = i
+                coms.Parameters("@CE_Id").Value = TheId(i)
+                coms.ExecuteNonQuery()
+            Next
             Call GetCalendarEven()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "ACD_BDLB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")

@@ -74,6 +74,9 @@ Public Class Calender_Day
         Dim startDay, Thetime As Date
         Dim TNumber As Integer = 0
         Dim nDay As String = ""
+        ' Occurrences are matched against the day moved back by the reminder lead, Reminday in
+        ' ReminUnit (0 days, 1 weeks, 2 months, 3 years, 4 half-years), as the month view does.
+        Dim LeadDayString As String = Format(ReminderLeadBack(DateTimePicker1.Value.Date), "yyyy\/MM\/dd")
         If ThedataView.Count > 0 Then
             startDay = Today
             Thetime = Today
@@ -108,27 +111,24 @@ Public Class Calender_Day
 
                         Select Case CInt(ThedataView.Item(i).Item("CE_Unit"))
                             Case 0
-                                ' The Reminday setting is added to the step count. It therefore
-                                ' counts as days for units 0 and 1, months for units 2 and 4, and
-                                ' years for unit 3.
-                                Thetime = startDay.AddDays((CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber) + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                Thetime = startDay.AddDays(CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber)
                             Case 1
-                                Thetime = startDay.AddDays((CInt(ThedataView.Item(i).Item("CE_Number")) * 7 * TNumber) + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                Thetime = startDay.AddDays(CInt(ThedataView.Item(i).Item("CE_Number")) * 7 * TNumber)
                             Case 2
-                                Thetime = startDay.AddMonths((CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber) + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                Thetime = startDay.AddMonths(CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber)
                             Case 3
-                                Thetime = startDay.AddYears((CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber) + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                Thetime = startDay.AddYears(CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber)
                             Case 4
-                                Thetime = startDay.AddMonths((CInt(ThedataView.Item(i).Item("CE_Number")) * 6 * TNumber) + TheDataSet.Tables("S").Rows(0).Item("Reminday"))
+                                Thetime = startDay.AddMonths(CInt(ThedataView.Item(i).Item("CE_Number")) * 6 * TNumber)
                         End Select
                         TNumber += 1
-                    Loop Until Format(Thetime, "yyyy\/MM\/dd") >= TheDayString
+                    Loop Until Format(Thetime, "yyyy\/MM\/dd") >= LeadDayString
                     Dim CheckYN As Boolean = True
 
 
-                    If Format(Thetime, "yyyy\/MM\/dd") = TheDayString Then
+                    If Format(Thetime, "yyyy\/MM\/dd") = LeadDayString Then
                         Select Case CInt(ThedataView.Item(i).Item("CE_Unit"))
-                            Case 2, 3
+                            Case 2, 3, 4
                                 ' AddMonths and AddYears clamp to the last day of a shorter month,
                                 ' so an entry started on the 31st yields the 30th in a 30-day
                                 ' month. Comparing the day number drops such clamped dates instead
@@ -248,7 +248,7 @@ Public Class Calender_Day
 
                     If Format(Thetime, "yyyy\/MM\/dd") = TheDayString Then
                         Select Case CInt(ThedataView.Item(i).Item("CE_Unit"))
-                            Case 2, 3
+                            Case 2, 3, 4
                                 If Thetime.Day = startDay.Day Then
                                     CheckYN = True
 

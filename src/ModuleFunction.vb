@@ -832,4 +832,24 @@ Module ModuleFunction
         End If
     End Function
 
+    ''' <summary>
+    ''' The day moved back by the reminder lead: Reminday counted in ReminUnit, where 0 means days,
+    ''' 1 weeks, 2 months, 3 years and 4 half-years.
+    ''' </summary>
+    Public Function ReminderLeadBack(ByVal TheDay As Date) As Date
+        Select Case CType(TheDataSet.Tables("S").Rows(0)("ReminUnit"), Integer)
+            Case 0
+                Return TheDay.AddDays(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
+            Case 1
+                Return TheDay.AddDays(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single) * 7)
+            Case 2
+                Return TheDay.AddMonths(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
+            Case 3
+                Return TheDay.AddYears(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
+            Case 4
+                Return TheDay.AddMonths(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single) * 6)
+        End Select
+        Return TheDay
+    End Function
+
 End Module
