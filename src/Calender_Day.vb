@@ -28,6 +28,7 @@ Public Class Calender_Day
         FindingDetail()
     End Sub
     Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGridView1.CellPainting
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         If Not DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag Is Nothing Then
             If DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag.ToString <> "" Then
                 Dim TheString() As String = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag.ToString.Split(";")
