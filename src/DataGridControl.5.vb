@@ -42,6 +42,7 @@ Partial Public Class DataGridControl
         ' First pass: open leases taken on the building itself. The second pass picks up leases on
         ' its rooms.
         ViewJ.RowFilter = "House_Id='" & SearchId & "' and HR_CloseYN=False"
+        Dim view As DataView = Nothing
         Try
             If ViewJ.Count > 0 Then
                 For I = 0 To ViewJ.Count - 1
@@ -138,7 +139,6 @@ Partial Public Class DataGridControl
             End If
 
             '--------------
-            Dim view As DataView
             view = New DataView(MoudleDim.TheDataSet.Tables("R"))
             view.RowFilter = "House_Id='" & SearchId & "'"
             view.Sort = "Room_Order"
@@ -151,6 +151,13 @@ Partial Public Class DataGridControl
                         For K = 0 To ViewJ.Count - 1
                             J = ViewT.Find(ViewJ.Item(K)("Ten_Id").ToString)
                             If J > -1 Then
+                                If ManagerId = "" Then
+                                    ManagerId = ModuleFunction.FindingRentalHouseRoomManagerId(ViewJ.Item(K)("House_Id").ToString)
+                                Else
+                                    If ManagerId <> ModuleFunction.FindingRentalHouseRoomManagerId(ViewJ.Item(K)("House_Id").ToString) Then
+                                        ManagerId = "NoPrint"
+                                    End If
+                                End If
                                 DGV_Up.Rows.Add()
                                 Row = DGV_Up.Rows.Item(DGV_Up.RowCount - 1)
                                 Row.Cells(0).Value = ViewT.Item(J).Item("Ten_Company").ToString
@@ -164,9 +171,9 @@ Partial Public Class DataGridControl
                                 End If
                                 Select Case MoudleDim.TheDataSet.Tables("S").Rows(0).Item("DateCountingRule")
                                     Case 0
-                                        Row.Cells(3).Value = Format(StartDate.AddDays(-1), IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(findingEndDate0(StartDate, CInt(ViewJ.Item(K)("HR_RentalUnit")), CInt(CDec(ViewJ.Item(K)("HR_payment")))), IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString))
+                                        Row.Cells(3).Value = Format(StartDate, IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(findingEndDate0(StartDate, CInt(ViewJ.Item(K)("HR_RentalUnit")), CInt(CDec(ViewJ.Item(K)("HR_payment")))), IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString))
                                     Case 1
-                                        Row.Cells(3).Value = Format(StartDate.AddDays(-1), IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(findingEndDate1(StartDate, CInt(ViewJ.Item(K)("HR_RentalUnit")), CInt(CDec(ViewJ.Item(K)("HR_payment")))), IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString))
+                                        Row.Cells(3).Value = Format(StartDate, IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(findingEndDate1(StartDate, CInt(ViewJ.Item(K)("HR_RentalUnit")), CInt(CDec(ViewJ.Item(K)("HR_payment")))), IIf(MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", MoudleDim.TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString))
                                 End Select
                                 Row.Cells(4).Value = FormatNumber(CDec(ViewJ.Item(K)("HR_Rental")), DecimalsInt) & " / " & MoudleDim.UnitSimpleStr2(CInt(ViewJ.Item(K)("HR_RentalUnit")))
                                 If tmpUnit = -1 Or tmpUnit = CInt(ViewJ.Item(K)("HR_RentalUnit")) Then
@@ -206,11 +213,12 @@ Partial Public Class DataGridControl
                     End If
                 Next
             End If
-            view.Dispose()
-            ViewT.Dispose()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 + "DGC_FCTIH" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         Finally
+            If view IsNot Nothing Then view.Dispose()
+            ViewT.Dispose()
+            ViewJ.Dispose()
         End Try
 
         With DGV_Up
@@ -341,10 +349,11 @@ Partial Public Class DataGridControl
                     End If
                 Next
             End If
-            ViewT.Dispose()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 + "DGC_FCTIHC" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         Finally
+            ViewT.Dispose()
+            ViewJ.Dispose()
         End Try
         With DGV_Up
             .Columns.Item(0).Visible = True
