@@ -74,10 +74,10 @@ Partial Public Class DataGridControl
         Try
             If RentalDV.Count > 0 Then
                 For Recrowcount = 0 To RentalDV.Count - 1
-                    ' SelectedIndex indexes Con1Id directly, so an item must be selected. "-A-"
-                    ' means no filter. An id starting with "H" filters by house through
-                    ' MakeingHouseRoomString; any other id is matched against Rec_From.
-                    If Con1Id(Me.ComboCon1.SelectedIndex) <> "-A-" Then
+                    ' No selected item (SelectedIndex -1) or "-A-" means no filter. An id
+                    ' starting with "H" filters by house through MakeingHouseRoomString; any
+                    ' other id is matched against Rec_From.
+                    If Me.ComboCon1.SelectedIndex >= 0 AndAlso Con1Id(Me.ComboCon1.SelectedIndex) <> "-A-" Then
                         If Con1Id(Me.ComboCon1.SelectedIndex).Substring(0, 1) = "H" Then
                             HRRMDV.RowFilter = "Rec_Id='" & RentalDV(Recrowcount).Item("REC_Id") & "' and " & MakeingHouseRoomString(Con1Id(Me.ComboCon1.SelectedIndex), "House_Id")
                         Else
