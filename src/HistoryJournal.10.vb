@@ -65,6 +65,8 @@ Partial Public Class HistoryJournal
             CreditTotle = 0
 
             For i = 0 To TheDataView_H.Count - 1
+                DebitTotle = 0
+                CreditTotle = 0
 
                 TheBodyString = TheBodyString & "<hr/><br />"
 
@@ -129,10 +131,8 @@ Partial Public Class HistoryJournal
                         TheBodyString = TheBodyString & "<td width='200px' align='right'>" & CheckNegativeWithCurrence(CreditSubTotle) & "</td>"   '已付
                         TheBodyString = TheBodyString & "</tr>"
 
-                        ' These totals are never reset between properties, so each property's
-                        ' total row shows the running sum of everything listed so far. For
-                        ' example, if property A received 100 and property B received 50, the
-                        ' total row under B shows 150.
+                        ' These totals start again for each property, so each property's
+                        ' total row shows only that property's own amounts.
                         DebitTotle = DebitTotle + DebitSubTotle
                         CreditTotle = CreditTotle + CreditSubTotle
                     Next
