@@ -37,21 +37,28 @@ Partial Public Class HistoryJournal
                     ' look up by name.
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "House]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "House")
+                    MyOleDbDataAdapter.Dispose()
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "PP]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "PP")
+                    MyOleDbDataAdapter.Dispose()
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "Tax]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "Tax")
+                    MyOleDbDataAdapter.Dispose()
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "T]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "T")
+                    MyOleDbDataAdapter.Dispose()
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "P]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "P")
+                    MyOleDbDataAdapter.Dispose()
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "A]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "A")
+                    MyOleDbDataAdapter.Dispose()
                     MyOleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from [" & TheDataView_NP(0)("PirorId").ToString.Replace("]", "") & "How]", MoudleDim.strConnP)
                     MyOleDbDataAdapter.Fill(ds, "How")
                 Catch ex As Exception
                     ' The "HJ_CH60" tag in the message identifies which report failed to load.
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "HJ_CH60" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                    Exit Sub
                 Finally
                     MyOleDbDataAdapter.Dispose()
                     ds.Dispose()
