@@ -114,7 +114,7 @@ Partial Public Class HistoryJournal
                 Else
                     ' Return is (income - expenses) / value * 100. Example: 12,000 income, 2,000
                     ' expenses and a value of 200,000 give 5%.
-                    Me.TheBodyString &= My.Resources.FormTitle.String55 & ": " & CheckNegativeWithCurrence((Rec_AddD - Rec_ExpD) / houseCost * 100) & "%"
+                    Me.TheBodyString &= My.Resources.FormTitle.String55 & ": " & FormatNumber(Rounding45((Rec_AddD - Rec_ExpD) / houseCost * 100), DecimalsInt) & "%"
                 End If
 
                 Me.TheBodyString &= "<br />"
@@ -289,7 +289,7 @@ Partial Public Class HistoryJournal
                             Else
                                 Me.TheBodyString &= "<td width='110px' align='right'></td>"
                                 Me.TheBodyString &= "<td width='110px' align='right'>" & CheckNegativeWithCurrence(Abs(CDec(Me.TheDataView_Tran(Tranindex).Item("Tran_Amount")))) & "</td>"
-                                Rec_ExpD = Rec_ExpD + CDec(Me.TheDataView_Tran(Tranindex).Item("Tran_Amount"))
+                                Rec_ExpD = Rec_ExpD - CDec(Me.TheDataView_Tran(Tranindex).Item("Tran_Amount"))
                                 Rec_TotalToday = Rec_TotalToday - CDec(Me.TheDataView_Tran(Tranindex).Item("Tran_Amount"))
                             End If
                             Me.TheBodyString &= "<td width='110px' align='right'>" & CheckNegativeWithCurrence(Rec_TotalToday) & "</td>"
@@ -347,7 +347,9 @@ Partial Public Class HistoryJournal
                 Dim PrintDlg As New PrintDialog
                 mDoc.PrinterSettings = PrintDlg.PrinterSettings
                 PrintDlg.ShowDialog()
+                PrintDlg.Dispose()
             End If
+            PageDlg.Dispose()
         Catch ex As Exception
             ' Any failure while previewing is shown in a message instead of ending the program.
             ' The "HJ_Print_PD" tag marks where the failure came from.
