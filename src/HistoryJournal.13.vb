@@ -7,9 +7,9 @@ Partial Public Class HistoryJournal
             Dim stringSeparators() As String = New String() {"."}
             Dim aryStr() As String
             aryStr = Strpath.Split(stringSeparators, StringSplitOptions.None)
-            ' The text after the last "." picks the format, and the match is case-sensitive: only
-            ' lower-case "doc" or "csv" export anything, and any other extension writes no file.
-            Select Case aryStr(aryStr.Length - 1)
+            ' The text after the last "." picks the format, and the match ignores case: only
+            ' "doc" or "csv" export anything, and any other extension writes no file.
+            Select Case aryStr(aryStr.Length - 1).ToLower()
                 Case "doc"
                     ' ActiveId is a String compared with numeric cases, so it must hold text that
                     ' converts to a number, or this comparison throws.
@@ -177,6 +177,8 @@ Partial Public Class HistoryJournal
 
     Private Sub CreateSCVfile_10_House(ByVal FileNameStr As String)
         Dim i, j, k As Integer
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
         ' "HouseAll" also starts with "H", so it arrives here too. It selects every open house,
         ' while any other entry is used directly as the House_Id.
@@ -218,7 +220,7 @@ Partial Public Class HistoryJournal
             Next
         End If
 
-        Dim thStreamWriter As System.IO.StreamWriter
+        Dim thStreamWriter As System.IO.StreamWriter = Nothing
         Dim totalRec, totalExp, RoomTotalRec, RoomTotalExp As Decimal
         Try
             ' False overwrites an existing file. Encoding.UTF8 writes a byte-order mark.
@@ -362,6 +364,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The tag "HJ_10House_SCV" in the message names which export failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_10House_SCV" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If thStreamWriter IsNot Nothing Then thStreamWriter.Close()
         End Try
     End Sub
 

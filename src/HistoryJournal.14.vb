@@ -16,6 +16,8 @@ Partial Public Class HistoryJournal
         Dim TheWriter As System.IO.StreamWriter
         Dim Total_Received, Total_Expense As Decimal
         Dim SubTotal_Received, SubTotal_Expense As Decimal
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
 
         ' Runs before any filter below that reads StartDate and EndDate.
         CheckDateTime_RecExpHistory()
@@ -39,8 +41,8 @@ Partial Public Class HistoryJournal
             ' receipt.
             For I As Integer = TheDataView_RecP.Count - 1 To 0 Step -1
                 If StrRec_ID = TheDataView_RecP.Item(I).Item("Rec_Id").ToString Then
-                    ' Delete acts on the row in the RecP table behind the view, not just on this
-                    ' view.
+                    ' Delete marks the row deleted only in the local copy, not in the RecP table
+                    ' itself.
                     TheDataView_RecP.Item(I).Delete()
                 Else
                     StrRec_ID = TheDataView_RecP.Item(I).Item("Rec_Id").ToString
