@@ -13,7 +13,7 @@ Partial Public Class HistoryJournal
     Private Sub CreateSCVfile_10_Room(ByVal FileNameStr As String)
         Dim ThediView As DataView
         Dim StrRec_ID As String
-        Dim TheWriter As System.IO.StreamWriter
+        Dim TheWriter As System.IO.StreamWriter = Nothing
         Dim Total_Received, Total_Expense As Decimal
         Dim SubTotal_Received, SubTotal_Expense As Decimal
         ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
@@ -99,6 +99,7 @@ Partial Public Class HistoryJournal
 
                     TheWriter.WriteLine(IIf(TheDataView_H.Count > 0, TheDataView_H(0).Item("House_Name").ToString & " - " & TheDataView_R(R).Item("Room_Name").ToString, TheDataView_R(R).Item("Room_Name").ToString))
 
+                    If TheDataView_H.Count > 0 Then
                     TheWriter.WriteLine(My.Resources.FormTitle.String7 & ": " & TheDataView_H(0).Item("House_Address").ToString)
 
                     TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0).Item("MG_Id").ToString & "'"
@@ -113,6 +114,8 @@ Partial Public Class HistoryJournal
                     If TheDataView_MGComp.Count > 0 AndAlso TheDataView_MGComp(0).Item("UBfield_02").ToString <> "" Then
                         TheWriter.WriteLine(Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0).Item("UBfield_02").ToString)
                         TheWriter.WriteLine("")
+                    End If
+
                     End If
 
                     'TheDataView_PP
@@ -248,6 +251,8 @@ Partial Public Class HistoryJournal
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF10Room_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If TheWriter IsNot Nothing Then TheWriter.Close()
         End Try
 
     End Sub
