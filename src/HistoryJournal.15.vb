@@ -52,10 +52,11 @@ Partial Public Class HistoryJournal
             Next
         End If
 
+        Dim sw As StreamWriter = Nothing
         Try
             ' Opening with append set to False replaces an existing file. Encoding.UTF8 writes a
             ' byte order mark.
-            Dim sw As New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             sw.WriteLine(Text & " - " & MDI_Main.AddMenu_AddTenant.Text)
             ' A stored "yyyy/MM/dd" format is swapped for the escaped form so the slashes print as
@@ -180,6 +181,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF10Tenant_DOC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
 
@@ -223,8 +226,9 @@ Partial Public Class HistoryJournal
             Next
         End If
 
+        Dim sw As StreamWriter = Nothing
         Try
-            Dim sw As New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             sw.WriteLine(Text)
             sw.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)))
@@ -248,9 +252,9 @@ Partial Public Class HistoryJournal
                     TheDataView_PP.RowFilter = "PP_Id<>'PP_Bone' and PP_Id<>'PP_Deposi' and PP_Id<>'PP_Account'"
                     TheDataView_PP.Sort = "PP_Sort"
                     If TheDataView_PP.Count > 0 Then
-                        ' This heading names only the received column, although each row below
-                        ' writes both received and paid amounts.
-                        sw.WriteLine(Purpose.DataGridView1.Columns("PP_Name").HeaderText & "," & My.Resources.FormTitle.String42 & ",")
+                        ' This heading names both the received and paid columns that each row below
+                        ' writes.
+                        sw.WriteLine(Purpose.DataGridView1.Columns("PP_Name").HeaderText & "," & My.Resources.FormTitle.String42 & "," & My.Resources.FormTitle.String43)
                         For P1 As Integer = 0 To TheDataView_PP.Count - 1
                             N_SumRec = New Decimal
                             N_SumExp = New Decimal
@@ -340,6 +344,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The error tag HJ_SF10Landlord_DOC tells this export apart from the tenant one.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF10Landlord_DOC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
 #End Region
