@@ -20,10 +20,11 @@ Partial Public Class HistoryJournal
             TheDataView_T.RowFilter = "Ten_Id='" & (NameArr(CombName.SelectedIndex)) & "'"
         End If
 
+        Dim MyOutput As System.IO.StreamWriter = Nothing
         Try
             ' False means an existing file is overwritten, not appended to. Encoding.UTF8 writes a
             ' byte order mark at the start.
-            Dim MyOutput As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            MyOutput = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             MyOutput.WriteLine(Me.Text)
             ' A "yyyy/MM/dd" setting is swapped for its escaped form so the slashes print as-is
             ' rather than as the culture's date separator. Other settings are used unchanged.
@@ -163,6 +164,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The tag in the message tells which export failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF20Tenant_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If MyOutput IsNot Nothing Then MyOutput.Close()
         End Try
     End Sub
 
@@ -184,8 +187,9 @@ Partial Public Class HistoryJournal
         End If
         ' Peop_Sort orders the people in every case, including a single selected id.
         theDataview_P.Sort = "Peop_Sort"
+        Dim MyOutput As System.IO.StreamWriter = Nothing
         Try
-            Dim MyOutput As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            MyOutput = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             MyOutput.WriteLine(Me.Text)
             MyOutput.WriteLine(PiorTitle.Text & ": " & Format(CDate(StartDate), IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & " ~ " & Format(CDate(EndDate), IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)))
             Dim i, j As Integer
@@ -292,6 +296,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The tag in the message tells which export failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF20Landlord_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If MyOutput IsNot Nothing Then MyOutput.Close()
         End Try
     End Sub
 End Class
