@@ -127,7 +127,7 @@ Partial Public Class HistoryJournal
                             N_SubSumExp += N_SumExp
                             ' Commas are stripped from the formatted amounts so each amount stays
                             ' in one CSV field, for example "1,234.50" becomes "1234.50".
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine(Received.LblSubTotalTitle.Text & "," & CheckNegativeWithCurrence(N_SubSumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SubSumExp).Replace(",", ""))
                         sw.WriteLine("")
@@ -169,7 +169,7 @@ Partial Public Class HistoryJournal
                             End If
                             N_SubSumRec += N_SumRec
                             N_SubSumExp += N_SumExp
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine("")
                     End If
@@ -293,7 +293,7 @@ Partial Public Class HistoryJournal
                             N_SubSumRec += N_SumRec
                             N_SubSumExp += N_SumExp
                             ' Commas are removed from the amounts to keep the CSV columns aligned.
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine(Received.LblSubTotalTitle.Text & "," & CheckNegativeWithCurrence(N_SubSumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SubSumExp).Replace(",", ""))
                         sw.WriteLine("")
@@ -333,7 +333,7 @@ Partial Public Class HistoryJournal
                             End If
                             N_SubSumRec += N_SumRec
                             N_SubSumExp += N_SumExp
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine("")
                     End If

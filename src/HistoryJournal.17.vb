@@ -22,7 +22,7 @@ Partial Public Class HistoryJournal
             TheDataView_H.Sort = "House_Order,House_Name"
         End If
         'Now Prepare The CVS FILE
-        Dim SWtest As IO.StreamWriter
+        Dim SWtest As IO.StreamWriter = Nothing
 
         Try
             SWtest = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
@@ -128,6 +128,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 + "HJ_SF30_DOC" + vbNewLine + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
+        Finally
+            If SWtest IsNot Nothing Then SWtest.Close()
         End Try
 
     End Sub
@@ -166,7 +168,7 @@ Partial Public Class HistoryJournal
             TheDataView_H.RowFilter = "House_Id='" + NameArr(CombName.SelectedIndex) + "'"
         End If
 
-        Dim SWtest As IO.StreamWriter
+        Dim SWtest As IO.StreamWriter = Nothing
         Try
             SWtest = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
@@ -296,7 +298,7 @@ Partial Public Class HistoryJournal
                                 End If
                             End If
                             '++ loop SWtest
-                            SWtest.WriteLine(RecFrom + "," + CType(TranslateDate(TheDataView_Rec(j)("Rec_Date").ToString), String) + "," + PiorRow + "," + CheckNegativeWithCurrence(StartAmt).Replace(",", "") + "," + CheckNegativeWithCurrence(EndAmt).Replace(",", "") + "," + CheckNegativeWithCurrence(CType(TheDataView_Rec(j)("Rec_Balance"), Decimal)).Replace(",", ""))
+                            SWtest.WriteLine(CsvField(RecFrom) + "," + CType(TranslateDate(TheDataView_Rec(j)("Rec_Date").ToString), String) + "," + CsvField(PiorRow) + "," + CheckNegativeWithCurrence(StartAmt).Replace(",", "") + "," + CheckNegativeWithCurrence(EndAmt).Replace(",", "") + "," + CheckNegativeWithCurrence(CType(TheDataView_Rec(j)("Rec_Balance"), Decimal)).Replace(",", ""))
                             SWtest.WriteLine("")
                         Next j
                         '''''''''''SubTotal
@@ -314,9 +316,17 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 + "HJ_40House_SCV" + vbNewLine + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
+        Finally
+            If SWtest IsNot Nothing Then SWtest.Close()
         End Try
 
     End Sub
+
+    ' A field holding a comma is quoted, with inner quotes doubled, so it stays one CSV cell.
+    Private Function CsvField(ByVal s As String) As String
+        If s.Contains(",") Then Return """" + s.Replace("""", """""") + """"
+        Return s
+    End Function
 
 #End Region
 

@@ -157,7 +157,7 @@ Partial Public Class HistoryJournal
 
                         ' Commas are stripped from each formatted amount so it stays in one
                         ' column. For example, 1,234.50 becomes 1234.50.
-                        textfile.WriteLine(TenStr & "," & TranslateDate(TheDataView_Rec(i)("Rec_Date").ToString) & "," & RecDateS & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(i)("Rec_Balance")).Replace(",", ""))
+                        textfile.WriteLine(CsvField(TenStr) & "," & TranslateDate(TheDataView_Rec(i)("Rec_Date").ToString) & "," & CsvField(RecDateS) & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(i)("Rec_Balance")).Replace(",", ""))
                         textfile.WriteLine("")
                     Next
 
@@ -282,7 +282,7 @@ Partial Public Class HistoryJournal
 
                             ' The From column always shows the tenant's company here, since every
                             ' record in this block was selected by that tenant's id.
-                            textfile.WriteLine(TheDataView_T(i)("Ten_Company").ToString & "," & TranslateDate(TheDataView_Rec(j)("Rec_Date").ToString) & "," & RecDateS & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(j)("Rec_Balance")).Replace(",", ""))
+                            textfile.WriteLine(CsvField(TheDataView_T(i)("Ten_Company").ToString) & "," & TranslateDate(TheDataView_Rec(j)("Rec_Date").ToString) & "," & CsvField(RecDateS) & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(j)("Rec_Balance")).Replace(",", ""))
                             textfile.WriteLine("")
                         Next
 

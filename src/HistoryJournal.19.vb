@@ -128,7 +128,7 @@ Partial Public Class HistoryJournal
 
                             ' Commas are removed from the formatted amounts so they cannot split
                             ' CSV columns, e.g. "1,234.00" becomes "1234.00".
-                            scvfile.WriteLine(theDataview_P.Item(i).Item("Peop_Name").ToString & "," & TranslateDate(TheDataView_Rec.Item(j).Item("Rec_Date").ToString) & "," & CombineItems & "," & CheckNegativeWithCurrence(TimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(TimesExpended).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataView_Rec.Item(j).Item("Rec_Balance"))).Replace(",", ""))
+                            scvfile.WriteLine(CsvField(theDataview_P.Item(i).Item("Peop_Name").ToString) & "," & TranslateDate(TheDataView_Rec.Item(j).Item("Rec_Date").ToString) & "," & CsvField(CombineItems) & "," & CheckNegativeWithCurrence(TimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(TimesExpended).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataView_Rec.Item(j).Item("Rec_Balance"))).Replace(",", ""))
 
                             scvfile.WriteLine("")
                         Next

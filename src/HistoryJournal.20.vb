@@ -115,7 +115,7 @@ Partial Public Class HistoryJournal
                                     ' Formatted amounts have every comma removed so a thousands
                                     ' separator cannot split a field; "1,234.50" is written as
                                     ' "1234.50".
-                                    filewriter.WriteLine(TheDataViewPP.Item(j).Item("PP_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                                    filewriter.WriteLine(CsvField(TheDataViewPP.Item(j).Item("PP_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                                 Next
                             End If
                             Amount = received + Expend
@@ -151,7 +151,7 @@ Partial Public Class HistoryJournal
                             ' The tenant closing balance is begin + received - expend; 100 + 50 -
                             ' 30 gives 120.
                             Amount = CDec(TheDataViewT.Item(l).Item("BeginAmount")) + CDec(TheDataViewT.Item(l).Item("ReceivedAmount")) - CDec(TheDataViewT.Item(l).Item("ExpendAmount"))
-                            filewriter.WriteLine(TheDataViewT.Item(l).Item("Ten_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                            filewriter.WriteLine(CsvField(TheDataViewT.Item(l).Item("Ten_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                         Next
                     End If
 
@@ -162,7 +162,7 @@ Partial Public Class HistoryJournal
                     If TheDataViewP.Count > 0 Then
                         For m = 0 To TheDataViewP.Count - 1
                             Amount = CDec(TheDataViewP.Item(m).Item("BeginAmount")) + CDec(TheDataViewP.Item(m).Item("ReceivedAmount")) - CDec(TheDataViewP.Item(m).Item("ExpendAmount"))
-                            filewriter.WriteLine(TheDataViewP.Item(m).Item("Peop_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                            filewriter.WriteLine(CsvField(TheDataViewP.Item(m).Item("Peop_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                         Next
                     End If
                     filewriter.WriteLine("")
