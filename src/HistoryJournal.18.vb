@@ -26,12 +26,13 @@ Partial Public Class HistoryJournal
         TheDataView_R.RowFilter = "Room_Id='" & NameArr(CombName.SelectedIndex) & "'"
 
 
+        Dim textfile As System.IO.StreamWriter = Nothing
         Try
             Dim i As Integer, j As Integer
             ' False overwrites any existing file rather than appending. Encoding.UTF8 makes the
             ' writer emit a byte order mark, so spreadsheet programs read non-ASCII names
             ' correctly.
-            Dim textfile As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            textfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             textfile.WriteLine(Text & " - " & MDI_Main.AddMenu_AddHouse.Text)
             ' Under the "yyyy/MM/dd" setting the slashes are escaped, so Format writes literal '/'
@@ -175,6 +176,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch myerror As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_40Room_SCV" & vbCrLf & myerror.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If textfile IsNot Nothing Then textfile.Close()
         End Try
 
 
@@ -205,9 +208,10 @@ Partial Public Class HistoryJournal
             TheDataView_T.RowFilter = "Ten_Id='" & NameArr(CombName.SelectedIndex) & "'"
         End If
 
+        Dim textfile As System.IO.StreamWriter = Nothing
         Try
             Dim i As Integer, j As Integer
-            Dim textfile As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            textfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             textfile.WriteLine(Text & " - " & MDI_Main.AddMenu_AddTenant.Text)
             textfile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)))
@@ -226,6 +230,7 @@ Partial Public Class HistoryJournal
                 For i = 0 To TheDataView_T.Count - 1
                     RecTotal = 0
                     ExpTotal = 0
+                    TotalBalanceV = 0
 
                     textfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
                     textfile.WriteLine("")
@@ -299,6 +304,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch myerror As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_40Tenant_SCV" & vbCrLf & myerror.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If textfile IsNot Nothing Then textfile.Close()
         End Try
 
 
