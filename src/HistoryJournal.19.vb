@@ -24,7 +24,7 @@ Partial Public Class HistoryJournal
         End If
 
 
-        Dim scvfile As System.IO.StreamWriter
+        Dim scvfile As System.IO.StreamWriter = Nothing
 
         Try
             scvfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
@@ -154,6 +154,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_40LandlordOther_SCV" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If scvfile IsNot Nothing Then scvfile.Close()
         End Try
 
     End Sub
@@ -178,7 +180,7 @@ Partial Public Class HistoryJournal
             TheDataView_H.Sort = "House_Order,House_Name"
         End If
 
-        Dim scvfile As System.IO.StreamWriter
+        Dim scvfile As System.IO.StreamWriter = Nothing
 
         Try
             scvfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
@@ -215,6 +217,9 @@ Partial Public Class HistoryJournal
                 Dim mTimesExpended As Decimal = 0
 
                 For i As Integer = 0 To TheDataView_H.Count - 1
+
+                    SubReceived = 0
+                    SubExpended = 0
 
                     scvfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
                     scvfile.WriteLine("")
@@ -284,6 +289,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The "HJ_SF50_DOC" tag identifies this report in the error message.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF50_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If scvfile IsNot Nothing Then scvfile.Close()
         End Try
 
     End Sub
