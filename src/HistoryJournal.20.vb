@@ -43,6 +43,7 @@ Partial Public Class HistoryJournal
                 Catch ex As Exception
                     ' The tag "HJ_CH60" marks the table-loading step in the error text.
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "HJ_CH60" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                    Exit Sub
                 Finally
                     dataAdapPirorL_NP.Dispose()
                     DataSetPirorL.Dispose()
@@ -55,7 +56,7 @@ Partial Public Class HistoryJournal
                 Dim TheDataViewP As New DataView(DataSetPirorL.Tables("P"))
                 Dim TheDataViewA As New DataView(DataSetPirorL.Tables("A"))
                 Dim TheDataViewHow As New DataView(DataSetPirorL.Tables("How"))
-                Dim filewriter As StreamWriter
+                Dim filewriter As StreamWriter = Nothing
                 Dim j, k, l, m, n, o, p As Integer
 
                 Try
@@ -128,6 +129,7 @@ Partial Public Class HistoryJournal
 
                             If TheDataViewTax.Count > 0 Then
                                 For k = 0 To TheDataViewTax.Count - 1
+                                    received += CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))
                                     Expend += CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))
                                     Amount = CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount")) + CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))
                                     filewriter.WriteLine(TheDataViewTax.Item(k).Item("Tax_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
@@ -218,6 +220,8 @@ Partial Public Class HistoryJournal
                     ' "HJ_SF60_DOC", including CDec on a null or non-numeric field. The file may
                     ' then be left partly written.
                     MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF60_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Finally
+                    If filewriter IsNot Nothing Then filewriter.Close()
                 End Try
             End If
         End If
