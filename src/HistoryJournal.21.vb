@@ -13,9 +13,10 @@ Partial Public Class HistoryJournal
             TheDataView_H.RowFilter = ""
         End If
 
+        Dim MyFile As System.IO.StreamWriter = Nothing
         Try
             ' False overwrites any existing file. Encoding.UTF8 writes a byte-order mark first.
-            Dim MyFile As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            MyFile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             Dim Huse_AR_NoJournal, Huse_AP_NoJournal As Decimal
             MyFile.WriteLine(Me.Text)
             ' "/" in a .NET format string is replaced by the culture's date separator, so the
@@ -95,6 +96,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The code in the message tells which export failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF70_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If MyFile IsNot Nothing Then MyFile.Close()
         End Try
     End Sub
 
@@ -109,8 +112,9 @@ Partial Public Class HistoryJournal
         Else
             TheDataView_Acc.RowFilter = "Acc_Id='" & NameArr(CombName.SelectedIndex) & "'"
         End If
+        Dim MyFile As System.IO.StreamWriter = Nothing
         Try
-            Dim MyFile As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            MyFile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             MyFile.WriteLine(Me.Text)
             MyFile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)))
 
@@ -215,7 +219,7 @@ Partial Public Class HistoryJournal
                                     LastBalance += CDec(TheDataView_Tran(Tran_i)("Tran_Amount"))
                                     MyFile.WriteLine(Format(StartDate.AddDays(d_i), IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & "," & CheckNegativeWithCurrence(TheDataView_Tran(Tran_i)("Tran_Amount")).Replace(",", "") & ",," & CheckNegativeWithCurrence(LastBalance).Replace(",", "") & ",#" & TheDataView_Tran(Tran_i)("Tran_Id").ToString)
                                 Else
-                                    AmountP += CDec(TheDataView_Tran(Tran_i)("Tran_Amount"))
+                                    AmountP -= CDec(TheDataView_Tran(Tran_i)("Tran_Amount"))
                                     LastBalance -= CDec(TheDataView_Tran(Tran_i)("Tran_Amount"))
                                     MyFile.WriteLine(Format(StartDate.AddDays(d_i), IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & ",," & CheckNegativeWithCurrence(TheDataView_Tran(Tran_i)("Tran_Amount")).Replace(",", "") & "," & CheckNegativeWithCurrence(LastBalance).Replace(",", "") & ",#" & TheDataView_Tran(Tran_i)("Tran_Id").ToString)
                                 End If
@@ -232,6 +236,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF80_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If MyFile IsNot Nothing Then MyFile.Close()
         End Try
     End Sub
 
