@@ -10,6 +10,8 @@ Partial Public Class HistoryJournal
     ''' UTF-8 CSV file, overwriting any existing file.
     ''' </summary>
     Private Sub CreateSCVfile_10_Tenant(ByVal FileNameStr As String)
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
 
         '--------------------篩選出租人--------------------
@@ -36,8 +38,7 @@ Partial Public Class HistoryJournal
             ' well. So a receipt counts only in the range holding its final payment.
             For i As Integer = TheDataView_RecP.Count - 1 To 0 Step -1
                 If NowREC_Id = TheDataView_RecP(i)("Rec_Id").ToString Then
-                    ' Delete marks the underlying DataRow, so the row also drops out of every view
-                    ' that uses the default row state filter.
+                    ' Delete marks the row in the local copy only, not in the RecP table itself.
                     TheDataView_RecP(i).Delete()
                 Else
                     NowREC_Id = TheDataView_RecP(i)("Rec_Id").ToString
@@ -191,6 +192,8 @@ Partial Public Class HistoryJournal
     ''' table.
     ''' </summary>
     Private Sub CreateSCVfile_10_LandlordOther(ByVal FileNameStr As String)
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
 
         '--------------------篩選房客--------------------

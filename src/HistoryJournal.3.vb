@@ -114,6 +114,8 @@ Partial Public Class HistoryJournal
         Dim TheDataView_Rec_2 As DataView
         Dim SubRecTotal As Decimal
         Dim SubExpTotal As Decimal
+        ' Works on a copy of the RecP table so the pruning below leaves the shared data untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
 
         CheckDateTime_RecExpHistory()
 
@@ -148,8 +150,8 @@ Partial Public Class HistoryJournal
                     If TheDataView_Rec_2.Count > 1 Then
                         ' If the record's newest payment overall is not this one, it was last paid
                         ' after EndDate, so it is dropped. A record therefore counts only in the
-                        ' period holding its final payment. Delete marks the row in the RecP table
-                        ' itself, not just in this view.
+                        ' period holding its final payment. Delete marks the row in the local copy
+                        ' only, not in the RecP table itself.
                         If TheDataView_RecP.Item(iRecP)("RP_Id").ToString <> TheDataView_Rec_2.Item(0)("RP_Id") Then
                             TheDataView_RecP.Item(iRecP).Delete()
                         End If

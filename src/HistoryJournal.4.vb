@@ -4,6 +4,8 @@ Partial Public Class HistoryJournal
 
     Private Sub CreateHTML_10_Room()
         Dim TempDataView As DataView
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
 
         Call CheckDateTime_RecExpHistory()
         TheDataView_R.RowFilter = "Room_Id='" & NameArr(CombName.SelectedIndex) & "'"
@@ -33,8 +35,8 @@ Partial Public Class HistoryJournal
             ' payment. Deleting the current row does not shift the indices still to be visited.
             For qqqqqq = TheDataView_RecP.Count - 1 To 0 Step -1
                 If TempRec_ID = TheDataView_RecP.Item(qqqqqq)("Rec_Id").ToString Then
-                    ' Delete acts on the underlying RecP row, not only on this view. Other views
-                    ' over the same table stop seeing it too.
+                    ' Delete marks the row deleted only in the local copy, not in the RecP table
+                    ' itself.
                     TheDataView_RecP.Item(qqqqqq).Delete()
                 Else
                     TempRec_ID = TheDataView_RecP.Item(qqqqqq)("Rec_Id").ToString
