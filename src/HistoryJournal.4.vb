@@ -103,6 +103,7 @@ Partial Public Class HistoryJournal
                 TheBodyString += "</div>"
                 TheBodyString += "<br />"
 
+                If TheDataView_H.Count > 0 Then
                 TheBodyString += My.Resources.FormTitle.String7 & ": " & TheDataView_H(0)("House_Address").ToString & "<br />"
 
                 TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0)("MG_Id").ToString & "'"
@@ -119,6 +120,7 @@ Partial Public Class HistoryJournal
                     If TheDataView_MGComp(0)("UBfield_02").ToString <> "" Then
                         TheBodyString += Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0)("UBfield_02").ToString & "<br />"
                     End If
+                End If
                 End If
 
                 ' The three account-type categories are left out here so they never enter the
