@@ -21,6 +21,8 @@ Partial Public Class HistoryJournal
         Dim TheIN, TheOut, TheSumIN, theSumOUT As Decimal
         Dim dataview_forCheck As DataView
         Dim TheTempString As String
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
 #End Region
 
         CheckDateTime_RecExpHistory()
@@ -45,8 +47,8 @@ Partial Public Class HistoryJournal
             ' leaving one row per record.
             For ll = TheDataView_RecP.Count - 1 To 0 Step -1
                 If TheTempString = TheDataView_RecP(ll)("Rec_Id").ToString Then
-                    ' Delete marks the row deleted in the RecP table, not only in this view, so
-                    ' every other view over that table stops showing it too.
+                    ' Delete marks the row deleted only in the local copy, not in the RecP table
+                    ' itself.
                     TheDataView_RecP(ll).Delete()
                 Else
                     TheTempString = TheDataView_RecP(ll)("Rec_Id").ToString
