@@ -310,7 +310,7 @@ Partial Public Class HistoryJournal
                         TempStartDate = New Date ' Translate last payment 上次付款日期
                         TempEndDate = New Date
                         If theDataview_HR.Item(j).Item("HR_LastPaymentdate").ToString = "" Then
-                            TheBodyString = TheBodyString & My.Resources.FormTitle.String13 & ": "
+                            TheBodyString = TheBodyString & My.Resources.FormTitle.String13 & ": <br />"
                             TempStartDate = TranslateDate(theDataview_HR.Item(j).Item("HR_Date").ToString)
                         Else
                             TheBodyString = TheBodyString & My.Resources.FormTitle.String13 & ": " & Format(TranslateDate(theDataview_HR.Item(j).Item("HR_LastPaymentdate").ToString).AddDays(-1), CStr(IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString() = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString()))) & "<br />"
