@@ -87,6 +87,7 @@ Partial Public Class HistoryJournal
                 ' A tenant with no receipts in the range still gets its name and header row, but
                 ' no subtotal row.
                 If TheDataView_Rec.Count > 0 Then
+                    TheBodyString = TheBodyString & "<table style='width: 100%;  font-size: 12px;'>"
                     For ii = 0 To TheDataView_Rec.Count - 1
                         '帳單資料
                         TheDataView_RecD.RowFilter = "Rec_Id='" & TheDataView_Rec(ii)("Rec_Id").ToString & "'"
@@ -98,7 +99,6 @@ Partial Public Class HistoryJournal
                         Subtotal_Exp = 0
 
                         If TheDataView_RecD.Count > 0 Then
-                            TheBodyString = TheBodyString & "<table style='width: 100%;  font-size: 12px;'>"
 
                             For iii = 0 To TheDataView_RecD.Count - 1
                                 ' When the receipt's UBfield_01 is "1", each line's RD_Tax is
@@ -253,6 +253,7 @@ Partial Public Class HistoryJournal
 
 
                 If TheDataView_Rec.Count > 0 Then
+                    TheBodyString = TheBodyString & "<table style='width: 100%;  font-size: 12px;'>"
                     For ii = 0 To TheDataView_Rec.Count - 1
                         '帳單資料
                         TheDataView_RecD.RowFilter = "Rec_Id='" & TheDataView_Rec(ii)("Rec_Id").ToString & "'"
@@ -262,7 +263,6 @@ Partial Public Class HistoryJournal
                         Subtotal_Exp = 0
 
                         If TheDataView_RecD.Count > 0 Then
-                            TheBodyString = TheBodyString & "<table style='width: 100%;  font-size: 12px;'>"
 
                             For iii = 0 To TheDataView_RecD.Count - 1
                                 ' Same tax rule as the tenant report: RD_Tax is added only when
