@@ -61,7 +61,9 @@ Public Class House_Detail
                 FirstItem = 0
             End If
 
-        Else
+        End If
+
+        If FirstItem > -1 Then
 
             LblTitle.Text = vDataView(FirstItem)("House_Name").ToString & " - " & My.Resources.FormTitle.String1
 
@@ -262,7 +264,6 @@ Public Class House_Detail
     ''' MsgYn False hides only the success message; validation and error messages are always shown.
     ''' </summary>
     Public Sub SaveHouseDetail(ByVal MsgYn As Boolean)
-        SaveBut.Tag = True
         Dim Msgstr As String = ""
         TxtId.Text = TxtId.Text.Trim
         TxtHouseName.Text = TxtHouseName.Text.Trim
@@ -360,6 +361,7 @@ Public Class House_Detail
                 strConnA.Open()
 
                 myCommand.ExecuteNonQuery()
+                TxtId.Tag = TxtId.Text
 
 
                 ' Runs when the house is closed, or when a closed house is reopened (unchecked now
@@ -373,6 +375,7 @@ Public Class House_Detail
 
                 MyCommand3.Parameters("@CloseYn").Value = CheckDiscountinue.Checked
                 MyCommand3.ExecuteNonQuery()
+                SaveBut.Tag = True
 
                 GetHouse()
                 GetRoom()
@@ -487,6 +490,8 @@ Public Class House_Detail
                 MyView2.Dispose()
             End If
             MyView.Dispose()
+        ElseIf Not CheckDiscountinue.Checked = CheckDiscountinue.Tag Then
+            SaveBut.Tag = False
         End If
 
     End Sub
@@ -563,11 +568,11 @@ Public Class House_Detail
             For i As Integer = 0 To DataGridView1.SelectedRows.Count - 1
                 Founded = HRView.Find(DataGridView1.SelectedRows(i).Cells("Room_Id").Value)
                 If Founded > -1 Then
-                    UsedName = DataGridView1.SelectedRows(i).Cells("Room_Name").Value
+                    UsedName &= DataGridView1.SelectedRows(i).Cells("Room_Name").Value & vbCrLf
                 Else
                     Founded = RecView.Find(DataGridView1.SelectedRows(i).Cells("Room_Id").Value)
                     If Founded > -1 Then
-                        UsedName = DataGridView1.SelectedRows(i).Cells("Room_Name").Value
+                        UsedName &= DataGridView1.SelectedRows(i).Cells("Room_Name").Value & vbCrLf
                     Else
                         DeleteIds &= DataGridView1.SelectedRows(i).Cells("Room_Id").Value & ";"
                         DeleteNames &= DataGridView1.SelectedRows(i).Cells("Room_Name").Value & vbCrLf
@@ -670,7 +675,7 @@ Public Class House_Detail
 
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        EditRoom()
+        If DataGridView1.SelectedRows.Count > 0 Then EditRoom()
     End Sub
 
     Private Sub ButUpListBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButUpListBox.Click
