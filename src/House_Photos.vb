@@ -42,6 +42,7 @@ Public Class House_Photos
         If PhotoView.Count > 0 Then
             ButMinPicture.Enabled = True
             Dim PicFile As String = ""
+            Dim shown As Integer = 0
             For j As Integer = 0 To PhotoView.Count - 1
                 PicFile = PicPath & "\" & PhotoView.Item(j).Item("HouPic_Name").ToString
                 If IO.File.Exists(PicFile) Then
@@ -51,9 +52,10 @@ Public Class House_Photos
                         ' Row height 100 matches the longest side of a saved thumbnail.
                         DataGridView2.Rows(rowcount).Height = 100
                     End If
-                    IdArr(j) = PhotoView.Item(j).Item("HouPic_Id").ToString
-                    PathArr(j) = PicFile
-                    BigPicArr(j) = PhotoView.Item(j).Item("HouPic_Path").ToString
+                    IdArr(shown) = PhotoView.Item(j).Item("HouPic_Id").ToString
+                    PathArr(shown) = PicFile
+                    BigPicArr(shown) = PhotoView.Item(j).Item("HouPic_Path").ToString
+                    shown = shown + 1
                     DataGridView2.Rows(rowcount).Cells(columncount).Tag = PhotoView.Item(j).Item("HouPic_Path").ToString
                     DataGridView2.Rows(rowcount).Cells(columncount).ToolTipText = PhotoView.Item(j).Item("UBfield_01").ToString
 
@@ -76,10 +78,15 @@ Public Class House_Photos
                     Finally
                         strConn.Close()
                         mycmd.Dispose()
-                        GetPhoto()
                     End Try
                 End If
             Next
+            ' The cache is reloaded only after the loop, so the view does not shrink while it is
+            ' walked.
+            If shown < PhotoView.Count Then GetPhoto()
+            ReDim Preserve IdArr(shown - 1)
+            ReDim Preserve PathArr(shown - 1)
+            ReDim Preserve BigPicArr(shown - 1)
         End If
         PhotoView.Dispose()
         TargetView.Dispose()
@@ -106,7 +113,8 @@ Public Class House_Photos
             newHeight = 100
             newWidth = MyImg.Width * (newHeight / MyImg.Height)
         End If
-        Dim bp As New Bitmap(Image.FromFile(OriganPath), newWidth, newHeight)
+        Dim bp As New Bitmap(MyImg, newWidth, newHeight)
+        MyImg.Dispose()
         ' The path has no extension and no format is given. A new Bitmap has no file encoder of
         ' its own, so GDI+ writes it as PNG. GDI+ opens the file itself, so off Windows the path
         ' needs the system's own separator in place of the backslashes.
