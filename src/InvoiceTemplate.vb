@@ -295,8 +295,13 @@ Public Class InvoiceTemplate
         SQLUpdateStatement.Parameters.Add(New OleDbParameter("@Temps_Memo", TxtNote.Text))
         SQLUpdateStatement.Parameters.Add(New OleDbParameter("@HR_Id", Rental_Detail.UpdateId))
 
+        Dim SaveTransaction As OleDbTransaction = Nothing
         Try
             strConnA.Open()
+            SaveTransaction = strConnA.BeginTransaction()
+            SQLdeleteStatement.Transaction = SaveTransaction
+            SQLcommandStatement.Transaction = SaveTransaction
+            SQLUpdateStatement.Transaction = SaveTransaction
 
             SQLdeleteStatement.ExecuteNonQuery()
             If DataGridView1.RowCount > 0 Then
@@ -317,6 +322,8 @@ Public Class InvoiceTemplate
                 Next i
             End If
             SQLUpdateStatement.ExecuteNonQuery()
+            SaveTransaction.Commit()
+            SaveTransaction = Nothing
             ' Keeps the values cached on Rental_Detail in line with the database, so the next open
             ' shows what was saved.
             Rental_Detail.Temps_TaxInorEx = RBindluding.Checked
@@ -327,7 +334,9 @@ Public Class InvoiceTemplate
 
             Me.Dispose()
         Catch ex As Exception
+            If SaveTransaction IsNot Nothing Then SaveTransaction.Rollback()
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "MS_IT" & vbCrLf & ex.Message, vbCritical, "ALVERO RentalGuy Message")
+            Return
         Finally
             strConnA.Close()
             SQLdeleteStatement.Dispose()
