@@ -388,7 +388,7 @@ Partial Public Class MDI_Main
 			If Tempbln Then
 				ThisArray(i) = TreeView1.SelectedNode.Tag : Tempbln = False
 			Else
-				If TreeView1.Nodes(0).Nodes(i).Tag = TreeView1.SelectedNode.Tag Then
+				If i > 0 AndAlso TreeView1.Nodes(0).Nodes(i).Tag = TreeView1.SelectedNode.Tag Then
 					Tempbln = True : ThisArray(i) = TreeView1.Nodes(0).Nodes(i - 1).Tag
 				Else
 					ThisArray(i) = TreeView1.Nodes(0).Nodes(i).Tag
@@ -446,7 +446,7 @@ Partial Public Class MDI_Main
 			If Tempbln Then
 				ThisArray(i) = TreeView3.SelectedNode.Tag : Tempbln = False
 			Else
-				If TreeView3.Nodes(0).Nodes(i).Tag = TreeView3.SelectedNode.Tag Then
+				If i > 0 AndAlso TreeView3.Nodes(0).Nodes(i).Tag = TreeView3.SelectedNode.Tag Then
 					Tempbln = True : ThisArray(i) = TreeView3.Nodes(0).Nodes(i - 1).Tag
 				Else
 					ThisArray(i) = TreeView3.Nodes(0).Nodes(i).Tag
@@ -508,7 +508,7 @@ Partial Public Class MDI_Main
 			If Tempbln Then
 				ThisArray(i) = TreeView1.SelectedNode.Tag : Tempbln = False
 			Else
-				If TreeView1.Nodes(0).Nodes(i).Tag = TreeView1.SelectedNode.Tag Then
+				If i < TreeView1.Nodes(0).Nodes.Count - 1 AndAlso TreeView1.Nodes(0).Nodes(i).Tag = TreeView1.SelectedNode.Tag Then
 					Tempbln = True : ThisArray(i) = TreeView1.Nodes(0).Nodes(i + 1).Tag
 				Else
 					ThisArray(i) = TreeView1.Nodes(0).Nodes(i).Tag
@@ -533,7 +533,7 @@ Partial Public Class MDI_Main
 			' original node, now one place lower.
 			Dim EndNode As TreeNode = TreeView1.SelectedNode.NextNode
 			Dim PrevNode As TreeNode = TreeView1.SelectedNode
-			If Not PrevNode Is Nothing Then
+			If Not EndNode Is Nothing Then
 				Dim pNode As TreeNode = DirectCast(EndNode.Clone(), TreeNode)
 				If Not EndNode.Parent Is Nothing Then
 					EndNode.Parent.Nodes.Insert(PrevNode.Index, pNode)
@@ -561,7 +561,7 @@ Partial Public Class MDI_Main
 			If Tempbln Then
 				ThisArray(i) = TreeView3.SelectedNode.Tag : Tempbln = False
 			Else
-				If TreeView3.Nodes(0).Nodes(i).Tag = TreeView3.SelectedNode.Tag Then
+				If i < TreeView3.Nodes(0).Nodes.Count - 1 AndAlso TreeView3.Nodes(0).Nodes(i).Tag = TreeView3.SelectedNode.Tag Then
 					Tempbln = True : ThisArray(i) = TreeView3.Nodes(0).Nodes(i + 1).Tag
 				Else
 					ThisArray(i) = TreeView3.Nodes(0).Nodes(i).Tag
@@ -584,7 +584,7 @@ Partial Public Class MDI_Main
 			GetTenant()
 			Dim EndNode As TreeNode = TreeView3.SelectedNode.NextNode
 			Dim PrevNode As TreeNode = TreeView3.SelectedNode
-			If Not PrevNode Is Nothing Then
+			If Not EndNode Is Nothing Then
 				Dim pNode As TreeNode = DirectCast(EndNode.Clone(), TreeNode)
 				If Not EndNode.Parent Is Nothing Then
 					EndNode.Parent.Nodes.Insert(PrevNode.Index, pNode)
