@@ -148,7 +148,7 @@ Partial Public Class MDI_Main
                                                                         "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\RentalGuyUB3.mta;Jet OLEDB:Engine Type=5")
 
                 ' Copying with overwrite set to True replaces each original with its compacted
-                ' version. The temporary files are deleted only after all six copies succeed.
+                ' version. The temporary files are deleted after all six copies succeed.
                 System.IO.File.Copy(Application.StartupPath & "\RentalGuyD3.mta", Application.StartupPath & "\RentalGuyD.mta", True)
                 System.IO.File.Copy(Application.StartupPath & "\RentalGuyA3.mta", Application.StartupPath & "\RentalGuyA.mta", True)
                 System.IO.File.Copy(Application.StartupPath & "\RentalGuyC3.mta", Application.StartupPath & "\RentalGuyC.mta", True)
@@ -171,10 +171,20 @@ Partial Public Class MDI_Main
             Catch ex As Exception
                 ' DR_BC tags this error so its source can be told apart from other failures that
                 ' use String31.
+                DeleteRepairTempFiles()
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "DR_BC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
                 End
             End Try
         End If
+    End Sub
+
+    Private Sub DeleteRepairTempFiles()
+        For Each suffix As String In New String() {"D", "A", "C", "I", "P", "UB"}
+            Try
+                System.IO.File.Delete(Application.StartupPath & "\RentalGuy" & suffix & "3.mta")
+            Catch
+            End Try
+        Next
     End Sub
 
     Private Sub FileMenu_Yearly_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileMenu_Yearly.Click
@@ -279,7 +289,9 @@ Partial Public Class MDI_Main
         ' use 0 to 3, so the combo must hold at least four items in that order.
         Analyze1.ComboAnalyzeType.SelectedIndex = 0
         ' This handler is the only one of the four that draws straight after setting the index.
-        Analyze1.GraphicsDraw(Analyze1.Panel1.CreateGraphics(), Analyze1.Panel1.Width, Analyze1.Panel1.Height, 0, 0)
+        Using g As System.Drawing.Graphics = Analyze1.Panel1.CreateGraphics()
+            Analyze1.GraphicsDraw(g, Analyze1.Panel1.Width, Analyze1.Panel1.Height, 0, 0)
+        End Using
     End Sub
 
     Private Sub AnalyzeMenu_Pay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyzeMenu_Pay.Click
