@@ -58,7 +58,7 @@ Partial Public Class MDI_Main
                 For Each ThCNode In TreeView1.Nodes.Item(0).Nodes
 
                     If ThCNode.Tag = TheNodeTag Then
-                        TheNode = ThCNode
+                        TheNode = ThCNode.Nodes(0)
                     End If
                 Next
 
@@ -69,9 +69,9 @@ Partial Public Class MDI_Main
                     ' tenants, 1 closed tenants, 2 equipment and 3 photos; the cases below depend
                     ' on that order.
                     For Each ThCaNode In ThTNode.Nodes(0).Nodes 'list tenants
-                        ' Contains matches any tenant tag holding TheNodeTag anywhere, and the
-                        ' last such node wins.
-                        If ThCaNode.Tag.ToString.Contains(TheNodeTag) Then
+                        ' Matches a tenant tag equal to TheNodeTag or starting with it and ";",
+                        ' and the last such node wins.
+                        If ThCaNode.Tag.ToString = TheNodeTag OrElse ThCaNode.Tag.ToString.StartsWith(TheNodeTag & ";") Then
                             TheNode = ThCaNode
                         End If
                     Next
@@ -127,9 +127,9 @@ Partial Public Class MDI_Main
             Case "TenantName"
 
                 For Each ThHTNode In TreeView3.Nodes.Item(0).Nodes
-                    ' Tenant tags start with the id followed by ";", so a Contains match is used
-                    ' here too, and the last hit wins.
-                    If ThHTNode.Tag.ToString.Contains(TheNodeTag) Then
+                    ' Tenant tags start with the id followed by ";", so the tag must equal the id
+                    ' or start with it and ";", and the last hit wins.
+                    If ThHTNode.Tag.ToString = TheNodeTag OrElse ThHTNode.Tag.ToString.StartsWith(TheNodeTag & ";") Then
                         TheNode = ThHTNode
                     End If
                 Next
