@@ -206,7 +206,10 @@ Public Class Manager
         Try
             strConn.Open()
             MyUpdate.ExecuteNonQuery()
-            MyUpdateMGCompnay.ExecuteNonQuery()
+            If MyUpdateMGCompnay.ExecuteNonQuery() = 0 Then
+                MyUpdateMGCompnay.CommandText = "Insert into [UBTable02]([UBfield_02],[UBfield_01]) Values(@MG_CompanyName,@MG_Id)"
+                MyUpdateMGCompnay.ExecuteNonQuery()
+            End If
 
             getManager()
             getMGCompanyName()
@@ -223,8 +226,10 @@ Public Class Manager
     End Sub
 
     Private Sub ButMinPicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButMinPicture.Click
+        Dim oldPic As Drawing.Image = PictureCompany.Image
         PictureCompany.Image = Nothing
         PictureCompany.Tag = ""
+        If oldPic IsNot Nothing Then oldPic.Dispose()
     End Sub
 
     Private Sub ButAddPicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButAddPicture.Click
@@ -239,10 +244,13 @@ Public Class Manager
                 Else
                     PictureCompany.SizeMode = PictureBoxSizeMode.CenterImage
                 End If
+                Dim oldPic As Drawing.Image = PictureCompany.Image
                 PictureCompany.Image = tmpPic
                 PictureCompany.Tag = OpenFileDialog1.FileName
+                If oldPic IsNot Nothing Then oldPic.Dispose()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String41, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Dim failedPic As Drawing.Image = PictureCompany.Image
                 If StrOriPic <> "" Then
                     PictureCompany.Image = Bitmap.FromFile(StrOriPic)
                     PictureCompany.Tag = StrOriPic
@@ -251,6 +259,7 @@ Public Class Manager
                     PictureCompany.Tag = ""
 
                 End If
+                If failedPic IsNot Nothing Then failedPic.Dispose()
             End Try
 
         End If
