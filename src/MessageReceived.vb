@@ -11,6 +11,7 @@ Public Class MessageReceived
     Private Sub YesBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YesBut.Click
         Dim TaxIncluded As String = ""
         Dim CurrentTaxPersen As Decimal = 0
+        Dim FailedRows As Integer = 0
         Dim MyView1 As DataView
         MyView1 = New DataView(TheDataSet.Tables("PP"))
         ' TaxIncluded stays empty when no PP_Rental row exists.
@@ -53,12 +54,15 @@ Public Class MessageReceived
                 insert_command.Parameters.Add(New OleDbParameter("@Rec_Tax", CurrentTaxPersen))
                 insert_command.Parameters.Add(New OleDbParameter("@HR_Id", HR_Id))
                 insert_command.Parameters.Add(New OleDbParameter("@TaxIncluded", ""))
+                Dim HeaderInserted As Boolean = False
                 Try
                     insert_command.ExecuteNonQuery()
+                    HeaderInserted = True
                 Catch ex As Exception
                     ' A failed insert is only reported. The detail insert and the remaining rows
                     ' still run.
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "MR_YBClick_Rec_" & I.ToString & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
+                    FailedRows += 1
                 Finally
                     insert_command.Dispose()
                 End Try
@@ -84,6 +88,18 @@ Public Class MessageReceived
                     insert_commandD.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "MR_YBClick_RecD_" & I.ToString & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                    If HeaderInserted Then
+                        FailedRows += 1
+                        Dim delete_command As OleDbCommand = New OleDbCommand("DELETE FROM [Rec] WHERE [Rec_Id] = @Rec_Id", strConnA)
+                        delete_command.Parameters.Add(New OleDbParameter("@Rec_Id", TheInvoiceId))
+                        Try
+                            delete_command.ExecuteNonQuery()
+                        Catch exD As Exception
+                            MsgBox(My.Resources.MsgBoxGeneral.String31 & "MR_YBClick_RecDel_" & I.ToString & vbCrLf & exD.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                        Finally
+                            delete_command.Dispose()
+                        End Try
+                    End If
                 Finally
                     insert_commandD.Dispose()
                 End Try
@@ -92,9 +108,13 @@ Public Class MessageReceived
                 Dim lines As String() = Nothing
                 Try
                     lines = System.IO.File.ReadAllLines(Application.StartupPath & "\AN.mta")
+                Catch
                 Finally
                     ' Only the first line is replaced with the last receipt id. Any other lines
                     ' are written back unchanged.
+                    If lines Is Nothing OrElse lines.Length = 0 Then
+                        lines = New String() {TheInvoiceId}
+                    End If
                     lines(0) = TheInvoiceId
                     System.IO.File.WriteAllLines(Application.StartupPath & "\AN.mta", lines)
                 End Try
@@ -106,7 +126,7 @@ Public Class MessageReceived
         ' Reload so the in-memory tables include the receipts just written.
         GetReceive()
         GetReceiveDetail()
-        MsgBox(CStr(DataGridView1.Rows.Count) & " " & My.Resources.MsgBoxGeneral.String107, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+        MsgBox(CStr(DataGridView1.Rows.Count - FailedRows) & " " & My.Resources.MsgBoxGeneral.String107, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Received.NeedCreateInvoice = 1
         Me.Dispose()
     End Sub
