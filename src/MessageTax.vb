@@ -52,7 +52,9 @@ Public Class MessageTax
             If Me.Font.Size >= 7 Then
                 Dim obj As Object
                 For Each obj In Me.Controls
-                    obj.Font = New Font(Me.Font.Name, 6.5)
+                    If obj.Font.Size <> 6.5 Then
+                        obj.Font = New Font(Me.Font.Name, 6.5)
+                    End If
                 Next obj
             End If
         End If
