@@ -43,7 +43,7 @@ Public Class MessageViewRentalDetail
                 Dim obj As Object
 
                 For Each obj In Me.Controls
-                    obj.Font = New Font(Me.Font.Name, 6.5)
+                    If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5)
                 Next obj
             End If
         End If
