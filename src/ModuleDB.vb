@@ -171,7 +171,7 @@ Module ModuleDB
         End Try
     End Sub
     Public Sub GetNewPiror()
-        TheDataSet.Tables("NewPiror").Rows.Clear()
+        If TheDataSet.Tables.Contains("NP") Then TheDataSet.Tables("NP").Rows.Clear()
         Dim myDataAdapter As OleDb.OleDbDataAdapter
         myDataAdapter = Nothing
         Try
@@ -271,7 +271,7 @@ Module ModuleDB
 
     End Sub
     Public Sub getReceiveRepit()
-        TheDataSet.Tables("RecP").Rows.Clear()
+        TheDataSet.Tables("RecA").Rows.Clear()
         Dim myDataAdapter As OleDb.OleDbDataAdapter
         myDataAdapter = Nothing
         Try
@@ -285,7 +285,7 @@ Module ModuleDB
         End Try
     End Sub
     Public Sub getReceiveRepitDetail()
-        TheDataSet.Tables("RecP").Rows.Clear()
+        TheDataSet.Tables("RecAD").Rows.Clear()
         Dim myDataAdapter As OleDb.OleDbDataAdapter
         myDataAdapter = Nothing
         Try
