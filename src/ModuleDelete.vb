@@ -583,7 +583,7 @@ Module ModuleDelete
                             ' batch reads HR and T values from the dataset.
                             GetRental()
                             GetTenant()
-                            ChangeingLastPaymentDate(theDV3(0)("HR_Id").ToString)
+                            If theDV3.Count > 0 Then ChangeingLastPaymentDate(theDV3(0)("HR_Id").ToString)
                         Else
                             theDV4.RowFilter = ""
                             theDV4.Sort = "Peop_Id"
