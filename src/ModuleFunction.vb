@@ -164,10 +164,14 @@ Module ModuleFunction
             If dwFileLen > GetLen Then dwFileLen = GetLen
         End If
         Dim fs As System.IO.FileStream = fi.Open(System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
-        ReDim bts(CType(dwFileLen - 1, Integer))
-        dwBytesRead = fs.Read(bts, CType(hFileSeek, Integer), CType(dwFileLen, Integer))
-        fs.Close()
-        fs.Dispose()
+        Try
+            ReDim bts(CType(dwFileLen - 1, Integer))
+            fs.Seek(hFileSeek, System.IO.SeekOrigin.Begin)
+            dwBytesRead = fs.Read(bts, 0, CType(dwFileLen, Integer))
+        Finally
+            fs.Close()
+            fs.Dispose()
+        End Try
         Return bts
     End Function
 
@@ -518,7 +522,18 @@ Module ModuleFunction
                             Case 4 '6-months
                                 Iamount = Iamount / 180
                         End Select
-                        Iamount = Iamount + CDec(HR0.Item(i).Item("HR_Rental"))
+                        Select Case CInt(HR0.Item(i).Item("HR_RentalUnit"))
+                            Case 1 'Weekly
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 7)
+                            Case 2 'Monthly
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 30)
+                            Case 3 'Yearly
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 365)
+                            Case 4 '6-months
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 180)
+                            Case Else
+                                Iamount = Iamount + CDec(HR0.Item(i).Item("HR_Rental"))
+                        End Select
                     Else
                         'make sure we just want to count daily, so reduce other unit rental.
                         Select Case HR0.Item(i).Item("HR_RentalUnit")
