@@ -290,7 +290,7 @@ Public Class Account
                                 'for Salary
                                 j = HR.Find(DataGridView1.SelectedRows(i).Cells("Account_Id").Value)    'return index of DataView
                                 If j > -1 Then
-                                    If HR(j)("HR_CloseYN") Then
+                                    If Array.TrueForAll(HR.FindRows(DataGridView1.SelectedRows(i).Cells("Account_Id").Value), Function(r) CBool(r("HR_CloseYN"))) Then
                                         ' Ids and names are appended in the same branch, so the
                                         ' i-th id in canCLoseId pairs with the i-th name in
                                         ' canDeleteId when both are split below.
@@ -332,16 +332,16 @@ Public Class Account
             If canDeleteId <> "" Then
                 If MsgBox(errorText, MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                     Dim sqlCommand1 As New OleDb.OleDbCommand("delete from A Where Acc_Id=@Acc_Id", strConn)
-                    sqlCommand1.Parameters.Add(New OleDb.OleDbParameter("@Acc_Id", SqlDbType.VarChar))
+                    sqlCommand1.Parameters.Add(New OleDb.OleDbParameter("@Acc_Id", OleDb.OleDbType.VarChar))
                     'We need to set account on Defult Heater to "" when delete account can't do because it is link to Historical Heater(Only)
                     Dim sqlCommand2 As New OleDb.OleDbCommand("Update HW Set How_DefaultAccount='' where How_DefaultAccount = @Acc_Id", strConn)
-                    sqlCommand2.Parameters.Add(New OleDb.OleDbParameter("@Acc_Id", SqlDbType.VarChar))
+                    sqlCommand2.Parameters.Add(New OleDb.OleDbParameter("@Acc_Id", OleDb.OleDbType.VarChar))
                     'We need to change Salary account to @Acc_Name value because we delete account
                     Dim sqlCommand3 As New OleDb.OleDbCommand("Update HR Set Acc_Id=@Acc_Name Where Acc_Id=@Acc_Id", strConnA)
                     ' OleDb binds parameters by position, not by name, so @Acc_Name must be added
                     ' before @Acc_Id to match the order they appear in the SQL text.
-                    sqlCommand3.Parameters.Add(New OleDb.OleDbParameter("@Acc_Name", SqlDbType.VarChar))
-                    sqlCommand3.Parameters.Add(New OleDb.OleDbParameter("@Acc_Id", SqlDbType.VarChar))
+                    sqlCommand3.Parameters.Add(New OleDb.OleDbParameter("@Acc_Name", OleDb.OleDbType.VarChar))
+                    sqlCommand3.Parameters.Add(New OleDb.OleDbParameter("@Acc_Id", OleDb.OleDbType.VarChar))
                     ' Both strings end with their separator, so each split yields one more element
                     ' than there are accounts.
                     Dim earray As String() = canCLoseId.Split(";")

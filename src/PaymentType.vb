@@ -205,7 +205,9 @@ Public Class PaymentType
         DataGridView1.ClearSelection()
         ' Rows(RowCount - 1) requires at least one row in the grid. On an empty list the index is
         ' -1.
-        DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
+        If DataGridView1.RowCount > 0 Then
+            DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
+        End If
 
         Call CheckButton()
     End Sub
@@ -265,11 +267,11 @@ Public Class PaymentType
                     If Find > -1 Then
                         YnMessageNew &= DataGridView1.SelectedRows(i).Cells("How_Name").Value & vbCrLf
                     Else
-                        ' Find returns a single HR row, so HR_CloseYN is checked only on the row
-                        ' it returns.
+                        ' FindRows returns every HR row for this id, and HR_CloseYN must be set on
+                        ' all of them.
                         Find = work.Find(DataGridView1.SelectedRows(i).Cells("How_Id").Value)
                         If Find > -1 Then
-                            If CBool(work(Find).Item("HR_CloseYN")) = True Then
+                            If AllHRClosed(work.FindRows(DataGridView1.SelectedRows(i).Cells("How_Id").Value)) Then
                                 HW_IdCloseYn &= DataGridView1.SelectedRows(i).Cells("How_Id").Value & ";"
                                 HW_NameCloseYn &= DataGridView1.SelectedRows(i).Cells("How_Name").Value & vbCrLf
                             Else
@@ -304,13 +306,13 @@ Public Class PaymentType
                 If HW_NameCloseYn <> "" Then
                     If MsgBox(MessageShow, MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                         Dim cmd As New OleDb.OleDbCommand("Delete from HW where How_Id=@How_Id", strConn)
-                        cmd.Parameters.Add(New OleDb.OleDbParameter("@How_Id", SqlDbType.VarChar))
+                        cmd.Parameters.Add(New OleDb.OleDbParameter("@How_Id", OleDb.OleDbType.VarChar))
                         ' Before the HW row is removed, closed HR rows that point at it get the
                         ' method's name written into HW_Id. This runs on a second connection,
                         ' strConnA.
                         Dim cmd_close As New OleDb.OleDbCommand("Update HR Set HW_Id = @HW_Name Where HW_Id = @HW_Id", strConnA)
-                        cmd_close.Parameters.Add(New OleDb.OleDbParameter("@HW_Name", SqlDbType.VarChar))
-                        cmd_close.Parameters.Add(New OleDb.OleDbParameter("@HW_Id", SqlDbType.VarChar))
+                        cmd_close.Parameters.Add(New OleDb.OleDbParameter("@HW_Name", OleDb.OleDbType.VarChar))
+                        cmd_close.Parameters.Add(New OleDb.OleDbParameter("@HW_Id", OleDb.OleDbType.VarChar))
                         ' Ids and names are appended together in the same branches, so index i of
                         ' both split arrays refers to the same payment method. An id containing
                         ' ";" or a name containing a line break would shift the two arrays out of
@@ -376,4 +378,11 @@ Public Class PaymentType
         End If
 
     End Sub
+
+    Private Function AllHRClosed(ByVal rows() As DataRowView) As Boolean
+        For Each r As DataRowView In rows
+            If Not CBool(r.Item("HR_CloseYN")) Then Return False
+        Next
+        Return True
+    End Function
 End Class

@@ -290,7 +290,7 @@ Public Class Purpose
                 If StrYesNo <> "" Then
                     If MsgBox(StrMSg, vbQuestion + vbOKCancel, "ALVERO RentalGuy Message") = vbOK Then
                         Dim SqlCmd As New OleDbCommand("Delete from PP where PP_Id=@PP_Id", strConn)
-                        SqlCmd.Parameters.Add(New OleDbParameter("@PP_Id", SqlDbType.VarChar))
+                        SqlCmd.Parameters.Add(New OleDbParameter("@PP_Id", OleDbType.VarChar))
                         Dim AllId() As String = StrYes.Split(";")
                         Dim Alln() As String = StrYesNo.Split(vbCrLf)
                         Try

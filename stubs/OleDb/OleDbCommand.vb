@@ -126,5 +126,6 @@ Namespace Global.System.Data.OleDb
         BigInt = 20
         [Char] = 129
         Numeric = 131
+        VarChar = 200
     End Enum
 End Namespace
