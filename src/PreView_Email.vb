@@ -48,22 +48,25 @@ Public Class PreView_Email
 
 
                     Dim EmailClientCredentials As System.Net.NetworkCredential
-                    Dim SMTPMail As New System.Net.Mail.SmtpClient(TheDataSet.Tables("S").Rows(0).Item("smtpserver").ToString, TheDataSet.Tables("S").Rows(0).Item("SmtpPort"))
-                    EmailClientCredentials = New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0).Item("username").ToString, TheDataSet.Tables("S").Rows(0).Item("password").ToString)
-                    SMTPMail.Credentials = EmailClientCredentials
-                    ' Timeout is stored in minutes; 2 becomes 2 * 60 * 1000 = 120000 milliseconds.
-                    SMTPMail.Timeout = TheDataSet.Tables("S").Rows(0).Item("Timeout") * 60 * 1000
-                    ' SSLYn is converted to Boolean by late binding.
-                    SMTPMail.EnableSsl = TheDataSet.Tables("S").Rows(0).Item("SSLYn")
+                    Using SMTPMail As New System.Net.Mail.SmtpClient(TheDataSet.Tables("S").Rows(0).Item("smtpserver").ToString, TheDataSet.Tables("S").Rows(0).Item("SmtpPort"))
+                        EmailClientCredentials = New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0).Item("username").ToString, TheDataSet.Tables("S").Rows(0).Item("password").ToString)
+                        SMTPMail.Credentials = EmailClientCredentials
+                        ' Timeout is stored in minutes; 2 becomes 2 * 60 * 1000 = 120000 milliseconds.
+                        SMTPMail.Timeout = TheDataSet.Tables("S").Rows(0).Item("Timeout") * 60 * 1000
+                        ' SSLYn is converted to Boolean by late binding.
+                        SMTPMail.EnableSsl = TheDataSet.Tables("S").Rows(0).Item("SSLYn")
 
-                    'Send the Message
-                    SMTPMail.Send(sendMessage)
+                        'Send the Message
+                        SMTPMail.Send(sendMessage)
+                    End Using
                     sendMessage.Dispose()
                     Me.Cursor = Cursors.Default
                     MsgBox(My.Resources.MsgBoxGeneral.String19, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String85, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Finally
+                    sendMessage.Dispose()
                 End Try
 
 
