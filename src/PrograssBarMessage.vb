@@ -14,7 +14,7 @@ Public Class PrograssBarMessage
 
             For Each c In Me.Controls
 
-                c.Font = New System.Drawing.Font(Me.Font.Name, 15.0!)
+                If c.Font.Size <> 15 Then c.Font = New System.Drawing.Font(Me.Font.Name, 15.0!)
 
             Next
 
