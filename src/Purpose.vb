@@ -248,7 +248,7 @@ Public Class Purpose
         TmDataView.Dispose()
         ' Selects the last row, which is the new entry whenever one was added.
         DataGridView1.ClearSelection()
-        DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
+        If DataGridView1.RowCount > 0 Then DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
         CheckButton()
     End Sub
 
@@ -293,12 +293,14 @@ Public Class Purpose
                         SqlCmd.Parameters.Add(New OleDbParameter("@PP_Id", OleDbType.VarChar))
                         Dim AllId() As String = StrYes.Split(";")
                         Dim Alln() As String = StrYesNo.Split(vbCrLf)
+                        Dim Deleted As Boolean = False
                         Try
                             strConn.Open()
                             For I As Integer = 0 To AllId.Length - 1
                                 SqlCmd.Parameters("@PP_Id").Value = AllId(I)
                                 SqlCmd.ExecuteNonQuery()
                             Next
+                            Deleted = True
                         Catch er As Exception
                             MsgBox(My.Resources.MsgBoxGeneral.String31 & "PP_BMC" & vbCrLf & er.Message, vbCritical, "ALVERO RentalGuy Message")
                         Finally
@@ -309,7 +311,7 @@ Public Class Purpose
                         ' Runs backwards because removing a row also removes it from SelectedRows,
                         ' which would shift the indexes not yet visited.
                         For I As Integer = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-                            If StrYes.IndexOf(DataGridView1.SelectedRows(I).Cells("PP_Id").Value) > -1 Then
+                            If Deleted AndAlso (";" & StrYes).IndexOf(";" & DataGridView1.SelectedRows(I).Cells("PP_Id").Value & ";") > -1 Then
                                 DataGridView1.Rows.Remove(DataGridView1.SelectedRows(I))
                             End If
                         Next
