@@ -210,6 +210,7 @@ Partial Public Class Received
                         End Select
                     Next
                     theDataview_PP.Dispose()
+                    theDataview_Tax.Dispose()
                     ' A record with purpose lines keeps its house and payer: both combos and their
                     ' add buttons are locked. This happens only when lines exist.
                     CombFrom.Enabled = False
@@ -410,7 +411,7 @@ Partial Public Class Received
                         ' When CombFrom has any items, index 0 is always a header with an empty P
                         ' entry. CombFrom_SelectedIndexChanged then moves the selection on to the
                         ' first real entry.
-                        theLoopSelected = 0
+                        If CombFrom.Items.Count > 0 Then theLoopSelected = 0
                     End If
                 End If
             End If
