@@ -24,7 +24,11 @@ Partial Public Class Received
                     End If
                 Next
             End If
+            Dim TemplateTran As OleDbTransaction = Nothing
+            Dim DBCommand_AddIT02 As OleDbCommand = Nothing
+            Dim DBCommand_AddIT03 As OleDbCommand = Nothing
             Try
+                TemplateTran = strConnA.BeginTransaction()
                 Dim findingNextDate As Date
                 Select Case TheDataSet.Tables("S").Rows(0)("DateCountingRule")
                     Case 0
@@ -41,9 +45,11 @@ Partial Public Class Received
                     ' An existing template is replaced by deleting its header and detail rows and
                     ' re-inserting them under the same TemplateId.
                     Dim DBCommand_DeleteTemplate02 As New OleDbCommand("Delete from [UBTable02] WHERE [UBfield_01] = @TemplateId", strConnA)
+                    DBCommand_DeleteTemplate02.Transaction = TemplateTran
                     DBCommand_DeleteTemplate02.Parameters.Add(New OleDbParameter("@TemplateId", TemplateId))
                     DBCommand_DeleteTemplate02.ExecuteNonQuery()
                     Dim DBCommand_DeleteTemplate03 As New OleDbCommand("Delete from [UBTable03] WHERE [UBfield_01] = @TemplateId", strConnA)
+                    DBCommand_DeleteTemplate03.Transaction = TemplateTran
                     DBCommand_DeleteTemplate03.Parameters.Add(New OleDbParameter("@TemplateId", TemplateId))
                     DBCommand_DeleteTemplate03.ExecuteNonQuery()
                     DBCommand_DeleteTemplate02.Dispose()
@@ -61,7 +67,8 @@ Partial Public Class Received
                         NextInvoiceDate = Format(findingNextDate, "yyyy\/MM\/dd")
                 End Select
 
-                Dim DBCommand_AddIT02 As New OleDbCommand("INSERT INTO [UBTable02](UBfield_01,UBfield_02,UBfield_03,UBfield_04,UBfield_05,UBfield_06,UBfield_07,UBfield_08,UBfield_09) VALUES (@TemplateId,@Rec_From,@Rec_Received,@Rec_Expend,@House_Id,@Rec_Memo, @RepeatTime, @RepeatUnit, @NextInvoiceDate)", strConnA)
+                DBCommand_AddIT02 = New OleDbCommand("INSERT INTO [UBTable02](UBfield_01,UBfield_02,UBfield_03,UBfield_04,UBfield_05,UBfield_06,UBfield_07,UBfield_08,UBfield_09) VALUES (@TemplateId,@Rec_From,@Rec_Received,@Rec_Expend,@House_Id,@Rec_Memo, @RepeatTime, @RepeatUnit, @NextInvoiceDate)", strConnA)
+                DBCommand_AddIT02.Transaction = TemplateTran
                 DBCommand_AddIT02.Parameters.Add(New OleDbParameter("@TemplateId", TemplateId))
                 ' P and H are indexed by the combo box SelectedIndex. An item must be selected in
                 ' both boxes, and each array must follow its combo's item order.
@@ -75,7 +82,8 @@ Partial Public Class Received
                 DBCommand_AddIT02.Parameters.Add(New OleDbParameter("@NextInvoiceDate", NextInvoiceDate))
                 DBCommand_AddIT02.ExecuteNonQuery()
 
-                Dim DBCommand_AddIT03 As New OleDbCommand("INSERT INTO [UBTable03](UBfield_01,UBfield_02,UBfield_03,UBfield_04,UBfield_05,UBfield_06,UBfield_07,UBfield_08,UBfield_09) VALUES (@TemplateId,@RD_Id,@PP_Id,@RD_Amount,@Tax_Id,@RD_Discount1,@RD_Discount2, @RD_Total,@RD_RecOrExp)", strConnA)
+                DBCommand_AddIT03 = New OleDbCommand("INSERT INTO [UBTable03](UBfield_01,UBfield_02,UBfield_03,UBfield_04,UBfield_05,UBfield_06,UBfield_07,UBfield_08,UBfield_09) VALUES (@TemplateId,@RD_Id,@PP_Id,@RD_Amount,@Tax_Id,@RD_Discount1,@RD_Discount2, @RD_Total,@RD_RecOrExp)", strConnA)
+                DBCommand_AddIT03.Transaction = TemplateTran
                 ' The command is built once with typed parameters, and only their values change
                 ' per grid row.
                 DBCommand_AddIT03.Parameters.Add(New OleDbParameter("@TemplateId", OleDbType.Char))
@@ -113,10 +121,14 @@ Partial Public Class Received
                         DBCommand_AddIT03.ExecuteNonQuery()
                     Next
                 End If
-                DBCommand_AddIT02.Dispose()
-                DBCommand_AddIT03.Dispose()
+                TemplateTran.Commit()
             Catch ex As Exception
+                If TemplateTran IsNot Nothing Then TemplateTran.Rollback()
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "REC_UITD1" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Finally
+                If DBCommand_AddIT02 IsNot Nothing Then DBCommand_AddIT02.Dispose()
+                If DBCommand_AddIT03 IsNot Nothing Then DBCommand_AddIT03.Dispose()
+                If TemplateTran IsNot Nothing Then TemplateTran.Dispose()
             End Try
             ' The templates are reloaded whether the save succeeded or not, so the in-memory copy
             ' matches the database.
@@ -175,12 +187,16 @@ Partial Public Class Received
             Dim contents As String() = Nothing
             Try
                 contents = File.ReadAllLines(Application.StartupPath & "\AN.mta") '讀取txt為陣列
-            Finally
-                ' Only the first line of AN.mta is replaced with the receipt id. Any further lines
-                ' are written back unchanged.
-                contents(0) = TxtId.Text
-                File.WriteAllLines(Application.StartupPath & "\AN.mta", contents) '將陣列寫入檔案中
+            Catch exRead As Exception
             End Try
+            ' Only the first line of AN.mta is replaced with the receipt id. Any further lines
+            ' are written back unchanged.
+            If contents Is Nothing OrElse contents.Length = 0 Then
+                contents = New String() {TxtId.Text}
+            Else
+                contents(0) = TxtId.Text
+            End If
+            File.WriteAllLines(Application.StartupPath & "\AN.mta", contents) '將陣列寫入檔案中
             Return True
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "RP_AND_RE" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
