@@ -308,6 +308,7 @@ Partial Public Class Received
         Finally
             CommandInsert.Dispose()
             CommandDel.Dispose()
+            otherComman.Dispose()
         End Try
 
 
