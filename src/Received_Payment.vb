@@ -46,8 +46,8 @@ Public Class Received_Payment
         DataGridView1.Rows(0).Cells("Account").Value = Account
         DataGridView1.Rows(0).Cells("ReceExp").Tag = Received.LblSubTotal.Tag
         ' The grid shows and totals the Value, but Button3 copies the Tag to the payment form, so
-        ' this row shows the balance while passing on the subtotal.
-        DataGridView1.Rows(0).Cells("ReceExp").Value = CheckNegative(CDec(Received.LblBalance.Tag))
+        ' both are set from the subtotal.
+        DataGridView1.Rows(0).Cells("ReceExp").Value = CheckNegative(CDec(Received.LblSubTotal.Tag))
         DataGridView1.Rows(0).Cells("Memo").Value = ""
 
         LblTruly.Tag = Received.LblSubTotal.Tag
