@@ -30,11 +30,18 @@ Public Class RentalMateTransfer
 
             ' Fill opens MDconn itself and closes it again, so the source file is never left open
             ' by this method.
-            MDda = New OleDb.OleDbDataAdapter("select * from Detail", MDconn)
-            MDda.Fill(MDds, "RentalMateDetail")
+            Try
+                MDda = New OleDb.OleDbDataAdapter("select * from Detail", MDconn)
+                MDda.Fill(MDds, "RentalMateDetail")
 
-            MDda = New OleDb.OleDbDataAdapter("select * from History", MDconn)
-            MDda.Fill(MDds, "RentalMateHistory")
+                MDda = New OleDb.OleDbDataAdapter("select * from History", MDconn)
+                MDda.Fill(MDds, "RentalMateHistory")
+            Catch ex As Exception
+                MsgBox(My.Resources.MsgBoxGeneral.String11 & ex.Message, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+                MDconn.Dispose()
+                MDds.Dispose()
+                Exit Sub
+            End Try
 
             Dim DetailData As New DataView(MDds.Tables("RentalMateDetail"))
             ' Both counts are taken before the Try, and before HistoryData gets a RowFilter. This
@@ -105,7 +112,8 @@ Public Class RentalMateTransfer
                         Dim checkTenant As New DataView(TheDataSet.Tables("T"))
                         Dim Ten_Id As String = ""
                         checkTenant.RowFilter = ""
-                        checkTenant.Sort = "Ten_UserId"
+                        checkTenant.Sort = "Ten_Id"
+                        Dim usedTenIds As New List(Of String)
 
                         Dim AddTenantComm As New OleDb.OleDbCommand("INSERT INTO T([Ten_Id],[Ten_UserId],[Ten_Company],[Ten_Tel],[Ten_Mobile]) VALUES(@Ten_Id,@Ten_UserId,@Ten_Company,@Ten_Tel,@Ten_Mobile)", strConn)
 
@@ -123,6 +131,7 @@ Public Class RentalMateTransfer
                         Dim CheckHDRecord As New DataView(TheDataSet.Tables("HR"))
                         CheckHDRecord.RowFilter = ""
                         CheckHDRecord.Sort = "HR_Id"
+                        Dim usedHRIds As New List(Of String)
 
                         Dim strTemp As String = ""
                         Dim AddTRComm As New OleDb.OleDbCommand("INSERT INTO [HR](HR_Id,Ten_Id,House_Id,HR_Date,HR_StopDate,HR_Rental,HR_RentalUnit,HR_Payment,HR_CloseYn,HR_Memo,HW_Id,Acc_Id) VALUES(@HR_Id,@Ten_Id,@House_Id,@HR_Date,@HR_StopDate,@HR_Rental,@HR_RentalUnit,@HR_Payment,@HR_CloseYn,@HR_Memo,@HW_Id,@Acc_Id)", strConnA)
@@ -198,7 +207,7 @@ Public Class RentalMateTransfer
                             ' long or already found, a date-based "T" id is generated instead. If
                             ' none fits, the row is skipped and not counted.
                             Ten_Id = "T" & DetailData(i).Item("DTenantNo").ToString
-                            If Ten_Id.Length > 30 OrElse checkTenant.Find(Ten_Id) > -1 Then
+                            If Ten_Id.Length > 30 OrElse checkTenant.Find(Ten_Id) > -1 OrElse usedTenIds.Contains(Ten_Id) Then
                                 Do
                                     ifind = ifind + 1
                                     Ten_Id = "T" & Now.Month & Now.Day & ifind.ToString
@@ -206,7 +215,7 @@ Public Class RentalMateTransfer
                                         Ten_Id = ""
                                         Exit Do
                                     End If
-                                Loop Until checkTenant.Find(Ten_Id) = -1
+                                Loop Until checkTenant.Find(Ten_Id) = -1 AndAlso Not usedTenIds.Contains(Ten_Id)
                             End If
 
 
@@ -218,13 +227,14 @@ Public Class RentalMateTransfer
                                 AddTenantComm.Parameters("@Ten_Tel").Value = DetailData(i).Item("DTelephone1").ToString
                                 AddTenantComm.Parameters("@Ten_Mobile").Value = DetailData(i).Item("DTelephone2").ToString
                                 AddTenantComm.ExecuteNonQuery()
+                                usedTenIds.Add(Ten_Id)
 
                                 Ten_Count = Ten_Count + 1
                                 ifind = 0
                                 ' The lease id is "HR" plus the tenant id, e.g. "HRT1001". The
                                 ' fallback also includes the year, e.g. "HR202035" plus a counter.
                                 strTemp = "HR" & Ten_Id
-                                If strTemp.Length > 30 OrElse CheckHDRecord.Find(strTemp) > -1 Then
+                                If strTemp.Length > 30 OrElse CheckHDRecord.Find(strTemp) > -1 OrElse usedHRIds.Contains(strTemp) Then
                                     Do
                                         ifind = ifind + 1
                                         strTemp = "HR" & Now.Year & Now.Month & Now.Day & ifind.ToString
@@ -232,7 +242,7 @@ Public Class RentalMateTransfer
                                             strTemp = ""
                                             Exit Do
                                         End If
-                                    Loop Until CheckHDRecord.Find(strTemp) = -1
+                                    Loop Until CheckHDRecord.Find(strTemp) = -1 AndAlso Not usedHRIds.Contains(strTemp)
                                 End If
 
                                 If strTemp <> "" Then
@@ -275,6 +285,7 @@ Public Class RentalMateTransfer
                                     AddTRComm.Parameters("@Acc_Id").Value = "0000000000"
 
                                     AddTRComm.ExecuteNonQuery()
+                                    usedHRIds.Add(strTemp)
 
                                     BoneSum = 0
                                     LastSum = Nothing
