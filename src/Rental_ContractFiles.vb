@@ -29,14 +29,23 @@ Public Class Rental_ContractFiles
             OrderArr = File.ReadAllLines(PicPath & "\Order.txt")
             Dim Rw As Integer, Rw1 As Long = -1, CN As Integer = 0
 
+            For Each OldRow As DataGridViewRow In DataGridView2.Rows
+                For Each OldCell As DataGridViewCell In OldRow.Cells
+                    Dim OldImg As Image = TryCast(OldCell.Value, Image)
+                    If OldImg IsNot Nothing Then
+                        OldCell.Value = Nothing
+                        OldImg.Dispose()
+                    End If
+                Next
+            Next
             DataGridView2.Rows.Clear()
 
             Rw = 0
             Do While Rw < OrderArr.Length
                 If File.Exists(PicPath & "\" & OrderArr(Rw)) Then
-                    ' BigPicArr is grown to cover position Rw of Order.txt and keeps the full
+                    ' BigPicArr is grown to cover grid position TotalImage and keeps the full
                     ' paths the viewer steps through.
-                    ReDim Preserve BigPicArr(Rw)
+                    ReDim Preserve BigPicArr(TotalImage)
                     If CN = 0 Then
                         DataGridView2.Rows.Add()
                         Rw1 += 1
@@ -47,10 +56,12 @@ Public Class Rental_ContractFiles
                     ' path, so the bitmap does not hold the picture file open. This lets delete
                     ' and copy work on it.
                     Dim ms As New MemoryStream(MyGetBinaryFile(PicPath & "\" & OrderArr(Rw), 0, 0))
-                    Dim bmp As Image = Image.FromStream(ms)
+                    Dim src As Image = Image.FromStream(ms)
+                    Dim bmp As Image = New Bitmap(src)
+                    src.Dispose()
                     DataGridView2.Rows(Rw1).Cells(CN).Value = bmp
                     ms.Dispose()
-                    BigPicArr(Rw) = PicPath & "\" & OrderArr(Rw)
+                    BigPicArr(TotalImage) = PicPath & "\" & OrderArr(Rw)
                     DataGridView2.Rows(Rw1).Cells(CN).Tag = PicPath & "\" & OrderArr(Rw)
                     DataGridView2.Rows(Rw1).Cells(CN).ToolTipText = OrderArr(Rw)
                     ' CN cycles through the column indexes. When it wraps to 0, the next picture
@@ -63,7 +74,7 @@ Public Class Rental_ContractFiles
                 Rw += 1
             Loop
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
 
         CheckButtonImage()
@@ -139,7 +150,7 @@ Public Class Rental_ContractFiles
     Private Sub ButMinPicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButMinPicture.Click
         If DataGridView2.SelectedCells.Count > 0 Then
             If MsgBox(My.Resources.MsgBoxGeneral.String48, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "ALVERO RentalGuy Message") = MsgBoxResult.Yes Then
-                Dim ind As Integer = (DataGridView2.SelectedCells(0).RowIndex * DataGridView2.Columns.Count) + DataGridView2.SelectedCells(0).ColumnIndex
+                Dim ind As Integer = Array.IndexOf(OrderArr, DataGridView2.SelectedCells(0).ToolTipText)
                 ' Shifting every later name one place left, then dropping the last slot, removes
                 ' the selected name and keeps the rest in order.
                 If ind <= OrderArr.Length - 1 Then
@@ -190,9 +201,10 @@ Public Class Rental_ContractFiles
 
                 ' The same swap is written to Order.txt so the new order is kept. BigPicArr is
                 ' swapped too, so the viewer follows it.
-                tmpStr = OrderArr(ChgInd)
-                OrderArr(ChgInd) = OrderArr(curInd)
-                OrderArr(curInd) = tmpStr
+                Dim OrdCur As Integer = Array.IndexOf(OrderArr, tmp1Str), OrdChg As Integer = Array.IndexOf(OrderArr, DataGridView2.SelectedCells(0).ToolTipText)
+                tmpStr = OrderArr(OrdChg)
+                OrderArr(OrdChg) = OrderArr(OrdCur)
+                OrderArr(OrdCur) = tmpStr
                 File.WriteAllLines(PicPath & "\Order.txt", OrderArr)
                 tmpStr = BigPicArr(ChgInd)
                 BigPicArr(ChgInd) = BigPicArr(curInd)
@@ -204,6 +216,7 @@ Public Class Rental_ContractFiles
                 DataGridView2.Item(ChgCol, ChgRow).Selected = True
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
 
         End Try
     End Sub
@@ -233,9 +246,10 @@ Public Class Rental_ContractFiles
                 DataGridView2.Item(ChgCol, ChgRow).Tag = tmpStr
                 DataGridView2.Item(ChgCol, ChgRow).ToolTipText = tmp1Str
 
-                tmpStr = OrderArr(ChgInd)
-                OrderArr(ChgInd) = OrderArr(curInd)
-                OrderArr(curInd) = tmpStr
+                Dim OrdCur As Integer = Array.IndexOf(OrderArr, tmp1Str), OrdChg As Integer = Array.IndexOf(OrderArr, DataGridView2.SelectedCells(0).ToolTipText)
+                tmpStr = OrderArr(OrdChg)
+                OrderArr(OrdChg) = OrderArr(OrdCur)
+                OrderArr(OrdCur) = tmpStr
                 File.WriteAllLines(PicPath & "\Order.txt", OrderArr)
                 tmpStr = BigPicArr(ChgInd)
                 BigPicArr(ChgInd) = BigPicArr(curInd)
@@ -245,6 +259,7 @@ Public Class Rental_ContractFiles
                 DataGridView2.Item(ChgCol, ChgRow).Selected = True
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
 
         End Try
     End Sub
