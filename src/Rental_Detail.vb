@@ -87,6 +87,8 @@ Public Class Rental_Detail
         TxtCountractNo.Text = ""
         LblKeepBond.Text = FormatNumber(0, DecimalsInt)
         LblKeepDeposit.Text = FormatNumber(0, DecimalsInt)
+        LblKeepBond.Tag = 0D
+        LblKeepDeposit.Tag = 0D
         LblLastPayment.Tag = Nothing
         LblLastPayment.Text = ""
         FillInPyament("")
@@ -114,8 +116,8 @@ Public Class Rental_Detail
             End If
             FillInHouse(TempDV(Findindex)("House_Id").ToString)
             ' An id starting with "H" is a house, anything else a room. CombHouse.Tag always ends
-            ' up holding a house id, the room's parent for rooms. A closed house or room is not
-            ' listed, so the placeholder is selected and the Tag is left unset.
+            ' up holding a house id, the room's parent for rooms. A house or room missing from the
+            ' tables is not listed, so the placeholder is selected and the Tag is left unset.
             If ProptyId(CombHouse.SelectedIndex).Substring(0, 1) = "H" Then
                 CombHouse.Tag = ProptyId(CombHouse.SelectedIndex)
             Else
@@ -171,6 +173,8 @@ Public Class Rental_Detail
             CheckStopYn.Tag = CheckStopYn.Checked
             LblKeepBond.Text = CheckNegative(TempDV(Findindex)("HR_KeepBone"))
             LblKeepDeposit.Text = CheckNegative(TempDV(Findindex)("HR_KeepDeposit"))
+            LblKeepBond.Tag = TempDV(Findindex)("HR_KeepBone")
+            LblKeepDeposit.Tag = TempDV(Findindex)("HR_KeepDeposit")
 
             ' A Nothing Tag means no payment yet. The label then shows the start date, and later
             ' steps count from DateTimePicker1.
@@ -223,7 +227,8 @@ Public Class Rental_Detail
 
     ''' <summary>
     ''' Rebuilds the property list. Item 0 is a placeholder, then each open house by House_Order
-    ''' followed by its open rooms, indented. ProptyId runs parallel to the items. For example, a
+    ''' followed by its open rooms, indented; the property named by HouseId and its house are listed
+    ''' even when closed. ProptyId runs parallel to the items. For example, a
     ''' house with two rooms gives items [placeholder, house, house - room1, house - room2] and ids
     ''' [Non, houseId, room1Id, room2Id]. HouseId may be a house or a room id; no match selects the
     ''' placeholder.
@@ -239,9 +244,17 @@ Public Class Rental_Detail
         ReDim ProptyId(0)
         ProptyId(0) = "Non"
 
+        Dim ParentId As String = HouseId
+        Dim RoomDV_P As New DataView(TheDataSet.Tables("R"))
+        RoomDV_P.RowFilter = "Room_Id='" & HouseId & "'"
+        If RoomDV_P.Count > 0 Then
+            ParentId = RoomDV_P(0)("House_Id").ToString
+        End If
+        RoomDV_P.Dispose()
+
         HouseDV = New DataView(TheDataSet.Tables("H"))
 
-        HouseDV.RowFilter = "House_CloseYn=False"
+        HouseDV.RowFilter = "House_CloseYn=False or House_Id='" & ParentId & "'"
         HouseDV.Sort = "House_Order"
 
         If HouseDV.Count > 0 Then
@@ -258,7 +271,7 @@ Public Class Rental_Detail
                     S = CombHouse.Items.Count - 1
                 End If
 
-                RoomDV_FVIH.RowFilter = "House_Id='" & HouseDV(I)("House_Id").ToString & "' and Room_CloseYn=False"
+                RoomDV_FVIH.RowFilter = "House_Id='" & HouseDV(I)("House_Id").ToString & "' and (Room_CloseYn=False or Room_Id='" & HouseId & "')"
                 RoomDV_FVIH.Sort = "Room_Order"
 
                 If RoomDV_FVIH.Count > 0 Then
@@ -398,7 +411,7 @@ Public Class Rental_Detail
         MTxtEndDate.Tag = TranslateDateForDB(MTxtEndDate.Text.ToString)
 
         ' These checks form one ElseIf chain. End-before-start is checked only when every date
-        ' parsed, and the half-filled discount period only when the end date is also blank.
+        ' parsed, and the half-filled discount period only when no earlier check failed.
         ' Invalid dates are cleared so the user must re-enter them.
         If MTxtCountractDate.Tag = "False" Or MTxtEndDate.Tag = "False" Or DiscountDateFrom.Tag = "False" Or DiscountDateto.Tag = "False" Then
             ErrMsg &= My.Resources.MsgBoxGeneral.String23 & vbCrLf & vbCrLf
@@ -413,10 +426,8 @@ Public Class Rental_Detail
                 DiscountDateFrom.Text = ""
                 DiscountDateto.Text = ""
             End If
-        ElseIf MTxtEndDate.Tag <> "" Then
-            If TranslateDate(MTxtEndDate.Tag) < DateTimePicker1.Value Then
-                ErrMsg &= vbCrLf & My.Resources.MsgBoxGeneral.String15
-            End If
+        ElseIf MTxtEndDate.Tag <> "" AndAlso TranslateDate(MTxtEndDate.Tag) < DateTimePicker1.Value Then
+            ErrMsg &= vbCrLf & My.Resources.MsgBoxGeneral.String15
         ElseIf (DiscountDateFrom.Tag <> "" Or DiscountDateto.Tag <> "") AndAlso (DiscountDateFrom.Tag = "" Or DiscountDateto.Tag = "") Then
             ErrMsg &= vbCrLf & My.Resources.MsgBoxGeneral.String78
         End If
@@ -1025,7 +1036,7 @@ Public Class Rental_Detail
                 Dim DV_CSYNCC As New DataView(TheDataSet.Tables("HR"))
                 ' The row being edited is still closed in the cached table, so any match here is a
                 ' different open agreement.
-                DV_CSYNCC.RowFilter = "Ten_Id = '" & LblTenant.Tag & "' and House_Id='" & CombHouse.Tag & "' and HR_CloseYn=False"
+                DV_CSYNCC.RowFilter = "Ten_Id = '" & LblTenant.Tag & "' and House_Id='" & ProptyId(CombHouse.SelectedIndex) & "' and HR_CloseYn=False"
                 If DV_CSYNCC.Count > 0 Then
                     MsgBox(My.Resources.MsgBoxGeneral.String13, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
                     CheckStopYn.Checked = True
