@@ -29,26 +29,30 @@ Public Class Restore
             ' DoEvents lets the progress message paint before the copies block the UI thread.
             PrograssBarMessage.Show()
             Windows.Forms.Application.DoEvents()
-            ' Only when the first five backup files are found is anything copied; otherwise the
-            ' working data stays untouched and an error is shown.
-            If System.IO.File.Exists(Me.LblPath.Text & "\mta1.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta2.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta3.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta4.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta5.mta") Then
-                ' Each copy overwrites the working file of the same role in the program folder.
-                System.IO.File.Copy(Me.LblPath.Text & "\mta1.mta", Windows.Forms.Application.StartupPath & "\RentalGuyA.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta2.mta", Windows.Forms.Application.StartupPath & "\RentalGuyC.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta3.mta", Windows.Forms.Application.StartupPath & "\RentalGuyD.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta4.mta", Windows.Forms.Application.StartupPath & "\RentalGuyI.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta5.mta", Windows.Forms.Application.StartupPath & "\RentalGuyUB.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta6.mta", Windows.Forms.Application.StartupPath & "\RA.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta7.mta", Windows.Forms.Application.StartupPath & "\RentalGuyP.mta", True)
-                System.IO.File.Copy(Me.LblPath.Text & "\mta8.mta", Windows.Forms.Application.StartupPath & "\AN.mta", True)
-                ' End stops the program right after the message, so the restored files are loaded
-                ' at the next start.
-                MsgBox(My.Resources.MsgBoxGeneral.String42 & My.Resources.MsgBoxGeneral.String83, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
-                End
-            Else
-                PrograssBarMessage.Dispose()
-                MsgBox(My.Resources.MsgBoxGeneral.String34, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
-            End If
+            Try
+                ' Only when all eight backup files are found is anything copied; otherwise the
+                ' working data stays untouched and an error is shown.
+                If System.IO.File.Exists(Me.LblPath.Text & "\mta1.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta2.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta3.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta4.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta5.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta6.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta7.mta") AndAlso System.IO.File.Exists(Me.LblPath.Text & "\mta8.mta") Then
+                    ' Each copy overwrites the working file of the same role in the program folder.
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta1.mta", Windows.Forms.Application.StartupPath & "\RentalGuyA.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta2.mta", Windows.Forms.Application.StartupPath & "\RentalGuyC.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta3.mta", Windows.Forms.Application.StartupPath & "\RentalGuyD.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta4.mta", Windows.Forms.Application.StartupPath & "\RentalGuyI.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta5.mta", Windows.Forms.Application.StartupPath & "\RentalGuyUB.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta6.mta", Windows.Forms.Application.StartupPath & "\RA.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta7.mta", Windows.Forms.Application.StartupPath & "\RentalGuyP.mta", True)
+                    System.IO.File.Copy(Me.LblPath.Text & "\mta8.mta", Windows.Forms.Application.StartupPath & "\AN.mta", True)
+                    ' End stops the program right after the message, so the restored files are loaded
+                    ' at the next start.
+                    MsgBox(My.Resources.MsgBoxGeneral.String42 & My.Resources.MsgBoxGeneral.String83, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+                    End
+                Else
+                    PrograssBarMessage.Dispose()
+                    MsgBox(My.Resources.MsgBoxGeneral.String34, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
+                End If
+            Finally
+                PrograssBarMessage.Hide()
+            End Try
         Else
             MsgBox(My.Resources.MsgBoxGeneral.String43, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
         End If
