@@ -51,6 +51,7 @@ NC:
     End Sub
 
     Private Sub SaveBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveBut.Click
+        Dim OldSaveYN As Boolean = Received.TemplateSaveYN
         Received.TemplateSaveYN = CheckRepeat.Checked
         If CheckRepeat.Checked = True Then
             Received.TemplateRepeatTime = CInt(RepeatTime.Value)
@@ -65,6 +66,7 @@ NC:
                 Else
                     ' Declining re-checks the box, and CheckedChanged re-enables the inputs. The
                     ' dialog stays open.
+                    Received.TemplateSaveYN = OldSaveYN
                     CheckRepeat.Checked = True
                 End If
             Else
