@@ -268,7 +268,10 @@ Public NotInheritable Class SplashScreen1
                             IO.File.Exists(SearchLocation + "\mta2.mta") AndAlso _
                              IO.File.Exists(SearchLocation + "\mta3.mta") AndAlso _
                               IO.File.Exists(SearchLocation + "\mta4.mta") AndAlso _
-                               IO.File.Exists(SearchLocation + "\mta5.mta") Then
+                               IO.File.Exists(SearchLocation + "\mta5.mta") AndAlso _
+                                IO.File.Exists(SearchLocation + "\mta6.mta") AndAlso _
+                                 IO.File.Exists(SearchLocation + "\mta7.mta") AndAlso _
+                                  IO.File.Exists(SearchLocation + "\mta8.mta") Then
 
                             IO.File.Copy(SearchLocation + "\mta1.mta", Application.StartupPath & "\RentalGuyA.mta", True)
                             IO.File.Copy(SearchLocation + "\mta2.mta", Application.StartupPath & "\RentalGuyC.mta", True)
