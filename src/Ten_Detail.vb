@@ -319,6 +319,7 @@ Public Class Ten_Detail
                 strConn.Open()
                 com.ExecuteNonQuery()
                 strConn.Close()
+                TxtId.Tag = TxtId.Text
                 com.Dispose()
                 If MsgYn Then
                     MsgBox(My.Resources.MsgBoxGeneral.String33, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
@@ -338,24 +339,27 @@ Public Class Ten_Detail
                         comEve.Parameters.Add(New OleDbParameter("@CE_Id", OleDbType.Char))
 
                         strConnC.Open()
-                        ' The grid rows serve as the list of this tenant's rentals, so the grid
-                        ' must already be filled.
-                        For i0 = 0 To DataGridView1.RowCount - 1
-                            myEveDv.RowFilter = "CE_Refence='" & DataGridView1.Rows(i0).Cells("HR_Id").Value & "'"
-                            If myEveDv.Count > 0 Then
-                                For i = 0 To myEveDv.Count - 1
-                                    ' String.Replace changes every occurrence of the old name in
-                                    ' the title, not only the first.
-                                    comEve.Parameters("@CE_Title").Value = myEveDv(i)("CE_Title").ToString.Replace(CStr(TxtCompany.Tag), TxtCompany.Text)
+                        Try
+                            ' The grid rows serve as the list of this tenant's rentals, so the grid
+                            ' must already be filled.
+                            For i0 = 0 To DataGridView1.RowCount - 1
+                                myEveDv.RowFilter = "CE_Refence='" & DataGridView1.Rows(i0).Cells("HR_Id").Value & "'"
+                                If myEveDv.Count > 0 Then
+                                    For i = 0 To myEveDv.Count - 1
+                                        ' String.Replace changes every occurrence of the old name in
+                                        ' the title, not only the first.
+                                        comEve.Parameters("@CE_Title").Value = myEveDv(i)("CE_Title").ToString.Replace(CStr(TxtCompany.Tag), TxtCompany.Text)
 
-                                    comEve.Parameters("@CE_Id").Value = myEveDv(i)("CE_Id").ToString
-                                    comEve.ExecuteNonQuery()
-                                Next
-                            End If
-                        Next
-                        strConnC.Close()
+                                        comEve.Parameters("@CE_Id").Value = myEveDv(i)("CE_Id").ToString
+                                        comEve.ExecuteNonQuery()
+                                    Next
+                                End If
+                            Next
+                        Finally
+                            strConnC.Close()
 
-                        comEve.Dispose()
+                            comEve.Dispose()
+                        End Try
                         myEveDv.Dispose()
                         GetCalendarEven()
                     End If
@@ -372,9 +376,11 @@ Public Class Ten_Detail
                 End If
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "TD_SBC2" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                strConn.Close()
                 com.Dispose()
             End Try
         Else
+            SaveBut.Tag = False
             MsgBox(ErrString, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
         End If
 
@@ -392,14 +398,17 @@ Public Class Ten_Detail
         If ImageO.Width < 200 And ImageO.Height < 200 Then
             NewWidth = ImageO.Width
             NewHeight = ImageO.Height
-        ElseIf ImageO.Width > ImageO.Height Then
+        ElseIf ImageO.Width >= ImageO.Height Then
             NewWidth = 200
             NewHeight = ImageO.Height * (200 / ImageO.Width)
         ElseIf ImageO.Height > ImageO.Width Then
             NewHeight = 200
             NewWidth = ImageO.Width * (200 / ImageO.Height)
         End If
-        Residuting = New System.Drawing.Bitmap(System.Drawing.Image.FromFile(OriganPath), NewWidth, NewHeight)
+        Dim ImageF = System.Drawing.Image.FromFile(OriganPath)
+        Residuting = New System.Drawing.Bitmap(ImageF, NewWidth, NewHeight)
+        ImageF.Dispose()
+        ImageO.Dispose()
 
 
         Residuting.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
@@ -506,6 +515,8 @@ Public Class Ten_Detail
                 Else
                     SaveBut.Tag = False
                 End If
+            Else
+                SaveBut.Tag = False
             End If
         End If
 
@@ -562,6 +573,7 @@ Public Class Ten_Detail
                     Next
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "TD_BULB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                    Exit Sub
                 Finally
                     strConnA.Close()
                     cmA.Dispose()
