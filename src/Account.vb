@@ -408,10 +408,10 @@ Public Class Account
     End Sub
     Private Sub Account_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Only the child controls get the 6.5 pt font while Me.Font is left as is, so on a
-        ' high-DPI screen this runs again on every paint.
+        ' high-DPI screen this runs on every paint; a control that has the font keeps it.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7.0 Then
             For Each ctrl As Object In Me.Controls
-                ctrl.Font = New Font(Me.Font.Name, 6.5)
+                If ctrl.Font.Size <> 6.5 Then ctrl.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

@@ -324,7 +324,7 @@ Public Class AccountTransfer
         ' which this loop does not change.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each myControl In Me.Controls
-                myControl.Font = New System.Drawing.Font(Font.Name, 6.5)
+                If myControl.Font.Size <> 6.5 Then myControl.Font = New System.Drawing.Font(Font.Name, 6.5)
             Next
         End If
     End Sub

@@ -78,7 +78,7 @@ Public Class ActivateApplication
             End If
             Dim obj As Object
             For Each obj In Me.Controls
-                obj.Font = New Font(Me.Font.Name, 6.5)
+                If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

@@ -204,7 +204,7 @@ Public Class Add_Account
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each NewFont As Object In Me.Controls
-                    NewFont.Font = New Font(Me.Font.Name, 6.5)
+                    If NewFont.Font.Size <> 6.5 Then NewFont.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

@@ -354,7 +354,7 @@ Public Class Add_CalenderDetail
         'Check DPI
         If e.Graphics.DpiX > 96 And Font.Size >= 7 Then
             For Each ctl In Controls
-                ctl.Font = New Font(Font.Name, (6.5))
+                If ctl.Font.Size <> 6.5 Then ctl.Font = New Font(Font.Name, (6.5))
             Next
         End If
     End Sub

@@ -264,7 +264,7 @@ Public Class Add_Equipment
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             Dim MyControl As Object
             For Each MyControl In Me.Controls
-                MyControl.Font = New Font(Me.Font.Name, 6.5)
+                If MyControl.Font.Size <> 6.5 Then MyControl.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

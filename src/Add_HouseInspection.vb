@@ -50,7 +50,7 @@ Public Class Add_HouseInspection
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             Dim thisControl As Object
             For Each thisControl In Controls
-                thisControl.Font = New Font(Me.Font.Name, 6.5F)
+                If thisControl.Font.Size <> 6.5 Then thisControl.Font = New Font(Me.Font.Name, 6.5F)
             Next
         End If
     End Sub

@@ -166,7 +166,7 @@ Public Class Add_PaymentType
             If Me.Font.Size >= 7 Then
                 Dim Ctrl
                 For Each Ctrl In Me.Controls
-                    Ctrl.Font = New Font(Me.Font.Name, 6.5)
+                    If Ctrl.Font.Size <> 6.5 Then Ctrl.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

@@ -184,7 +184,7 @@ Public Class Add_Purpos
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size < 7 Then Exit Sub
             For Each TheControl In Me.Controls
-                TheControl.Font = New Font(Me.Font.Name, 6.5)
+                If TheControl.Font.Size <> 6.5 Then TheControl.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

@@ -852,7 +852,7 @@ Public Class Add_Received
         ' points in the same font name.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each ctrl In Controls
-                ctrl.Font = New Drawing.Font(Font.Name, 6.5)
+                If ctrl.Font.Size <> 6.5 Then ctrl.Font = New Drawing.Font(Font.Name, 6.5)
             Next
         End If
     End Sub

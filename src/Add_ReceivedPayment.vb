@@ -185,7 +185,8 @@ Public Class Add_ReceivedPayment
         DisplayMCTAweb()
     End Sub
     Private Sub Add_ReceivedPayment_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        ' This runs on every paint and changes only the form's direct child controls.
+        ' This runs on every paint and changes only the form's direct child controls that lack the
+        ' font.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each ctl In Me.Controls
                 If ctl.Font.Size <> 6.5 Then ctl.Font = New System.Drawing.Font(Me.Font.Name, 6.5)

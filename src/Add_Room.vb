@@ -237,12 +237,12 @@ Public Class Add_Room
 
     Private Sub Add_Room_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Above 96 DPI, with a form font of at least 7 pt, every control placed directly on the
-        ' form gets a 6.5 pt font. This runs on every paint.
+        ' form gets a 6.5 pt font once.
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 Dim aControl As Object
                 For Each aControl In Me.Controls
-                    aControl.Font = New Font(Me.Font.Name, 6.5F)
+                    If aControl.Font.Size <> 6.5 Then aControl.Font = New Font(Me.Font.Name, 6.5F)
                 Next
             End If
         End If

@@ -40,7 +40,7 @@ Public Class Add_Target0
         If (e.Graphics.DpiX > 96) Then
             If Me.Font.Size >= 7 Then
                 For Each ctl As Object In Me.Controls
-                    ctl.Font = New Font(Me.Font.Name, 6.5)
+                    If ctl.Font.Size <> 6.5 Then ctl.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

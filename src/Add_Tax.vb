@@ -294,10 +294,10 @@ Public Class Add_Tax
       Dim obj As Object
 
       ' Above 96 DPI, each top-level control gets a 6.5 point font. The check tests only the
-      ' form's own font, so the fonts are reassigned on every paint.
+      ' form's own font, so each paint checks the controls and sets only a font they lack.
       If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7.0! Then
          For Each obj In Me.Controls
-            obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
+            If obj.Font.Size <> 6.5 Then obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
 
          Next
       End If

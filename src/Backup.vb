@@ -103,12 +103,12 @@ Public Class Backup
     End Sub
     Private Sub Backup_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Only above 96 DPI and at 7 points or more; every direct child control is set to 6.5
-        ' points on each paint.
+        ' points once.
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 Dim Obj As Object
                 For Each Obj In Me.Controls
-                    Obj.Font = New Font(Me.Font.Name, 6.5!)
+                    If Obj.Font.Size <> 6.5 Then Obj.Font = New Font(Me.Font.Name, 6.5!)
                 Next
             End If
         End If

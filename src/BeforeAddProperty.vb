@@ -277,8 +277,8 @@ Public Class BeforeAddProperty
     End Sub
 
     ''' <summary>
-    ''' Above 96 DPI, with a form font of 7 pt or more, each top-level control gets a 6.5 pt font on
-    ''' every paint.
+    ''' Above 96 DPI, with a form font of 7 pt or more, each top-level control gets a 6.5 pt font
+    ''' once.
     ''' </summary>
     Private Sub BeforeAddProperty_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         If e.Graphics.DpiX > 96 Then

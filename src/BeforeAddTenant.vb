@@ -150,7 +150,7 @@ Public Class BeforeAddTenant
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each o In Me.Controls
-                    o.Font = New Font(Me.Font.Name, 6.5F)
+                    If o.Font.Size <> 6.5 Then o.Font = New Font(Me.Font.Name, 6.5F)
                 Next
             End If
         End If

@@ -233,10 +233,10 @@ Public Class CalenderDetail
 
     Private Sub CalenderDetail_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Only the form's direct controls get the 6.5 font. Me.Font itself stays the same, so this
-        ' runs on every paint above 96 DPI.
+        ' runs on every paint above 96 DPI and sets the font only where it is missing.
         If (e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7) Then
             For Each c In Me.Controls
-                c.Font = New Font(Me.Font.Name, 6.5)
+                If c.Font.Size <> 6.5 Then c.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

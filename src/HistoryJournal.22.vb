@@ -12,7 +12,7 @@ Partial Public Class HistoryJournal
                 ' Only the form's direct child controls are visited, and Font is set late-bound
                 ' because a_Control is Object.
                 For Each a_Control In Me.Controls
-                    a_Control.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
+                    If a_Control.Font.Size <> 6.5 Then a_Control.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

@@ -1495,7 +1495,7 @@ Public Class House_Inspection
         ' controls are set to 6.5 pt.
         If e.Graphics.DpiX > 96.0! AndAlso Me.Font.Size >= 7 Then
             For Each TheControl As Object In Me.Controls
-                TheControl.Font = New Font(Me.Font.Name, 6.5!)
+                If TheControl.Font.Size <> 6.5 Then TheControl.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

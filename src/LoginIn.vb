@@ -20,7 +20,7 @@ Public Class LoginIn
         If e.Graphics.DpiX > 96 Then 'Not 96, Hunderds of different sizes,,, But mostly we use one of two DPI settings !
             If Me.Font.Size >= 7 Then
                 For Each obj As Object In Me.Controls
-                    obj.Font = New Font(Me.Font.Name, 6.5) '8 * 96 / e.Graphics.DpiX  =6.4 ,  9 * 96 / e.Graphics.DpiX =7.2
+                    If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5) '8 * 96 / e.Graphics.DpiX  =6.4 ,  9 * 96 / e.Graphics.DpiX =7.2
                 Next
             End If
         End If

@@ -313,12 +313,12 @@ Public Class Manager
         DisplayMCTAweb()
     End Sub
     Private Sub Manager_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        ' Above 96 DPI, direct child controls get a 6.5pt font. This runs on every paint while the
-        ' form font is 7pt or more.
+        ' Above 96 DPI, direct child controls get a 6.5pt font once, while the form font is 7pt or
+        ' more.
         If e.Graphics.DpiX > 96 Then
             If Font.Size >= 7 Then
                 For Each c As Object In Controls
-                    c.Font = New Font(Font.Name, 6.5F)
+                    If c.Font.Size <> 6.5 Then c.Font = New Font(Font.Name, 6.5F)
                 Next
             End If
         End If

@@ -53,7 +53,7 @@ Public Class MessageTax
                 Dim obj As Object
                 For Each obj In Me.Controls
                     If obj.Font.Size <> 6.5 Then
-                        obj.Font = New Font(Me.Font.Name, 6.5)
+                        If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5)
                     End If
                 Next obj
             End If

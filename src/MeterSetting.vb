@@ -144,7 +144,7 @@ Public Class MeterSetting
             If Me.Font.Size < 7 Then Exit Sub
             Dim ctr As Object
             For Each ctr In Me.Controls
-                ctr.Font = New Font(Me.Font.Name, 6.5)
+                If ctr.Font.Size <> 6.5 Then ctr.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
 

@@ -372,7 +372,7 @@ Public Class PaymentType
         If e.Graphics.DpiX > 96.0 Then
             If Me.Font.Size >= 7 Then
                 For Each obj In Me.Controls
-                    obj.Font = New Font(Me.Font.Name, 6.5)
+                    If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

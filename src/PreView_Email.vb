@@ -151,14 +151,14 @@ Public Class PreView_Email
    
     Private Sub PreView_Email_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Above 96 DPI each top-level control gets a 6.5 pt font; Me.Font stays unchanged, so this
-        ' reruns on every paint.
+        ' reruns on every paint and sets only a font that is missing.
         If (e.Graphics.DpiX > 96) AndAlso (Me.Font.Size >= 7.0!) Then
 
             Dim c As Object
 
             For Each c In Me.Controls
 
-                c.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
+                If c.Font.Size <> 6.5 Then c.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
 
             Next
 

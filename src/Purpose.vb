@@ -338,12 +338,12 @@ Public Class Purpose
            ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
 
         ' The check uses the form's font, which this loop never changes. So while the DPI is above
-        ' 96, every paint assigns the 6.5 pt font again. The Font property is reached through late
-        ' binding on Object.
+        ' 96, every paint checks each control and assigns the 6.5 pt font where it is missing. The
+        ' Font property is reached through late binding on Object.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             Dim obj As Object
             For Each obj In Me.Controls
-                obj.Font = New Font(Me.Font.Name, 6.5!)
+                If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

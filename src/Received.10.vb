@@ -395,11 +395,11 @@ DeObj:
         Dim p As Object
         ' Above 96 DPI, every direct child of the form gets a 6.5 point font in the form's
         ' typeface. The form's own Font is left unchanged, so this test passes again on each later
-        ' paint.
+        ' paint, and only a control without the font gets it.
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each p In Controls
-                    p.Font = New Font(Me.Font.Name, 6.5)
+                    If p.Font.Size <> 6.5 Then p.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

@@ -193,7 +193,7 @@ Public Class Received_Payment
             Dim o As Object
             ' Only direct children get the 6.5 pt font.
             For Each o In Me.Controls
-                o.Font = New Font(Me.Font.Name, 6.5)
+                If o.Font.Size <> 6.5 Then o.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

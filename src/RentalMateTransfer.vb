@@ -490,7 +490,7 @@ Public Class RentalMateTransfer
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each c In Me.Controls
-                    c.Font = New Font(Me.Font.Name, 6.5)
+                    If c.Font.Size <> 6.5 Then c.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

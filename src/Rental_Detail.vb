@@ -1198,7 +1198,7 @@ Public Class Rental_Detail
             ' Only direct child controls get the smaller font; nested controls follow their
             ' container's font unless they set their own.
             For Each CTRL In Me.Controls
-                CTRL.Font = New Font(Me.Font.Name, 6.5F)
+                If CTRL.Font.Size <> 6.5 Then CTRL.Font = New Font(Me.Font.Name, 6.5F)
             Next
         End If
     End Sub

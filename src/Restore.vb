@@ -69,7 +69,7 @@ Public Class Restore
     Private Sub Restore_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each ctrl In Me.Controls
-                ctrl.Font = New Font(Font.Name, 6.5)
+                If ctrl.Font.Size <> 6.5 Then ctrl.Font = New Font(Font.Name, 6.5)
             Next
         End If
     End Sub

@@ -86,7 +86,7 @@ Public Class Setting_Backup
                 ' Only the form's direct children get the smaller font. Nested controls follow it
                 ' only where their own font is unset.
                 For Each c As Object In Me.Controls
-                    c.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
+                    If c.Font.Size <> 6.5 Then c.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

@@ -159,7 +159,7 @@ Public Class Setting_General
     ' Above 96 DPI, every top-level control gets a 6.5-point font.
     If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
       For Each o In Me.Controls
-        o.Font = New Font(Me.Font.Name, 6.5F)
+        If o.Font.Size <> 6.5 Then o.Font = New Font(Me.Font.Name, 6.5F)
       Next
     End If
   End Sub

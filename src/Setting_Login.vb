@@ -78,7 +78,7 @@ Public Class Setting_Login
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each obj As Object In Me.Controls
-                    obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
+                    If obj.Font.Size <> 6.5 Then obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

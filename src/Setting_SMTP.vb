@@ -94,7 +94,7 @@ Public Class Setting_SMTP
 
             ' Only the form's direct children get the smaller font.
             For Each obj In Me.Controls
-                obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
+                If obj.Font.Size <> 6.5 Then obj.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
 
             Next
         End If

@@ -683,7 +683,7 @@ Public Class Settlement
                 ' Only direct children of the form get the smaller font. Label9 inside Panel1
                 ' keeps its own. This runs on every paint.
                 For Each ctl As Object In Me.Controls
-                    ctl.Font = New Font(Me.Font.Name, 6.5F)
+                    If ctl.Font.Size <> 6.5 Then ctl.Font = New Font(Me.Font.Name, 6.5F)
                 Next
             End If
         End If

@@ -392,7 +392,7 @@ Public NotInheritable Class SplashScreen1
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each ctlTmp As Object In Me.Controls
                 '2.设置相应控件的Font为合适的字号
-                ctlTmp.Font = New Font(Me.Font.Name, 6.5!)
+                If ctlTmp.Font.Size <> 6.5 Then ctlTmp.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

@@ -382,7 +382,7 @@ Public Class Target
         ' its font.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each c In Me.Controls
-                c.Font = New Font(Me.Font.Name, 6.5!)
+                If c.Font.Size <> 6.5 Then c.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

@@ -292,12 +292,12 @@ Public Class Tax
 
     Private Sub Tax_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Above 96 DPI, every control switches to 6.5 pt. Me.Font itself is not changed, so this
-        ' runs again on every repaint.
+        ' runs again on every repaint and sets only a font that is missing.
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each ctl As Object In Me.Controls
                     ' Assigning Font on an Object relies on Option Strict Off late binding.
-                    ctl.Font = New Font(Me.Font.Name, 6.5)
+                    If ctl.Font.Size <> 6.5 Then ctl.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If
