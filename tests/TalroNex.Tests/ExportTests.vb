@@ -203,6 +203,27 @@ Public Class ExportTests
         AssertHolds("Leases.doc", {"Ann Lee", "Elm House", "250.00"})
     End Sub
 
+    ''' <summary>
+    ''' The cash flow report's CSV export of "Cash on hand", with a paid expense of 80.00 and a
+    ''' transfer of 50.00 out of it, totals the paid column as both taken out: -130.00.
+    ''' </summary>
+    <Fact>
+    Public Sub CashFlowCsvTotalsPaymentsAndTransfersOut()
+        If Child.InParent(Me) Then Return
+        MoneyTests.AddHouse("Elm House")
+        MoneyTests.AddAccount("Bank")
+        MoneyTests.NewReceipt("Repair and Maintenance", "80", Expense:=True)
+        MoneyTests.NewTransfer("50")
+        Made.Answer(Sub() App.Main().ReportMenu_80.PerformClick(), Sub(Open)
+                                                                      If TypeOf Open IsNot HistoryJournal Then SaveAs("Cash.csv")(Open) : Return
+                                                                      Dim Report As HistoryJournal = Open
+                                                                      Report.CombName.SelectedIndex = Report.CombName.FindStringExact("Cash on hand")
+                                                                      Report.SaveBut.PerformClick()
+                                                                      Report.CancelBut.PerformClick()
+                                                                  End Sub)
+        Assert.Equal(TalroNex.My.Resources.FormTitle.StrTotalAmount & ",$0.00," & CheckNegativeWithCurrence(-130D) & ",,", File.ReadAllLines(Child.Beside("Cash.csv")).Last())
+    End Sub
+
     ''' <summary>Answers the Save As window with Name beside the program, deleted first.</summary>
     Private Shared Function SaveAs(ByVal Name As String) As Action(Of Form)
         File.Delete(Child.Beside(Name))
