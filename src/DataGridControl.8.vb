@@ -247,9 +247,10 @@ Partial Public Class DataGridControl
         End If
     End Sub
     Private Sub CreateSCVfile(ByVal FileNameStr As String)
+        Dim Scv_writer As StreamWriter = Nothing
         Try
             ' Overwrites any existing file; Encoding.UTF8 writes a byte-order mark.
-            Dim Scv_writer As New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            Scv_writer = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             Dim Writerresolution As String
             Dim I, j As Integer
 
@@ -314,7 +315,8 @@ Partial Public Class DataGridControl
         Catch exp As Exception
             ' The tag in the message names the routine that failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "DGC_Cr_SCV" & vbCrLf & exp.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-
+        Finally
+            If Scv_writer IsNot Nothing Then Scv_writer.Close()
         End Try
 
     End Sub

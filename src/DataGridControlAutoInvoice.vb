@@ -436,9 +436,10 @@ Public Class DataGridControlAutoInvoice
         End If
     End Sub
     Private Sub CreateSCVfile(ByVal FileNameStr As String)
+        Dim myFile As IO.StreamWriter = Nothing
         Try
             ' Overwrites any existing file. Encoding.UTF8 writes a byte-order mark first.
-            Dim myFile As New IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            myFile = New IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             Dim I As Integer
             Dim TempStr As String
 
@@ -510,6 +511,8 @@ Public Class DataGridControlAutoInvoice
 
         Catch myError As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "DGC_Cr_SCV" & vbCrLf & myError.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If myFile IsNot Nothing Then myFile.Close()
         End Try
     End Sub
     ''' <summary>

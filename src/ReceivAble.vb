@@ -719,8 +719,8 @@ Partial Public Class ReceivAble
         ' either table, but phone and e-mail lines are written only for tenants.
         If TIndex > -1 OrElse PIndex > -1 Then
 
+            Dim sw As StreamWriter = Nothing
             Try
-                Dim sw As StreamWriter
                 ' False overwrites an existing file instead of appending to it.
                 sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
                 sw.WriteLine(MDI_Main.ViewMenu_ReceivAble.Text)
@@ -759,6 +759,8 @@ Partial Public Class ReceivAble
                 MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String27 & "RA_CWF_SCV" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Finally
+                If sw IsNot Nothing Then sw.Close()
             End Try
 
         Else

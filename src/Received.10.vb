@@ -284,10 +284,11 @@ DeObj:
     End Sub
     Private Sub CreateSCVfile(ByVal FileNameStr As String)
         ' Create an instance of StreamWriter to write text to a file.
+        Dim sr As StreamWriter = Nothing
         Try
             ' Passing False overwrites any existing file. Encoding.UTF8 writes a byte order mark
             ' at the start.
-            Dim sr As StreamWriter = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)     ' create a file
+            sr = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)     ' create a file
             Dim HouseAdd As String
             Dim MgName As String
             Dim DeCompany As String
@@ -359,6 +360,8 @@ DeObj:
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "RD_SF_SCV" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
     End Sub
