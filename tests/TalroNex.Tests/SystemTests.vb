@@ -134,6 +134,28 @@ Public Class SystemTests
         Assert.Equal({"Elm House"}, Houses())
     End Sub
 
+    ''' <summary>
+    ''' File > Restore from a folder holding only mta1 to mta5 is refused with its message, and the
+    ''' data files stay as they were.
+    ''' </summary>
+    <Fact>
+    Public Sub RestoreRefusesAFolderWithoutAllEightFiles()
+        If Child.InParent(Me) Then Return
+        Dim Saved As String = NoBackups()
+        App.Main()
+        For i As Integer = 1 To 5
+            File.Copy(Child.Beside(DataFiles(i - 1) & ".mta"), Path.Combine(Saved, "mta" & i & ".mta"))
+        Next
+        MoneyTests.AddHouse("Oak House")
+        Dim Data As Byte()() = DataFiles.Select(Function(Name) File.ReadAllBytes(Child.Beside(Name & ".mta"))).ToArray()
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String34}, Made.Answer(Sub() App.Main().FileMenu_Restore.PerformClick(), Sub(Open)
+                                                                                                                                 CType(Open, Restore).LblPath.Text = Saved
+                                                                                                                                 CType(Open, Restore).Button4.PerformClick()
+                                                                                                                                 CType(Open, Restore).Button1.PerformClick()
+                                                                                                                             End Sub).Texts)
+        Assert.Equal(Data, DataFiles.Select(Function(Name) File.ReadAllBytes(Child.Beside(Name & ".mta"))))
+    End Sub
+
     ''' <summary>Adds Elm House, then repairs the databases.</summary>
     Public Shared Sub AddHouseAndRepair()
         App.Main()
