@@ -29,6 +29,57 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' Report > 10, searched, leaves both payments of a receipt of 120.00 paid as 70.00 and 50.00 in
+    ''' RecP.
+    ''' </summary>
+    <Fact>
+    Public Sub HistoryReportKeepsEveryPaymentOfAReceipt()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Elm Court")
+        Dim PayInTwo As Action(Of Form) = Sub(Form)
+                                              Dim Payment As Received_Payment = Form
+                                              Payment.DataGridView1.Rows(0).Selected = True
+                                              MoneyTests.Modal(Sub() Payment.ButEdit.PerformClick(), Sub(Line)
+                                                                                                         App.Forms.Add_ReceivedPayment.TxtAmount.Text = "70"
+                                                                                                         App.Forms.Add_ReceivedPayment.SaveBut.PerformClick()
+                                                                                                     End Sub)
+                                              MoneyTests.Modal(Sub() Payment.ButAddNew.PerformClick(), Sub(Line) App.Forms.Add_ReceivedPayment.SaveBut.PerformClick())
+                                              Payment.Button3.PerformClick()
+                                          End Sub
+        MoneyTests.NewReceipt("Management Fee", "120", Pay:=False, Extra:=Sub(Receipt) MoneyTests.Modal(Sub() Made.Click(Receipt.TxtTruly), PayInTwo))
+        Assert.Equal(2, TheDataSet.Tables("RecP").Select("Rec_Id='Rec000001'").Length)
+        Made.Answer(Sub() App.Main().ReportMenu_10.PerformClick(), Sub(Open)
+                                                                      Dim Report As HistoryJournal = Open
+                                                                      Report.ButSearch.PerformClick()
+                                                                      Report.CancelBut.PerformClick()
+                                                                  End Sub)
+        Assert.Equal(2, TheDataSet.Tables("RecP").Select("Rec_Id='Rec000001'").Length)
+    End Sub
+
+    ''' <summary>
+    ''' Report > 80 (the cash flow), searched, totals the cash account's money out as the 80.00
+    ''' expense paid from it and the 50.00 transferred out of it.
+    ''' </summary>
+    <Fact>
+    Public Sub CashFlowTotalsTransfersOutAsMoneyOut()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Elm Court")
+        MoneyTests.NewReceipt("Repair and Maintenance", "80", Expense:=True)
+        MoneyTests.AddAccount("Bank")
+        MoneyTests.NewTransfer("50")
+        Dim Html As String = ""
+        Made.Answer(Sub() App.Main().ReportMenu_80.PerformClick(), Sub(Open)
+                                                                      Dim Report As HistoryJournal = Open
+                                                                      Report.ButSearch.PerformClick()
+                                                                      Html = CStr(GetType(HistoryJournal).GetField("TheBodyString", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Report))
+                                                                      Report.CancelBut.PerformClick()
+                                                                  End Sub)
+        Assert.Contains(">$130.00<", Html)
+    End Sub
+
+    ''' <summary>
     ''' Analyze > Receive, searched, charts the saved receipt's 180.00 for today; a colour chosen for
     ''' receipts is saved to S.
     ''' </summary>
