@@ -270,6 +270,25 @@ Public Class MoneyTests
         Assert.Equal(0, List().DGV_Up.RowCount)
     End Sub
 
+    ''' <summary>
+    ''' A transfer opened from View > Account transfer and saved under another number keeps that
+    ''' number.
+    ''' </summary>
+    <Fact>
+    Public Sub RenumbersATransfer()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddAccount("Bank")
+        NewTransfer("50")
+        App.Forms.MDI_Main.ViewMenu_AccounTransfer.PerformClick()
+        Dim Boxes = OpenFromList(0, Sub(Form)
+                                        CType(Form, AccountTransfer).TxtId.Text = "AT000009"
+                                        CType(Form, AccountTransfer).SaveBut.PerformClick()
+                                    End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal("AT000009", TheDataSet.Tables("Tran").Rows.Cast(Of DataRow)().Single()("Tran_Id"))
+    End Sub
+
     ''' <summary>Edit > Payment opens PaymentType; its Add opens Add_PaymentType, which saves a deletable method, then listed.</summary>
     <Fact>
     Public Sub AddsAPaymentMethod()
