@@ -210,6 +210,41 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' In Received, a water line booked as an expense through Add_ReceivedMetter, read from 10
+    ''' to 15, keeps 10 as its last reading when Edit opens it again and Save closes it unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub EditingAnExpenseMeterLineKeepsItsLastReading()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddHouse("Elm Court")
+        Dim Last As Decimal
+        Modal(Sub() App.Forms.MDI_Main.AddMenu_Receive.PerformClick(),
+              Sub(Form)
+                  Dim Receipt As Received = Form
+                  Receipt.CombFrom.SelectedIndex = Receipt.CombFrom.FindStringExact("Others")
+                  Modal(Sub() Receipt.ButAddNew.PerformClick(),
+                        Sub(Line)
+                            App.Forms.Add_Received.CombPurpose.Text = "Water Charge"
+                            App.Forms.Add_Received.RadioExpend.Checked = True
+                            Modal(Sub() Made.Click(App.Forms.Add_Received.TxtMetter),
+                                  Sub(Meter)
+                                      App.Forms.Add_ReceivedMetter.TxtLast.Text = "10"
+                                      App.Forms.Add_ReceivedMetter.TxtNewest.Text = "15"
+                                      App.Forms.Add_ReceivedMetter.TxtMetterUnit.Text = "2"
+                                      App.Forms.Add_ReceivedMetter.SaveBut.PerformClick()
+                                  End Sub)
+                            App.Forms.Add_Received.SaveBut.PerformClick()
+                        End Sub)
+                  Receipt.DataGridView1.Rows(0).Selected = True
+                  Modal(Sub() Receipt.ButEdit.PerformClick(), Sub(Line) App.Forms.Add_Received.SaveBut.PerformClick())
+                  Last = CDec(Receipt.DataGridView1.Rows(0).Cells("MetterLast").Value)
+                  Receipt.ButCancel.PerformClick()
+              End Sub)
+        Assert.Equal(10D, Last)
+    End Sub
+
+    ''' <summary>
     ''' View > Receive lists every receipt of the month with its totals; the item filter's Search
     ''' keeps those with that item, Unclear those not fully paid; View > Payment list lists the
     ''' payments.
