@@ -258,6 +258,27 @@ Public Class PropertyTests
     End Sub
 
     ''' <summary>
+    ''' A photo whose thumbnail has gone is taken out of HEP when House_Photos fills its grid, and
+    ''' the photo after it is still listed, alone.
+    ''' </summary>
+    <Fact>
+    Public Sub DropsAPhotoWhoseThumbnailHasGone()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        Dim Photos As House_Photos = ShowHouse(MoneyTests.AddHouse("Elm Court"), 3)
+        For Each Photo As Integer In {1, 2}
+            MoneyTests.Modal(Sub() Photos.ButAddPicture.PerformClick(), Sub(Open) Picture(Open))
+        Next
+        Dim Rows As DataRow() = TheDataSet.Tables("HEP").Select("", "HouPic_Id")
+        Dim Kept As String = Rows(1)("HouPic_Id")
+        File.Delete(Path.Combine(Child.Beside("Pictures"), "House", Rows(0)("HouPic_Name")))
+        Photos.FindingDataRow()
+        Assert.Equal(Kept, TheDataSet.Tables("HEP").Rows.Cast(Of DataRow)().Single()("HouPic_Id"))
+        Assert.IsAssignableFrom(Of Image)(Photos.DataGridView2.Rows(0).Cells(0).Value)
+        Assert.Null(Photos.DataGridView2.Rows(0).Cells(1).Value)
+    End Sub
+
+    ''' <summary>
     ''' The house list's Delete on all houses (CheckforDeleteHouse) refuses a house under an open
     ''' lease and one with a receipt, naming them, and on OK deletes the other with its room, its
     ''' closed lease and its landlord.
