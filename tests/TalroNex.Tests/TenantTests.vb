@@ -346,6 +346,25 @@ Public Class TenantTests
     End Sub
 
     ''' <summary>
+    ''' Rental_Detail refuses a discount period given only its start, also when the lease has an
+    ''' end date; nothing is written.
+    ''' </summary>
+    <Fact>
+    Public Sub ALeaseSaveIsRefusedOnAHalfDiscountPeriodBesideAnEndDate()
+        If Child.InParent(Me) Then Return
+        Made.Tenant()
+        Dim Boxes = EditLease(Ann(), 0, Sub(Form)
+                                            Dim Lease As Rental_Detail = Form
+                                            Lease.MTxtEndDate.Text = Format(Today.AddDays(30), "yyyy\/MM\/dd")
+                                            Lease.DiscountDateFrom.Text = Format(Today.AddDays(5), "yyyy\/MM\/dd")
+                                            Lease.SaveBut.PerformClick()
+                                            If Not Lease.IsDisposed Then Lease.CancelBut.PerformClick()
+                                        End Sub)
+        Assert.Contains(TalroNex.My.Resources.MsgBoxGeneral.String78, String.Concat(Boxes))
+        Assert.Equal("", TheDataSet.Tables("HR").Rows(0)("HR_DiscountEndDate").ToString())
+    End Sub
+
+    ''' <summary>
     ''' The tenant list's Delete on all tenants (CheckforDeleteTenant) refuses a tenant under an
     ''' open lease and one with a receipt, naming them, and on OK deletes the other with its
     ''' closed lease.
