@@ -281,6 +281,25 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' Help > Import from RentalMate with a file that is not a RentalMate database says the
+    ''' transfer failed and imports nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub RentalMateImportReportsAFileItCannotRead()
+        If Child.InParent(Me) Then Return
+        File.WriteAllText(Child.Beside("NotRentalMate.mdb"), "not a database")
+        Dim Boxes As Dialogs = Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
+                                                                                                           Dim Mate As RentalMateTransfer = Open
+                                                                                                           Mate.TxtBackupPath.Text = Child.Beside("NotRentalMate.mdb")
+                                                                                                           Mate.ButGo.PerformClick()
+                                                                                                           Mate.CancelBut.PerformClick()
+                                                                                                       End Sub)
+        Assert.StartsWith(TalroNex.My.Resources.MsgBoxGeneral.String11, Boxes.Texts.Single())
+        GetHouse()
+        Assert.Equal(0, TheDataSet.Tables("H").Rows.Count)
+    End Sub
+
+    ''' <summary>
     ''' Add > Checkup records an inspection of Oak House with a new area, a comment on an item that
     ''' was not selected (Add_HouseInspectionCommand) and a photo, which the Photos tab's buttons
     ''' add and a double-click shows; AN.mta takes its number and the next one is offered. In the
