@@ -433,6 +433,43 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' A repeating invoice opened from View > Auto invoice: in Setting_Template, unticking Repeat
+    ''' and declining to delete the template keeps the repeat on, so the receipt saved then keeps
+    ''' its template.
+    ''' </summary>
+    <Fact>
+    Public Sub KeepsTheRepeatingInvoiceWhenItsDeleteIsDeclined()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddHouse("Elm Court")
+        NewReceipt("Management Fee", "120", Extra:=Sub(Receipt) Modal(Sub() Receipt.ButTemplate.PerformClick(),
+                                                                          Sub(Form)
+                                                                              CType(Form, Setting_Template).CheckRepeat.Checked = True
+                                                                              CType(Form, Setting_Template).SaveBut.PerformClick()
+                                                                          End Sub))
+        App.Forms.MDI_Main.ViewMenu_AutoInvoice.PerformClick()
+        Dim List As DataGridControlAutoInvoice = Made.View(Of DataGridControlAutoInvoice)()
+        Dim Boxes As New List(Of String)
+        Modal(Sub() PropertyTests.DoubleClick(List.DGV_NonRental, 0),
+              Sub(Form)
+                  If TypeOf Form Is Received Then
+                      Modal(Sub() CType(Form, Received).ButTemplate.PerformClick(),
+                            Sub(Repeat)
+                                CType(Repeat, Setting_Template).CheckRepeat.Checked = False
+                                Boxes.AddRange(Modal(Sub() CType(Repeat, Setting_Template).SaveBut.PerformClick(), Result:=DialogResult.No))
+                                CType(Repeat, Setting_Template).CancelBut.PerformClick()
+                            End Sub)
+                      CType(Form, Received).ButSave.PerformClick()
+                  Else
+                      CType(Form, MessagePrint).CancelBut.PerformClick()
+                  End If
+              End Sub, DialogResult.Yes)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.StrTemplateYN2}, Boxes)
+        Assert.Equal(2, TheDataSet.Tables("Rec").Rows.Count)
+        Assert.Single(TheDataSet.Tables("ITemplate").Rows)
+    End Sub
+
+    ''' <summary>
     ''' View > Auto invoice lists the rent due on a lease; a double-click opens Received filled with
     ''' it, whose Save invoices the tenant for the rent, and the lease is paid up to the next period.
     ''' </summary>
