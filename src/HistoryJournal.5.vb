@@ -3,6 +3,8 @@ Partial Public Class HistoryJournal
 
 #Region "驗入歷史帳目: _10_Tenant"
     Private Sub CreateHTML_10_Tenant()
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
 
 
@@ -50,8 +52,8 @@ Partial Public Class HistoryJournal
                         ' 03/15, but kept for 03/10 to 03/31.
                         If TheDataView_RecP(uI)("RP_Id").ToString <> TheDataView_RecPOrder(0)("RP_Id") Then
 
-                            ' Delete marks the row deleted in the RecP table itself, so every
-                            ' other view over that table stops seeing it as well.
+                            ' Delete marks the row deleted only in the local copy, not in the
+                            ' RecP table itself.
                             TheDataView_RecP(uI).Delete()
                         End If
                     End If
