@@ -118,6 +118,7 @@ Partial Public Class HistoryJournal
                 ' A property with no receipts in the range keeps its heading and column titles but
                 ' gets no rows and no subtotal table.
                 If TheDataView_Rec.Count > 0 Then
+                    TheBodyString &= "<table style='width: 100%;  font-size: 12px;'>"
                     For j = 0 To TheDataView_Rec.Count - 1
                         TheDataView_RecD.RowFilter = "Rec_Id='" & TheDataView_Rec.Item(j)("Rec_Id").ToString & "'"
                         HNStr = ""
@@ -126,7 +127,6 @@ Partial Public Class HistoryJournal
                         MRSumRec = 0
                         MRSumExp = 0
                         If TheDataView_RecD.Count > 0 Then
-                            TheBodyString &= "<table style='width: 100%;  font-size: 12px;'>"
                             For k = 0 To TheDataView_RecD.Count - 1
                                 ' A receipt whose UBfield_01 is "1" counts each item as RD_Total
                                 ' plus RD_Tax; any other value counts RD_Total alone. For example,
@@ -316,13 +316,13 @@ Partial Public Class HistoryJournal
             ' recorded against this room id are listed.
             TheDataView_Rec.RowFilter = "Rec_Date>='" & Format(StartDate, "yyyy\/MM\/dd") & "' and Rec_Date<='" & Format(EndDate, "yyyy\/MM\/dd") & "' and (House_Id='" & TheDataView_R.Item(0)("Room_Id").ToString & "')"
             If TheDataView_Rec.Count > 0 Then
+                TheBodyString &= "<table style='width: 100%;  font-size: 12px;'>"
                 For j = 0 To TheDataView_Rec.Count - 1
                     TheDataView_RecD.RowFilter = "Rec_Id='" & TheDataView_Rec.Item(j)("Rec_Id").ToString & "'"
                     HNStr = ""
                     MRSumRec = 0
                     MRSumExp = 0
                     If TheDataView_RecD.Count > 0 Then
-                        TheBodyString &= "<table style='width: 100%;  font-size: 12px;'>"
                         For k = 0 To TheDataView_RecD.Count - 1
                             ' Same tax rule as the property report: RD_Tax is added only when the
                             ' receipt's UBfield_01 is "1".
