@@ -238,7 +238,7 @@ Partial Public Class DataGridControl
             ' nothing.
             Dim StrToken As String() = ExportFile1.FileName.Split(".")
 
-            Select Case StrToken(StrToken.Length - 1)
+            Select Case StrToken(StrToken.Length - 1).ToLower()
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"

@@ -424,10 +424,10 @@ Public Class DataGridControlAutoInvoice
     Private Sub SaveBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveBut.Click
         If ExportFile1.ShowDialog() = DialogResult.OK Then
             Dim FN As String = ExportFile1.FileName
-            ' The extension is the text after the last dot, compared case-sensitively. "a.b.csv"
-            ' gives "csv", while "DOC" or "docx" match neither case and nothing is written.
+            ' The extension is the text after the last dot, compared ignoring case. "a.b.CSV"
+            ' gives "csv", while "docx" matches neither case and nothing is written.
             Dim aN() As String = FN.Split(".")
-            Select Case aN(aN.Length - 1)
+            Select Case aN(aN.Length - 1).ToLower()
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"

@@ -694,7 +694,7 @@ Partial Public Class ReceivAble
             ' other choice writes nothing.
             TheFileName = ExportFile1.FileName.Split(".")
 
-            Select Case TheFileName(TheFileName.Length - 1)
+            Select Case TheFileName(TheFileName.Length - 1).ToLower()
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"

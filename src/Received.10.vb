@@ -262,10 +262,10 @@ DeObj:
                 If RealSave() = True Then
                     UpdateId = TxtId.Text
                     If ExportFile1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                        ' The extension is the text after the last dot, and the comparison is
-                        ' case-sensitive. Any extension other than doc or csv writes nothing.
+                        ' The extension is the text after the last dot, and the comparison
+                        ' ignores case. Any extension other than doc or csv writes nothing.
                         Dim Bits As String() = ExportFile1.FileName.Split(".")
-                        Select Case Bits(Bits.Length - 1)
+                        Select Case Bits(Bits.Length - 1).ToLower()
                             Case "doc" : SaveToFile(ExportFile1.FileName)
                             Case "csv" : CreateSCVfile(ExportFile1.FileName)
                         End Select
@@ -275,7 +275,7 @@ DeObj:
         Else
             If ExportFile1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim Bits As String() = ExportFile1.FileName.Split(".")
-                Select Case Bits(Bits.Length - 1)
+                Select Case Bits(Bits.Length - 1).ToLower()
                     Case "doc" : SaveToFile(ExportFile1.FileName)
                     Case "csv" : CreateSCVfile(ExportFile1.FileName)
                 End Select
