@@ -1223,7 +1223,9 @@ Public Class Analyze
                 Dim printDiag As PrintDialog = New PrintDialog
                 mDoc.PrinterSettings = printDiag.PrinterSettings
                 printDiag.ShowDialog()
+                printDiag.Dispose()
             End If
+            myDlg.Dispose()
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_Print_REH" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")

@@ -355,7 +355,9 @@ Partial Public Class DataGridControl
                 ' instance mDoc uses.
                 mDoc.PrinterSettings = dlgHJ.PrinterSettings
                 dlgHJ.ShowDialog()
+                dlgHJ.Dispose()
             End If
+            prvdlgHJ.Dispose()
         Catch exp As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_Print_PD" & vbCrLf & exp.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try

@@ -545,7 +545,9 @@ Public Class DataGridControlAutoInvoice
                 ' dialog apply to mDoc.
                 mDoc.PrinterSettings = PrintDlg.PrinterSettings
                 PrintDlg.ShowDialog()
+                PrintDlg.Dispose()
             End If
+            PrintPopDlg.Dispose()
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_Print_PD" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")

@@ -1479,7 +1479,9 @@ Public Class House_Inspection
                 Dim pd As New PrintDialog
                 mDoc.PrinterSettings = pd.PrinterSettings
                 pd.ShowDialog()
+                pd.Dispose()
             End If
+            PPV.Dispose()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 + "HI_Print" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try

@@ -456,7 +456,9 @@ Partial Public Class ReceivAble
                     Dim ptd As New PrintDialog()
                     mDoc.PrinterSettings = ptd.PrinterSettings
                     ptd.ShowDialog()
+                    ptd.Dispose()
                 End If
+                P.Dispose()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String27 & "RA_Print" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
             End Try

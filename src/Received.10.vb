@@ -21,7 +21,9 @@ Partial Public Class Received
                 ' apply directly to mDoc.
                 mDoc.PrinterSettings = myprint.PrinterSettings
                 myprint.ShowDialog()
+                myprint.Dispose()
             End If
+            x.Dispose()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "Rec_Print" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
