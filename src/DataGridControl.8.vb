@@ -291,7 +291,7 @@ Partial Public Class DataGridControl
                         ElseIf ActiveFormName = "AutoInvoice" AndAlso j = 2 AndAlso DGV_Up.Rows(I).Cells(j).Value <> "----------" Then
                             Writerresolution = Writerresolution & CheckNegativeWithCurrence(CDec(DGV_Up.Rows(I).Cells(j).Value)).Replace(",", "") & ","
                         Else
-                            Writerresolution &= DGV_Up.Rows(I).Cells(j).Value & ","
+                            Writerresolution &= CsvField(DGV_Up.Rows(I).Cells(j).Value & "") & ","
                         End If
                     End If
                 Next

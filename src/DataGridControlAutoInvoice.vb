@@ -472,9 +472,9 @@ Public Class DataGridControlAutoInvoice
                             ElseIf J = 2 AndAlso DGV_Rental.Rows(I).Cells(J).Value <> "----------" Then
                                 TempStr = TempStr & CheckNegativeWithCurrence(DGV_Rental.Rows(I).Cells(J).Value).Replace(",", "") & ","
                             Else
-                                ' Text is written raw. The tag in column 3 holds commas, so if
-                                ' that column is visible it spreads over several fields.
-                                TempStr = TempStr & DGV_Rental.Rows(I).Cells(J).Value & ","
+                                ' Text with a comma is quoted, so the tag in column 3 stays one
+                                ' field.
+                                TempStr = TempStr & CsvField(DGV_Rental.Rows(I).Cells(J).Value & "") & ","
                             End If
                         End If
                     Next
@@ -498,8 +498,8 @@ Public Class DataGridControlAutoInvoice
                                 TempStr = TempStr & Format(DGV_NonRental.Rows(I).Cells(J).Value, TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString) & ","
                             Else
                                 ' This grid has no index branch, so its amount in column 4 is
-                                ' written as stored.
-                                TempStr = TempStr & DGV_NonRental.Rows(I).Cells(J).Value & ","
+                                ' written as stored; text with a comma is quoted.
+                                TempStr = TempStr & IIf(J = 4, DGV_NonRental.Rows(I).Cells(J).Value, CsvField(DGV_NonRental.Rows(I).Cells(J).Value & "")) & ","
                             End If
                         End If
                     Next

@@ -307,7 +307,7 @@ Partial Public Class HistoryJournal
                             ' Commas are stripped from the formatted amounts so a thousands
                             ' separator cannot split a CSV field, for example "1,200" becomes
                             ' "1200".
-                            thStreamWriter.WriteLine(TheDataView_PP(j)("PP_Name").ToString & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
+                            thStreamWriter.WriteLine(CsvField(TheDataView_PP(j)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
                         Next
                         ' This subtotal is written before the block below, so it covers only the
                         ' ordinary purposes.
@@ -353,7 +353,7 @@ Partial Public Class HistoryJournal
                             End If
                             totalRec = totalRec + RoomTotalRec
                             totalExp = totalExp + RoomTotalExp
-                            thStreamWriter.WriteLine(TheDataView_PP(j)("PP_Name").ToString & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
+                            thStreamWriter.WriteLine(CsvField(TheDataView_PP(j)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
                         Next
                     End If
                 Next

@@ -176,7 +176,7 @@ Partial Public Class HistoryJournal
                             SubTotal_Expense += Total_Expense
                             ' Commas are stripped from the formatted amounts so each stays a
                             ' single CSV field, e.g. "1,234.00" becomes "1234.00".
-                            TheWriter.WriteLine(TheDataView_PP.Item(PP).Item("PP_Name").ToString & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
+                            TheWriter.WriteLine(CsvField(TheDataView_PP.Item(PP).Item("PP_Name").ToString) & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
                         Next
 
                         ' This subtotal covers only the regular purposes above it.
@@ -235,7 +235,7 @@ Partial Public Class HistoryJournal
                             SubTotal_Received += Total_Received
                             SubTotal_Expense += Total_Expense
 
-                            TheWriter.WriteLine(TheDataView_PP.Item(PP).Item("PP_Name").ToString & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
+                            TheWriter.WriteLine(CsvField(TheDataView_PP.Item(PP).Item("PP_Name").ToString) & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
                         Next
 
                         TheWriter.WriteLine("")

@@ -322,12 +322,6 @@ Partial Public Class HistoryJournal
 
     End Sub
 
-    ' A field holding a comma is quoted, with inner quotes doubled, so it stays one CSV cell.
-    Private Function CsvField(ByVal s As String) As String
-        If s.Contains(",") Then Return """" + s.Replace("""", """""") + """"
-        Return s
-    End Function
-
 #End Region
 
 

@@ -138,7 +138,7 @@ Partial Public Class HistoryJournal
                                     received += CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))
                                     Expend += CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))
                                     Amount = CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount")) + CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))
-                                    filewriter.WriteLine(TheDataViewTax.Item(k).Item("Tax_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                                    filewriter.WriteLine(CsvField(TheDataViewTax.Item(k).Item("Tax_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                                 Next
                             End If
                             Amount = received + Expend

@@ -867,4 +867,10 @@ Module ModuleFunction
         Return TheDay
     End Function
 
+    ' A field holding a comma is quoted, with inner quotes doubled, so it stays one CSV cell.
+    Public Function CsvField(ByVal s As String) As String
+        If s.Contains(",") Then Return """" + s.Replace("""", """""") + """"
+        Return s
+    End Function
+
 End Module

@@ -331,17 +331,17 @@ DeObj:
             sr.WriteLine(LblDateTitle.Text & ":," & DateTimePicker1.Text & ",," & LblNumberTitle.Text & ":," & TxtId.Text)
             ' An empty MgName leaves the fourth and fifth cells of this row blank.
             If MgName <> "" Then MgName = My.Resources.FormTitle.String53 & ":," & MgName
-            sr.WriteLine(LblFromTitle.Text & ":," & CombFrom.Text & ",," & MgName)
+            sr.WriteLine(LblFromTitle.Text & ":," & CsvField(CombFrom.Text) & ",," & CsvField(MgName))
             If DeCompany <> "" Then DeCompany = Manager.LblCompanyName.Text & ":," & DeCompany
-            sr.WriteLine(BeforeAddProperty.lblPropertynameTitle.Text & ":," & CombHouse.Text.Trim() & ",," & DeCompany)
+            sr.WriteLine(BeforeAddProperty.lblPropertynameTitle.Text & ":," & CsvField(CombHouse.Text.Trim()) & ",," & CsvField(DeCompany))
 
-            sr.WriteLine(My.Resources.FormTitle.String7 & ":," & HouseAdd)
+            sr.WriteLine(My.Resources.FormTitle.String7 & ":," & CsvField(HouseAdd))
             sr.WriteLine("")
             sr.WriteLine(DataGridView1.Columns(0).HeaderText & "," & DataGridView1.Columns(1).HeaderText & "," & DataGridView1.Columns(2).HeaderText & "," & DataGridView1.Columns(3).HeaderText & "," & DataGridView1.Columns(5).HeaderText & "," & DataGridView1.Columns(6).HeaderText)
             For I = 0 To DataGridView1.RowCount - 1
                 ' Commas are stripped from the amount cells so thousands separators do not split a
                 ' cell; for example, 1,250.00 is written as 1250.00.
-                sr.WriteLine(DataGridView1.Rows(I).Cells(0).Value & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(1).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(2).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(3).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(5).Value.ToString.Replace(",", "") & "," & DataGridView1.Rows(I).Cells(6).Value)
+                sr.WriteLine(CsvField(DataGridView1.Rows(I).Cells(0).Value & "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(1).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(2).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(3).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(5).Value.ToString.Replace(",", "") & "," & CsvField(DataGridView1.Rows(I).Cells(6).Value & ""))
             Next
             sr.WriteLine("")
             ' Totals drop commas for the same reason as the line items.
@@ -355,7 +355,7 @@ DeObj:
             sr.WriteLine(LblBalanceTitle.Text & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblBalance.Text.Replace(",", ""))
             sr.WriteLine("")
 
-            sr.WriteLine(LblNoteTitle.Text & "," & TxtNote.Text)
+            sr.WriteLine(LblNoteTitle.Text & "," & CsvField(TxtNote.Text))
             sr.WriteLine("")
             sr.WriteLine(My.Resources.FormTitle.String62)
             sr.Close()
