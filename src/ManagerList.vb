@@ -260,6 +260,7 @@ Public Class ManagerList
 
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 + "MGL_BULBC" + vbNewLine + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 MGSortCMD.Dispose()
@@ -302,6 +303,7 @@ Public Class ManagerList
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 + "MGL_BDLBC" + vbNewLine + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Exit Sub
         Finally
             strConn.Close()
             MGSortCMD.Dispose()

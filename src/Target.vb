@@ -110,6 +110,7 @@ Public Class Target
                 GetPeople()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "TT_BULB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message") ': Cannot update the data to Table
+                Exit Sub
             Finally
                 strConn.Close()
                 cmd.Dispose()
@@ -165,6 +166,7 @@ Public Class Target
                 GetPeople()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "TT_BULB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message") ': Cannot update the data to Table
+                Exit Sub
             Finally
                 strConn.Close()
                 cmd.Dispose()
