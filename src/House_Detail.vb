@@ -595,7 +595,7 @@ Public Class House_Detail
 
             If MsgStr <> "" AndAlso MsgBox(MsgStr, MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                 Dim DelRoomCommand As New OleDbCommand("delete from R where Room_Id=@Room_Id", strConn)
-                DelRoomCommand.Parameters.Add(New OleDbParameter("@Room_Id", SqlDbType.VarChar))
+                DelRoomCommand.Parameters.Add(New OleDbParameter("@Room_Id", OleDbType.VarChar))
 
                 Dim DelHRCommand As New OleDbCommand("delete from HR where HR_Id=@HRId", strConnA)
                 DelHRCommand.Parameters.Add("@HRId", OleDbType.Char)

@@ -188,7 +188,7 @@ Public Class ManagerList
                 If DeleteProName <> "" Then
                     If MsgBox(sMsg, vbOKCancel + vbQuestion, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                         Dim DelCMD As OleDbCommand = New OleDbCommand("Delete from MG where MG_Id=@MG_Id", strConn)
-                        DelCMD.Parameters.Add(New OleDbParameter("@MG_Id", SqlDbType.VarChar))
+                        DelCMD.Parameters.Add(New OleDbParameter("@MG_Id", OleDbType.VarChar))
                         Dim DeleteProArr() As String = DeletePro.Split(";")
 
                         Dim DeleteProNameArr() As String = DeleteProName.Split(vbCr)

@@ -334,7 +334,7 @@ Public Class Target
                     If MsgBox(AllMsg, MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                         '------------ delete row 
                         Dim cmd As New OleDbCommand("Delete from P where Peop_Id=@Peop_Id", strConn)
-                        cmd.Parameters.Add(New OleDbParameter("@Peop_Id", (SqlDbType.VarChar)))
+                        cmd.Parameters.Add(New OleDbParameter("@Peop_Id", (OleDbType.VarChar)))
                         Dim SelectedRowId() As String = SelectRowId.Split(";")
                         Dim SelectedRowName() As String = CheckUsedName.Split(vbCrLf)
                         Try

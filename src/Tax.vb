@@ -246,7 +246,7 @@ Public Class Tax
                         ' parameter value changes per id.
                         Dim delCmd As New OleDb.OleDbCommand("Delete from Tax where Tax_Id=@Tax_Id", strConn)
                         Dim Paraid1 As OleDb.OleDbParameter
-                        Paraid1 = New OleDb.OleDbParameter("@Tax_Id", SqlDbType.VarChar)
+                        Paraid1 = New OleDb.OleDbParameter("@Tax_Id", OleDb.OleDbType.VarChar)
                         delCmd.Parameters.Add(Paraid1)
                         Dim Sp_Did() As String
                         Sp_Did = TaxId.Split(";")
