@@ -45,8 +45,8 @@ Public Class Add_Target
                 TxtName.Text = DV(0)("Peop_Name").ToString
                 Txtemail.Text = DV(0)("Peop_Email").ToString
                 Txtmemo.Text = DV(0)("Peop_Note").ToString
-                CheckClosed.Checked = CBool(DV(0)("Peop_CloseYn"))
-                CheckClosed.Tag = CheckClosed.Checked
+                CheckClosed.Tag = CBool(DV(0)("Peop_CloseYn"))
+                CheckClosed.Checked = CheckClosed.Tag
                 ' Peop_Balance is the whole balance, the opening balance included.
                 LblBalance.Tag = CDec(DV(0)("Peop_Balance"))
                 LblBalance.Text = CheckNegative(LblBalance.Tag)

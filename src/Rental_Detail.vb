@@ -166,11 +166,11 @@ Public Class Rental_Detail
             CheckRemine.Checked = TempDV(Findindex)("HR_NextPayRemin")
             CheckNextcountractRemin.Checked = TempDV(Findindex)("HR_NextCountractRemin")
 
-            CheckStopYn.Checked = TempDV(Findindex)("HR_CloseYn")
-            ' The Tag keeps the closed state as loaded, and is set only after the assignment
-            ' above. CheckStopYn_CheckedChanged validates only when Checked differs from it, so
-            ' reverting the box inside that handler does not validate again.
-            CheckStopYn.Tag = CheckStopYn.Checked
+            ' The Tag keeps the closed state as loaded, and is set before the box is ticked.
+            ' CheckStopYn_CheckedChanged validates only when Checked differs from it, so loading
+            ' the stored state or reverting the box inside that handler does not validate again.
+            CheckStopYn.Tag = CBool(TempDV(Findindex)("HR_CloseYn"))
+            CheckStopYn.Checked = CheckStopYn.Tag
             LblKeepBond.Text = CheckNegative(TempDV(Findindex)("HR_KeepBone"))
             LblKeepDeposit.Text = CheckNegative(TempDV(Findindex)("HR_KeepDeposit"))
             LblKeepBond.Tag = TempDV(Findindex)("HR_KeepBone")
