@@ -273,7 +273,7 @@ Public Class House_Detail
 
         Dim HView As New DataView(TheDataSet.Tables("H"))
 
-        If TxtHouseName.Text = "" Or TxtLandlord.Text = "" Then
+        If TxtHouseName.Text = "" Or TxtLandlord.Text = "" Or ComboManager.SelectedIndex < 0 Then
             Msgstr = My.Resources.MsgBoxGeneral.String5 & vbCrLf & vbCrLf
         End If
 
