@@ -287,17 +287,23 @@ Module ModuleFunction
         End If
         BackupDateFolderStr = Application.StartupPath & "\" & "RGBackUp" & DateTimeStr
 
-        If System.IO.Directory.Exists(BackupDateFolderStr) = False Then
-            System.IO.Directory.CreateDirectory(BackupDateFolderStr)
-        End If
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderStr & "\" & "mta1.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderStr & "\" & "mta2.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderStr & "\" & "mta3.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderStr & "\" & "mta4.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderStr & "\" & "mta5.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderStr & "\" & "mta6.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderStr & "\" & "mta7.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderStr & "\" & "mta8.mta", True)
+        Try
+            If System.IO.Directory.Exists(BackupDateFolderStr) = False Then
+                System.IO.Directory.CreateDirectory(BackupDateFolderStr)
+            End If
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderStr & "\" & "mta1.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderStr & "\" & "mta2.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderStr & "\" & "mta3.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderStr & "\" & "mta4.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderStr & "\" & "mta5.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderStr & "\" & "mta6.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderStr & "\" & "mta7.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderStr & "\" & "mta8.mta", True)
+        Catch ex As Exception
+            If System.IO.Directory.Exists(BackupDateFolderStr) Then System.IO.Directory.Delete(BackupDateFolderStr, True)
+            MsgBox(My.Resources.MsgBoxGeneral.String31 & "BK_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Exit Sub
+        End Try
 
         Dim BKok As Boolean = False
         If CBool(TheDataSet.Tables.Item("S").Rows(0).Item("AutoBackupEveryTime")) = True Then
@@ -346,15 +352,21 @@ Module ModuleFunction
                 ix = ix + 1
             Loop Until System.IO.Directory.Exists(BackupDateFolderString) = False
 
-            System.IO.Directory.CreateDirectory(BackupDateFolderString)
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderString & "\" & "mta1.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderString & "\" & "mta2.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderString & "\" & "mta3.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderString & "\" & "mta4.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderString & "\" & "mta5.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderString & "\" & "mta6.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderString & "\" & "mta7.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderString & "\" & "mta8.mta")
+            Try
+                System.IO.Directory.CreateDirectory(BackupDateFolderString)
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderString & "\" & "mta1.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderString & "\" & "mta2.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderString & "\" & "mta3.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderString & "\" & "mta4.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderString & "\" & "mta5.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderString & "\" & "mta6.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderString & "\" & "mta7.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderString & "\" & "mta8.mta")
+            Catch ex As Exception
+                If System.IO.Directory.Exists(BackupDateFolderString) Then System.IO.Directory.Delete(BackupDateFolderString, True)
+                MsgBox(My.Resources.MsgBoxGeneral.String31 & "BK_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
+            End Try
             System.IO.File.WriteAllText(Application.StartupPath & "\" & "LastBK.mta", TranslateDateFromDB(Format(Today(), "yyyy\/MM\/dd")))
 
             'Updating Backup Path in DB
