@@ -400,7 +400,10 @@ Public Class House_Equipment
             Newheight = 100
             Newwidth = OnePictue.Width * (Newheight / OnePictue.Height)
         End If
-        Dim bitMap1 As New Bitmap(Image.FromFile(OriganPath), Newwidth, Newheight)
+        Dim ImageF = Image.FromFile(OriganPath)
+        Dim bitMap1 As New Bitmap(ImageF, Newwidth, Newheight)
+        ImageF.Dispose()
+        OnePictue.Dispose()
         bitMap1.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         bitMap1.Dispose()
     End Sub

@@ -775,7 +775,10 @@ Public Class House_Inspection
             NewHeight = 100
             NewWidth = CInt(TheBitmap.Width * (100 / TheBitmap.Height))
         End If
-        NewBitmap = New Bitmap(Image.FromFile(OriganPath), NewWidth, NewHeight)
+        Dim ImageF = Image.FromFile(OriganPath)
+        NewBitmap = New Bitmap(ImageF, NewWidth, NewHeight)
+        ImageF.Dispose()
+        TheBitmap.Dispose()
         NewBitmap.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         NewBitmap.Dispose()
     End Sub
