@@ -124,6 +124,7 @@ Partial Public Class Received
                 Next
 
                 theDataview_PP.Dispose()
+                theDataview_Tax.Dispose()
                 ' Payer and property are locked only when the template has detail lines.
                 CombFrom.Enabled = False
                 ButAddP.Enabled = False
