@@ -76,8 +76,8 @@ Partial Public Class Received
                 ToEmail = New MailAddress(SendTo, EmailTitle)
 
                 Dim mybody As String = InvoiceHTML()
+                Dim SendEmail As New MailMessage(From, ToEmail)
                 Try
-                    Dim SendEmail As New MailMessage(From, ToEmail)
                     ' The subject matches the heading in the body.
                     SendEmail.Subject = Text
                     SendEmail.Body = mybody
@@ -87,20 +87,22 @@ Partial Public Class Received
                     SendEmail.BodyEncoding = System.Text.Encoding.UTF8
                     ' The wait cursor is restored in Finally whether the send succeeds or fails.
                     Me.Cursor = Cursors.WaitCursor
-                    Dim ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port
-                    Dim smtpcredentials As New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0)("username").ToString(), TheDataSet.Tables("S").Rows(0)("password").ToString())  'User name and password for SMTP server
-                    ObjSmtp.Credentials = smtpcredentials
-                    ' Timeout is stored in minutes and converted to milliseconds here; for
-                    ' example, 2 gives 2 * 60 * 1000 = 120000.
-                    ObjSmtp.Timeout = TheDataSet.Tables("S").Rows(0)("Timeout") * 60 * 1000
-                    ObjSmtp.EnableSsl = TheDataSet.Tables("S").Rows(0)("SSLYn")
-                    ObjSmtp.Send(SendEmail)
+                    Using ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port
+                        Dim smtpcredentials As New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0)("username").ToString(), TheDataSet.Tables("S").Rows(0)("password").ToString())  'User name and password for SMTP server
+                        ObjSmtp.Credentials = smtpcredentials
+                        ' Timeout is stored in minutes and converted to milliseconds here; for
+                        ' example, 2 gives 2 * 60 * 1000 = 120000.
+                        ObjSmtp.Timeout = TheDataSet.Tables("S").Rows(0)("Timeout") * 60 * 1000
+                        ObjSmtp.EnableSsl = TheDataSet.Tables("S").Rows(0)("SSLYn")
+                        ObjSmtp.Send(SendEmail)
+                    End Using
                     SendEmail.Dispose()
                     Me.Cursor = Cursors.Default
                     MsgBox(My.Resources.MsgBoxGeneral.String19, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String85, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
                 Finally
+                    SendEmail.Dispose()
                     Me.Cursor = Cursors.Default
                 End Try
             Catch
