@@ -242,33 +242,33 @@ Partial Public Class DataGridControl
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"
-                    CreateSCVfile(ExportFile1.FileName)
+                    CreateCSVfile(ExportFile1.FileName)
             End Select
         End If
     End Sub
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
-        Dim Scv_writer As StreamWriter = Nothing
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
+        Dim Csv_writer As StreamWriter = Nothing
         Try
             ' Overwrites any existing file; Encoding.UTF8 writes a byte-order mark.
-            Scv_writer = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            Csv_writer = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             Dim Writerresolution As String
             Dim I, j As Integer
 
             ' Title and the visible filter values come first, then a blank line, then the table.
-            Scv_writer.WriteLine(LblTitle.Text)
+            Csv_writer.WriteLine(LblTitle.Text)
             If ComboCon1.Visible = True Then
-                Scv_writer.WriteLine(LblCon1.Text & " : " & ComboCon1.Text)
+                Csv_writer.WriteLine(LblCon1.Text & " : " & ComboCon1.Text)
             End If
             If ComboCon2.Visible = True Then
-                Scv_writer.WriteLine(LblCon2.Text & " : " & ComboCon2.Text)
+                Csv_writer.WriteLine(LblCon2.Text & " : " & ComboCon2.Text)
             End If
             If DateTimeFrom.Visible = True Then
-                Scv_writer.WriteLine(LblPrior.Text & " : " & DateTimeFrom.Text & " ~ " & DateTimeTo.Text)
+                Csv_writer.WriteLine(LblPrior.Text & " : " & DateTimeFrom.Text & " ~ " & DateTimeTo.Text)
             End If
 
             Writerresolution = ""
 
-            Scv_writer.WriteLine("")
+            Csv_writer.WriteLine("")
             ' Only visible columns are written, each field followed by a comma, so every row ends
             ' with one.
             For I = 0 To DGV_Up.ColumnCount - 1
@@ -276,7 +276,7 @@ Partial Public Class DataGridControl
                     Writerresolution = Writerresolution & DGV_Up.Columns(I).HeaderText & ","
                 End If
             Next
-            Scv_writer.WriteLine(Writerresolution)
+            Csv_writer.WriteLine(Writerresolution)
             For I = 0 To DGV_Up.Rows.Count - 1
                 Writerresolution = ""
                 For j = 0 To DGV_Up.ColumnCount - 1
@@ -295,7 +295,7 @@ Partial Public Class DataGridControl
                         End If
                     End If
                 Next
-                Scv_writer.WriteLine(Writerresolution)
+                Csv_writer.WriteLine(Writerresolution)
             Next
             Writerresolution = ""
             If DGV_Total.Visible = True Then
@@ -305,10 +305,10 @@ Partial Public Class DataGridControl
                 For j = 0 To DGV_Total.ColumnCount - 1
                     Writerresolution = Writerresolution & DGV_Total.Rows(0).Cells(j).Tag.ToString.Replace(",", "") & ","
                 Next
-                Scv_writer.WriteLine(Writerresolution)
+                Csv_writer.WriteLine(Writerresolution)
 
             End If
-            Scv_writer.Close()
+            Csv_writer.Close()
 
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 
@@ -316,7 +316,7 @@ Partial Public Class DataGridControl
             ' The tag in the message names the routine that failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "DGC_Cr_SCV" & vbCrLf & exp.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         Finally
-            If Scv_writer IsNot Nothing Then Scv_writer.Close()
+            If Csv_writer IsNot Nothing Then Csv_writer.Close()
         End Try
 
     End Sub

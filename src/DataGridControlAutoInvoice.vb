@@ -431,11 +431,11 @@ Public Class DataGridControlAutoInvoice
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"
-                    CreateSCVfile(ExportFile1.FileName)
+                    CreateCSVfile(ExportFile1.FileName)
             End Select
         End If
     End Sub
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
         Dim myFile As IO.StreamWriter = Nothing
         Try
             ' Overwrites any existing file. Encoding.UTF8 writes a byte-order mark first.

@@ -35,23 +35,23 @@ Partial Public Class HistoryJournal
                 Case "csv"
                     Select Case ActiveId
                         Case 10  '''修繕履歴
-                            CreateSCVfile_10(ExportFile1.FileName)
+                            CreateCSVfile_10(ExportFile1.FileName)
                         Case 20  '''更新履歴
-                            CreateSCVfile_20(ExportFile1.FileName)
+                            CreateCSVfile_20(ExportFile1.FileName)
                         Case 30  '''入退去履歴
-                            CreateSCVfile_30(ExportFile1.FileName)
+                            CreateCSVfile_30(ExportFile1.FileName)
                         Case 40  '''契約更新履歴
-                            CreateSCVfile_40(ExportFile1.FileName)
+                            CreateCSVfile_40(ExportFile1.FileName)
 
                         Case 50  '''確定申告
-                            CreateSCVfile_50(ExportFile1.FileName)
+                            CreateCSVfile_50(ExportFile1.FileName)
 
                         Case 60  '''Income Statement
-                            CreateSCVfile_60(ExportFile1.FileName)
+                            CreateCSVfile_60(ExportFile1.FileName)
                         Case 70  '''Balance per year
-                            CreateSCVfile_70(ExportFile1.FileName)
+                            CreateCSVfile_70(ExportFile1.FileName)
                         Case 80  '''Cash Flow
-                            CreateSCVfile_80(ExportFile1.FileName)
+                            CreateCSVfile_80(ExportFile1.FileName)
                     End Select
             End Select
         End If
@@ -160,22 +160,22 @@ Partial Public Class HistoryJournal
         SaveHTMLFile(FileNameStr, AddressOf CreateHTML_80, "HJ_SF80_DOC")
     End Sub
 #End Region
-#Region "CreateSCVfile"
+#Region "CreateCSVfile"
     ''修繕履歴（House、Room、Tenant、Landlord or Other　分別列印）
-    Private Sub CreateSCVfile_10(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10(ByVal FileNameStr As String)
         Select Case NameArr(CombName.SelectedIndex).Substring(0, 1)
             Case "H"
-                CreateSCVfile_10_House(FileNameStr)
+                CreateCSVfile_10_House(FileNameStr)
             Case "R"
-                CreateSCVfile_10_Room(FileNameStr)
+                CreateCSVfile_10_Room(FileNameStr)
             Case "T"  ''Tenant
-                CreateSCVfile_10_Tenant(FileNameStr)
+                CreateCSVfile_10_Tenant(FileNameStr)
             Case Else
-                CreateSCVfile_10_LandlordOther(FileNameStr)
+                CreateCSVfile_10_LandlordOther(FileNameStr)
         End Select
     End Sub
 
-    Private Sub CreateSCVfile_10_House(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_House(ByVal FileNameStr As String)
         Dim i, j, k As Integer
         ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
         Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())

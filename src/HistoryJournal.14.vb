@@ -4,13 +4,13 @@ Partial Public Class HistoryJournal
     Inherits System.Windows.Forms.Form
 
 
-#Region "Create SCV file for Excel --Room "
+#Region "Create CSV file for Excel --Room "
     ''' <summary>
     ''' Writes the selected room's income and expense history for the chosen period to a
     ''' comma-separated file at FileNameStr. Regular payment purposes come first with a subtotal.
     ''' Deposit-type purposes follow as a separate list.
     ''' </summary>
-    Private Sub CreateSCVfile_10_Room(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_Room(ByVal FileNameStr As String)
         Dim ThediView As DataView
         Dim StrRec_ID As String
         Dim TheWriter As System.IO.StreamWriter = Nothing

@@ -3,13 +3,13 @@ Imports System.IO
 Partial Public Class HistoryJournal
     Inherits System.Windows.Forms.Form
 
-#Region "SCV 10.03.公共場所出租人租賃所得明細表（出租人）"
+#Region "CSV 10.03.公共場所出租人租賃所得明細表（出租人）"
 
     ''' <summary>
     ''' Writes the per-purpose received and paid summary for one tenant or all open tenants to a
     ''' UTF-8 CSV file, overwriting any existing file.
     ''' </summary>
-    Private Sub CreateSCVfile_10_Tenant(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_Tenant(ByVal FileNameStr As String)
         ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
         Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
@@ -191,7 +191,7 @@ Partial Public Class HistoryJournal
     ''' Same export as the tenant version, but for landlords and other parties taken from the people
     ''' table.
     ''' </summary>
-    Private Sub CreateSCVfile_10_LandlordOther(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_LandlordOther(ByVal FileNameStr As String)
         ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
         Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
@@ -353,21 +353,21 @@ Partial Public Class HistoryJournal
     End Sub
 #End Region
 
-#Region "SCV 20.02."
+#Region "CSV 20.02."
 
     ''' <summary>
     ''' Picks the tenant or the landlord/other export from the first character of the selected id.
     ''' </summary>
-    Private Sub CreateSCVfile_20(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_20(ByVal FileNameStr As String)
         CheckDateTime_RecExpHistory()
         ' Substring(0, 1) throws if the selected entry is an empty string, so every entry in
         ' NameArr must have at least one character.
         Dim Peop_Cateogory As String = NameArr(CombName.SelectedIndex).Substring(0, 1)
 
         If Peop_Cateogory = "T" Then
-            CreateSCVfile_20_Tenant(FileNameStr)
+            CreateCSVfile_20_Tenant(FileNameStr)
         Else
-            CreateSCVfile_20_LandlordOther(FileNameStr)
+            CreateCSVfile_20_LandlordOther(FileNameStr)
         End If
     End Sub
 

@@ -5,7 +5,7 @@ Partial Public Class HistoryJournal
     ''' Writes one CSV statement per selected tenant: a header, a balance forward row, one row per
     ''' dated record in the period with a running balance, and a subtotal row.
     ''' </summary>
-    Private Sub CreateSCVfile_20_Tenant(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_20_Tenant(ByVal FileNameStr As String)
         'This is output to .csv file because of Insert Balance Forward Row. (2009/01/14)
 
         CheckDateTime_RecExpHistory() '(2013/04/22)
@@ -173,7 +173,7 @@ Partial Public Class HistoryJournal
     ''' Same statement layout as the tenant export, for landlords or other parties, without the
     ''' house line.
     ''' </summary>
-    Private Sub CreateSCVfile_20_LandlordOther(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_20_LandlordOther(ByVal FileNameStr As String)
         CheckDateTime_RecExpHistory() '(2013/04/22)
         '(2010/10/02)
         If NameArr(CombName.SelectedIndex) = "LandlordsAll" Then

@@ -8,9 +8,9 @@ Partial Public Class HistoryJournal
 
 #Region "CSV HJ_SF30_DOC - People, Landlord, Other 的出帳記錄及明細"
 
-    Private Sub CreateSCVfile_30(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_30(ByVal FileNameStr As String)
         '找尋: 1. House 2. Ten_Id 及 出帳單中的租客名字
-        'Create SCV file
+        'Create CSV file
 
         If CombItems.SelectedIndex > 0 Then
             ' Index 0 of CombItems stands for all houses of the manager. Any other index picks one
@@ -139,24 +139,24 @@ Partial Public Class HistoryJournal
 #Region "CSV HJ_SF40_DOC - Landlord 的全部出帳記錄及明細"
 
     '---------------------------------------------------上面是 30 以下是40
-    Private Sub CreateSCVfile_40(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40(ByVal FileNameStr As String)
         ' The first letter of the selected id chooses the report: H house, R room, T tenant,
         ' anything else landlord or other. An empty id throws here, since Substring(0, 1) needs at
         ' least one character.
         Select Case NameArr(CombName.SelectedIndex).Substring(0, 1)
             Case "H"
-                CreateSCVfile_40_House(FileNameStr)
+                CreateCSVfile_40_House(FileNameStr)
             Case "R"
-                CreateSCVfile_40_Room(FileNameStr)
+                CreateCSVfile_40_Room(FileNameStr)
             Case "T"
-                CreateSCVfile_40_Tenant(FileNameStr)
+                CreateCSVfile_40_Tenant(FileNameStr)
             Case Else
-                CreateSCVfile_40_LandlordOther(FileNameStr)
+                CreateCSVfile_40_LandlordOther(FileNameStr)
         End Select
 
     End Sub
 
-    Private Sub CreateSCVfile_40_House(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40_House(ByVal FileNameStr As String)
         CheckDateTime_RecExpHistory()
 
         ' "HouseAll" selects every open house in display order. Any other id is used directly as a
@@ -282,7 +282,7 @@ Partial Public Class HistoryJournal
                             BalAmt += CType(TheDataView_Rec(j)("Rec_Balance"), Decimal)
 
                             ' This leaves TheDataView_T filtered to one tenant. Any later search
-                            ' on it must clear RowFilter first, as CreateSCVfile_30 does before
+                            ' on it must clear RowFilter first, as CreateCSVfile_30 does before
                             ' its Find calls.
                             TheDataView_T.RowFilter = "Ten_Id='" + TheDataView_Rec(j)("Rec_From").ToString + "'"
 

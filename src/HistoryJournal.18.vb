@@ -9,7 +9,7 @@ Partial Public Class HistoryJournal
     ''' title line and the date range, then the property block and a column header. Each record in
     ''' the range gets one line, followed by a blank line, and a subtotal line comes last.
     ''' </summary>
-    Private Sub CreateSCVfile_40_Room(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40_Room(ByVal FileNameStr As String)
         Dim TextLineStr As String
         Dim TotalExpAmountV As Decimal, TotalRecAmountV As Decimal, TotalBalanceV As Decimal
         Dim TenStr As String
@@ -187,7 +187,7 @@ Partial Public Class HistoryJournal
     ''' tenant block contains a separator, the company name, a column header, its records and a
     ''' subtotal.
     ''' </summary>
-    Private Sub CreateSCVfile_40_Tenant(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40_Tenant(ByVal FileNameStr As String)
         Dim TotalExpAmountV As Decimal, TotalRecAmountV As Decimal, TotalBalanceV As Decimal
         Dim TenStr As String
         Dim PPindex As Integer

@@ -7,7 +7,7 @@ Partial Public Class HistoryJournal
     ''' file. Each contact gets a separator, a name line and a header row. Only contacts with
     ''' receipts in the range also get receipt rows and a subtotal row.
     ''' </summary>
-    Private Sub CreateSCVfile_40_LandlordOther(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40_LandlordOther(ByVal FileNameStr As String)
 
         ' StartDate and EndDate are read only after this call.
         CheckDateTime_RecExpHistory()
@@ -24,17 +24,17 @@ Partial Public Class HistoryJournal
         End If
 
 
-        Dim scvfile As System.IO.StreamWriter = Nothing
+        Dim csvfile As System.IO.StreamWriter = Nothing
 
         Try
-            scvfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            csvfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
-            scvfile.WriteLine(Me.Text)
+            csvfile.WriteLine(Me.Text)
 
             ' A "yyyy/MM/dd" setting is escaped so Format writes literal slashes instead of the
             ' culture's date separator. Under a culture using ".", the unescaped pattern would
             ' print dots. Other settings are passed through unchanged.
-            scvfile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)))
+            csvfile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)))
 
             If theDataview_P.Count > 0 Then
 
@@ -59,17 +59,17 @@ Partial Public Class HistoryJournal
                     SubExpended = 0
                     SubBalance = 0
 
-                    scvfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
-                    scvfile.WriteLine("")
+                    csvfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
+                    csvfile.WriteLine("")
 
-                    scvfile.WriteLine(theDataview_P.Item(i).Item("Peop_Name").ToString)
+                    csvfile.WriteLine(theDataview_P.Item(i).Item("Peop_Name").ToString)
 
-                    scvfile.WriteLine("")
+                    csvfile.WriteLine("")
 
                     TimesReceived = 0
                     TimesExpended = 0
 
-                    scvfile.WriteLine(Received.LblFromTitle.Text & "," & Received.LblDateTitle.Text & "," & MDI_Main.EditMenu_ReceiveItem.Text & "," & My.Resources.FormTitle.String42 & "," & My.Resources.FormTitle.String43 & "," & Received.LblBalanceTitle.Text)
+                    csvfile.WriteLine(Received.LblFromTitle.Text & "," & Received.LblDateTitle.Text & "," & MDI_Main.EditMenu_ReceiveItem.Text & "," & My.Resources.FormTitle.String42 & "," & My.Resources.FormTitle.String43 & "," & Received.LblBalanceTitle.Text)
 
                     ' Both bounds are inclusive. The slashes are escaped so the filter text does
                     ' not depend on the culture's date separator.
@@ -128,34 +128,34 @@ Partial Public Class HistoryJournal
 
                             ' Commas are removed from the formatted amounts so they cannot split
                             ' CSV columns, e.g. "1,234.00" becomes "1234.00".
-                            scvfile.WriteLine(CsvField(theDataview_P.Item(i).Item("Peop_Name").ToString) & "," & TranslateDate(TheDataView_Rec.Item(j).Item("Rec_Date").ToString) & "," & CsvField(CombineItems) & "," & CheckNegativeWithCurrence(TimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(TimesExpended).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataView_Rec.Item(j).Item("Rec_Balance"))).Replace(",", ""))
+                            csvfile.WriteLine(CsvField(theDataview_P.Item(i).Item("Peop_Name").ToString) & "," & TranslateDate(TheDataView_Rec.Item(j).Item("Rec_Date").ToString) & "," & CsvField(CombineItems) & "," & CheckNegativeWithCurrence(TimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(TimesExpended).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataView_Rec.Item(j).Item("Rec_Balance"))).Replace(",", ""))
 
-                            scvfile.WriteLine("")
+                            csvfile.WriteLine("")
                         Next
 
                         ' The ",,," leaves the name, date and item columns empty so the subtotals
                         ' line up under received, expended and balance.
-                        scvfile.WriteLine(Received.LblSubTotalTitle.Text & ",,," & CheckNegativeWithCurrence(SubReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(SubExpended).Replace(",", "") & "," & CheckNegativeWithCurrence(SubBalance).Replace(",", ""))
+                        csvfile.WriteLine(Received.LblSubTotalTitle.Text & ",,," & CheckNegativeWithCurrence(SubReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(SubExpended).Replace(",", "") & "," & CheckNegativeWithCurrence(SubBalance).Replace(",", ""))
 
-                        scvfile.WriteLine("")
+                        csvfile.WriteLine("")
 
                     End If
 
                 Next
 
-                scvfile.WriteLine("")
+                csvfile.WriteLine("")
 
             End If
 
 
-            scvfile.Close()
+            csvfile.Close()
             ' This is reached only when every write and Close succeed. Any exception instead shows
             ' its message with the "HJ_40LandlordOther_SCV" tag.
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_40LandlordOther_SCV" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         Finally
-            If scvfile IsNot Nothing Then scvfile.Close()
+            If csvfile IsNot Nothing Then csvfile.Close()
         End Try
 
     End Sub
@@ -169,7 +169,7 @@ Partial Public Class HistoryJournal
     ''' selected manager, ordered by House_Order then House_Name. Any other index picks one property
     ''' by Id, closed or not.
     ''' </summary>
-    Private Sub CreateSCVfile_50(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_50(ByVal FileNameStr As String)
 
         CheckDateTime_RecExpHistory()
 
@@ -180,21 +180,21 @@ Partial Public Class HistoryJournal
             TheDataView_H.Sort = "House_Order,House_Name"
         End If
 
-        Dim scvfile As System.IO.StreamWriter = Nothing
+        Dim csvfile As System.IO.StreamWriter = Nothing
 
         Try
-            scvfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            csvfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
-            scvfile.WriteLine(Me.Text)
+            csvfile.WriteLine(Me.Text)
 
-            scvfile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)))
+            csvfile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)))
 
             ' The manager name line is written only when a matching row has a non-empty MG_Name.
             TheDataView_MG.RowFilter = "MG_Id='" & NameArr(CombName.SelectedIndex) & "'"
 
             If TheDataView_MG.Count > 0 Then
                 If TheDataView_MG.Item(0).Item("MG_Name").ToString <> "" Then
-                    scvfile.WriteLine(My.Resources.FormTitle.String53 & ": " & TheDataView_MG.Item(0).Item("MG_Name").ToString)
+                    csvfile.WriteLine(My.Resources.FormTitle.String53 & ": " & TheDataView_MG.Item(0).Item("MG_Name").ToString)
                 End If
             End If
 
@@ -205,7 +205,7 @@ Partial Public Class HistoryJournal
 
             If TheDataView_MGComp.Count > 0 Then
                 If TheDataView_MGComp.Item(0).Item("UBfield_02").ToString <> "" Then
-                    scvfile.WriteLine(Manager.LblCompanyName.Text & ": " & TheDataView_MGComp.Item(0).Item("UBfield_02").ToString)
+                    csvfile.WriteLine(Manager.LblCompanyName.Text & ": " & TheDataView_MGComp.Item(0).Item("UBfield_02").ToString)
                 End If
             End If
 
@@ -221,12 +221,12 @@ Partial Public Class HistoryJournal
                     SubReceived = 0
                     SubExpended = 0
 
-                    scvfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
-                    scvfile.WriteLine("")
-                    scvfile.WriteLine(MDI_Main.AddMenu_AddHouse.Text & " - " & TheDataView_H.Item(i).Item("House_Name").ToString)
-                    scvfile.WriteLine(My.Resources.FormTitle.String7 & ": " & TheDataView_H.Item(i).Item("House_Address").ToString)
+                    csvfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
+                    csvfile.WriteLine("")
+                    csvfile.WriteLine(MDI_Main.AddMenu_AddHouse.Text & " - " & TheDataView_H.Item(i).Item("House_Name").ToString)
+                    csvfile.WriteLine(My.Resources.FormTitle.String7 & ": " & TheDataView_H.Item(i).Item("House_Address").ToString)
 
-                    scvfile.WriteLine(Add_Tax.LblName.Text & "," & My.Resources.FormTitle.StrReceived & "," & My.Resources.FormTitle.StrReturned)
+                    csvfile.WriteLine(Add_Tax.LblName.Text & "," & My.Resources.FormTitle.StrReceived & "," & My.Resources.FormTitle.StrReturned)
 
                     ' Only receipts in the date range, matching this property's condition from
                     ' MakeingHouseRoomString, and with Rec_Balance=0 are counted.
@@ -269,7 +269,7 @@ Partial Public Class HistoryJournal
                             End If
 
                             ' One row is written per tax type, even when both sums are zero.
-                            scvfile.WriteLine(TheDataView_Tax.Item(j).Item("Tax_Name").ToString & "," & CheckNegativeWithCurrence(mTimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(mTimesExpended).Replace(",", ""))
+                            csvfile.WriteLine(TheDataView_Tax.Item(j).Item("Tax_Name").ToString & "," & CheckNegativeWithCurrence(mTimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(mTimesExpended).Replace(",", ""))
 
                             SubReceived += mTimesReceived
                             SubExpended += mTimesExpended
@@ -278,19 +278,19 @@ Partial Public Class HistoryJournal
 
                     End If
 
-                    scvfile.WriteLine(My.Resources.FormTitle.StrTotalAmount & "," & CheckNegativeWithCurrence(SubReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(SubExpended).Replace(",", ""))
+                    csvfile.WriteLine(My.Resources.FormTitle.StrTotalAmount & "," & CheckNegativeWithCurrence(SubReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(SubExpended).Replace(",", ""))
 
                 Next
 
             End If
 
-            scvfile.Close()
+            csvfile.Close()
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             ' The "HJ_SF50_DOC" tag identifies this report in the error message.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF50_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         Finally
-            If scvfile IsNot Nothing Then scvfile.Close()
+            If csvfile IsNot Nothing Then csvfile.Close()
         End Try
 
     End Sub

@@ -9,7 +9,7 @@ Partial Public Class HistoryJournal
     ''' Writes the period chosen in CombName to FileNameStr. Nothing is written when no period is
     ''' selected or no row matches its id.
     ''' </summary>
-    Private Sub CreateSCVfile_60(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_60(ByVal FileNameStr As String)
         If CombName.SelectedIndex >= 0 Then
             ' NameArr must hold one id per CombName entry, in the same order, because the combo
             ' index selects the id.

@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class HistoryJournal
     Inherits System.Windows.Forms.Form
 
-    Private Sub CreateSCVfile_70(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_70(ByVal FileNameStr As String)
         Call CheckDateTime_RecExpHistory()
 
         If CombItems.SelectedIndex > -1 Then
@@ -101,7 +101,7 @@ Partial Public Class HistoryJournal
         End Try
     End Sub
 
-    Private Sub CreateSCVfile_80(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_80(ByVal FileNameStr As String)
         Call CheckDateTime_RecExpHistory()
 
         ' Index 0 exports every open account in Acc_Sort order. Any other index exports that one

@@ -700,13 +700,13 @@ Partial Public Class ReceivAble
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"
-                    CreateSCVfile(ExportFile1.FileName)
+                    CreateCSVfile(ExportFile1.FileName)
             End Select
         End If
 
     End Sub
 
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
         Dim SubTotal As Decimal = 0
         Dim TV As New DataView(TheDataSet.Tables("T"))
         TV.Sort = "Ten_Id"

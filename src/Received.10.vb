@@ -271,7 +271,7 @@ DeObj:
                         Dim Bits As String() = ExportFile1.FileName.Split(".")
                         Select Case Bits(Bits.Length - 1).ToLower()
                             Case "doc" : SaveToFile(ExportFile1.FileName)
-                            Case "csv" : CreateSCVfile(ExportFile1.FileName)
+                            Case "csv" : CreateCSVfile(ExportFile1.FileName)
                         End Select
                     End If
                 End If
@@ -281,12 +281,12 @@ DeObj:
                 Dim Bits As String() = ExportFile1.FileName.Split(".")
                 Select Case Bits(Bits.Length - 1).ToLower()
                     Case "doc" : SaveToFile(ExportFile1.FileName)
-                    Case "csv" : CreateSCVfile(ExportFile1.FileName)
+                    Case "csv" : CreateCSVfile(ExportFile1.FileName)
                 End Select
             End If
         End If
     End Sub
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
         ' Create an instance of StreamWriter to write text to a file.
         Dim sr As StreamWriter = Nothing
         Try
