@@ -182,13 +182,13 @@ Public Class AccountTransfer
         ' OLE DB binds parameters by position, not name, so the Add calls must follow the
         ' placeholder order in the SQL.
         Dim cmdA As New OleDb.OleDbCommand("Insert into [Tran](Tran_Id, Tran_Date, Tran_FromAccount, Tran_ToAccount, Tran_Memo, Tran_Amount) values(@tran_Id, @tran_Date, @Tran_FromAccount, @Tran_ToAccount, @Tran_Memo, @Tran_Amount)", strConnA)
-        cmdA.Parameters.Add(New OleDbParameter("@Tran_Id", CType(TxtId.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@Tran_Id", TxtId.Text))
         ' The escaped slashes stay literal whatever the culture's date separator is, so the stored
         ' text is always in year/month/day form.
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Date", Format(DateTimePicker1.Value, "yyyy\/MM\/dd")))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_FromAccount", CType(Account(CombAccountFrom.SelectedIndex), String)))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_ToAccount", CType(Account(CombAccountTo.SelectedIndex), String)))
-        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", CType(TxtMemo.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", TxtMemo.Text))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Amount", TxtAmount.Tag))
         Try
             strConnA.Open()
@@ -238,11 +238,11 @@ Public Class AccountTransfer
         End If
 
         Dim cmdA As New OleDb.OleDbCommand("UPDATE [Tran] SET Tran_Id=@New_Id, Tran_Date=@tran_Date, Tran_FromAccount=@Tran_FromAccount, Tran_ToAccount=@Tran_ToAccount, Tran_Memo=@Tran_Memo, Tran_Amount=@Tran_Amount WHERE [Tran_Id] = @Tran_Id", strConnA)
-        cmdA.Parameters.Add(New OleDbParameter("@New_Id", CType(TxtId.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@New_Id", TxtId.Text))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Date", Format(DateTimePicker1.Value, "yyyy\/MM\/dd")))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_FromAccount", CType(Account(CombAccountFrom.SelectedIndex), String)))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_ToAccount", CType(Account(CombAccountTo.SelectedIndex), String)))
-        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", CType(TxtMemo.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", TxtMemo.Text))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Amount", TxtAmount.Tag))
         ' Tran_Id is added last to match its place in the WHERE clause. The row is found by
         ' UpdateId, the id the form was opened with, not by the text in TxtId.

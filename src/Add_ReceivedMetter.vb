@@ -69,7 +69,7 @@ Public Class Add_ReceivedMetter
     End Sub
 
     Private Sub Add_ReceivedMetter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        TxtNewest.Select(0, CStr(TxtNewest.Text).Length)
+        TxtNewest.Select(0, TxtNewest.Text.Length)
     End Sub
 
     Private Sub HelpBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpBut.Click
