@@ -13,18 +13,24 @@ Public Class ReportTests
                     End Sub)
     End Sub
 
+    ''' <summary>The page that a report opened from Menu shows once searched.</summary>
+    Private Shared Function SearchedReport(ByVal Menu As ToolStripMenuItem) As String
+        Dim Html As String = ""
+        Made.Answer(Sub() Menu.PerformClick(), Sub(Open)
+                                                   Dim Report As HistoryJournal = Open
+                                                   Report.ButSearch.PerformClick()
+                                                   Html = CStr(GetType(HistoryJournal).GetField("TheBodyString", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Report))
+                                                   Report.CancelBut.PerformClick()
+                                               End Sub)
+        Return Html
+    End Function
+
     ''' <summary>Report > 40 (the journal), searched, shows the saved receipt's payer, item and amount.</summary>
     <Fact>
     Public Sub JournalReportShowsASavedReceipt()
         If Child.InParent(Me) Then Return
         PaidInvoice()
-        Dim Html As String = ""
-        Made.Answer(Sub() App.Main().ReportMenu_40.PerformClick(), Sub(Open)
-                                                                      Dim Report As HistoryJournal = Open
-                                                                      Report.ButSearch.PerformClick()
-                                                                      Html = CStr(GetType(HistoryJournal).GetField("TheBodyString", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Report))
-                                                                      Report.CancelBut.PerformClick()
-                                                                  End Sub)
+        Dim Html As String = SearchedReport(App.Main().ReportMenu_40)
         Assert.Matches(">Ann Lee<.*>Water Charge<.*>\$180\.00<", Html)
     End Sub
 
@@ -69,13 +75,7 @@ Public Class ReportTests
         MoneyTests.NewReceipt("Repair and Maintenance", "80", Expense:=True)
         MoneyTests.AddAccount("Bank")
         MoneyTests.NewTransfer("50")
-        Dim Html As String = ""
-        Made.Answer(Sub() App.Main().ReportMenu_80.PerformClick(), Sub(Open)
-                                                                      Dim Report As HistoryJournal = Open
-                                                                      Report.ButSearch.PerformClick()
-                                                                      Html = CStr(GetType(HistoryJournal).GetField("TheBodyString", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Report))
-                                                                      Report.CancelBut.PerformClick()
-                                                                  End Sub)
+        Dim Html As String = SearchedReport(App.Main().ReportMenu_80)
         Assert.Contains(">$130.00<", Html)
     End Sub
 

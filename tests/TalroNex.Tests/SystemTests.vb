@@ -263,18 +263,23 @@ Public Class SystemTests
         Assert.Equal(New Object() {"mail.example.com", 587, True, "ann", "ann@example.com", 5}, {S("SMTPServer"), CInt(S("SmtpPort")), S("SSLYn"), S("UserName"), S("EmailAddressFrom"), CInt(S("Timeout"))})
     End Sub
 
+    ''' <summary>Help > Import from RentalMate with the file Name beside the program.</summary>
+    Private Shared Function RentalMateImport(ByVal Name As String) As Dialogs
+        Return Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
+                                                                                            Dim Mate As RentalMateTransfer = Open
+                                                                                            Mate.TxtBackupPath.Text = Child.Beside(Name)
+                                                                                            Mate.ButGo.PerformClick()
+                                                                                            Mate.CancelBut.PerformClick()
+                                                                                        End Sub)
+    End Function
+
     ''' <summary>
     ''' Help > Import from RentalMate with a file that is not there says so and imports nothing.
     ''' </summary>
     <Fact>
     Public Sub RentalMateImportRefusesAMissingFile()
         If Child.InParent(Me) Then Return
-        Dim Boxes As Dialogs = Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
-                                                                                                           Dim Mate As RentalMateTransfer = Open
-                                                                                                           Mate.TxtBackupPath.Text = Child.Beside("Missing.mdb")
-                                                                                                           Mate.ButGo.PerformClick()
-                                                                                                           Mate.CancelBut.PerformClick()
-                                                                                                       End Sub)
+        Dim Boxes As Dialogs = RentalMateImport("Missing.mdb")
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String43}, Boxes.Texts)
         GetHouse()
         Assert.Equal(0, TheDataSet.Tables("H").Rows.Count)
@@ -288,12 +293,7 @@ Public Class SystemTests
     Public Sub RentalMateImportReportsAFileItCannotRead()
         If Child.InParent(Me) Then Return
         File.WriteAllText(Child.Beside("NotRentalMate.mdb"), "not a database")
-        Dim Boxes As Dialogs = Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
-                                                                                                           Dim Mate As RentalMateTransfer = Open
-                                                                                                           Mate.TxtBackupPath.Text = Child.Beside("NotRentalMate.mdb")
-                                                                                                           Mate.ButGo.PerformClick()
-                                                                                                           Mate.CancelBut.PerformClick()
-                                                                                                       End Sub)
+        Dim Boxes As Dialogs = RentalMateImport("NotRentalMate.mdb")
         Assert.StartsWith(TalroNex.My.Resources.MsgBoxGeneral.String11, Boxes.Texts.Single())
         GetHouse()
         Assert.Equal(0, TheDataSet.Tables("H").Rows.Count)
