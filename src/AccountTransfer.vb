@@ -182,13 +182,13 @@ Public Class AccountTransfer
         ' OLE DB binds parameters by position, not name, so the Add calls must follow the
         ' placeholder order in the SQL.
         Dim cmdA As New OleDb.OleDbCommand("Insert into [Tran](Tran_Id, Tran_Date, Tran_FromAccount, Tran_ToAccount, Tran_Memo, Tran_Amount) values(@tran_Id, @tran_Date, @Tran_FromAccount, @Tran_ToAccount, @Tran_Memo, @Tran_Amount)", strConnA)
-        cmdA.Parameters.Add(New OleDbParameter("@Tran_Id", CType(TxtId.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@Tran_Id", TxtId.Text))
         ' The escaped slashes stay literal whatever the culture's date separator is, so the stored
         ' text is always in year/month/day form.
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Date", Format(DateTimePicker1.Value, "yyyy\/MM\/dd")))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_FromAccount", CType(Account(CombAccountFrom.SelectedIndex), String)))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_ToAccount", CType(Account(CombAccountTo.SelectedIndex), String)))
-        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", CType(TxtMemo.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", TxtMemo.Text))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Amount", TxtAmount.Tag))
         Try
             strConnA.Open()
@@ -198,7 +198,9 @@ Public Class AccountTransfer
             Dim AllStartData() As String = Nothing
             Try
                 AllStartData = System.IO.File.ReadAllLines(Application.StartupPath & "\AN.mta")
+            Catch
             Finally
+                If AllStartData Is Nothing OrElse AllStartData.Length < 2 Then ReDim Preserve AllStartData(1)
                 ' The second line of AN.mta keeps the last id used. CleanDataRow reads it back to
                 ' offer the next id.
                 AllStartData(1) = TxtId.Text
@@ -225,7 +227,7 @@ Public Class AccountTransfer
         ElseIf TxtId.Text.Trim <> UpdateId Then
             Dim Dv As New DataView(TheDataSet.Tables("Tran"))
             Dv.RowFilter = "Tran_Id='" & TxtId.Text.Replace("'", "''") & "'"
-            If Dv.Count > 1 Then
+            If Dv.Count > 0 Then
                 CheckingMeg &= My.Resources.MsgBoxGeneral.String64 & vbCrLf & vbCrLf
             End If
             Dv.Dispose()
@@ -235,11 +237,12 @@ Public Class AccountTransfer
             Return False
         End If
 
-        Dim cmdA As New OleDb.OleDbCommand("UPDATE [Tran] SET Tran_Date=@tran_Date, Tran_FromAccount=@Tran_FromAccount, Tran_ToAccount=@Tran_ToAccount, Tran_Memo=@Tran_Memo, Tran_Amount=@Tran_Amount WHERE [Tran_Id] = @Tran_Id", strConnA)
+        Dim cmdA As New OleDb.OleDbCommand("UPDATE [Tran] SET Tran_Id=@New_Id, Tran_Date=@tran_Date, Tran_FromAccount=@Tran_FromAccount, Tran_ToAccount=@Tran_ToAccount, Tran_Memo=@Tran_Memo, Tran_Amount=@Tran_Amount WHERE [Tran_Id] = @Tran_Id", strConnA)
+        cmdA.Parameters.Add(New OleDbParameter("@New_Id", TxtId.Text))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Date", Format(DateTimePicker1.Value, "yyyy\/MM\/dd")))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_FromAccount", CType(Account(CombAccountFrom.SelectedIndex), String)))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_ToAccount", CType(Account(CombAccountTo.SelectedIndex), String)))
-        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", CType(TxtMemo.Text, String)))
+        cmdA.Parameters.Add(New OleDbParameter("@Tran_Memo", TxtMemo.Text))
         cmdA.Parameters.Add(New OleDbParameter("@Tran_Amount", TxtAmount.Tag))
         ' Tran_Id is added last to match its place in the WHERE clause. The row is found by
         ' UpdateId, the id the form was opened with, not by the text in TxtId.
@@ -321,7 +324,7 @@ Public Class AccountTransfer
         ' which this loop does not change.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each myControl In Me.Controls
-                myControl.Font = New System.Drawing.Font(Font.Name, 6.5)
+                If myControl.Font.Size <> 6.5 Then myControl.Font = New System.Drawing.Font(Font.Name, 6.5)
             Next
         End If
     End Sub

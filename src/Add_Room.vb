@@ -70,8 +70,8 @@ Public Class Add_Room
                 TxtName.Tag = DVR(IndexR).Item("Room_name").ToString
                 TxtName.Text = DVR(IndexR).Item("Room_name").ToString
                 Txtmemo.Text = DVR(IndexR).Item("Room_Memo").ToString
-                CheckClosed.Checked = DVR(IndexR).Item("Room_CloseYn").ToString
-                CheckClosed.Tag = CheckClosed.Checked
+                CheckClosed.Tag = CBool(DVR(IndexR).Item("Room_CloseYn").ToString)
+                CheckClosed.Checked = CheckClosed.Tag
 
                 TxtRental.Tag = Rounding45(DVR(IndexR).Item("Room_DefaultRental"))
                 TxtRental.Text = FormatNumber(TxtRental.Tag, DecimalsInt)
@@ -94,7 +94,7 @@ Public Class Add_Room
 
         If S = "" Then
             If UpdateId = "" Then
-                If AddNewDataRow() Then Me.Close()
+                If AddNewDataRow() Then Me.Close() Else UpdateId = ""
             Else
                 If UpdateDataRow() Then
                     ' The house and tenant trees are rebuilt only after a rename.
@@ -237,12 +237,12 @@ Public Class Add_Room
 
     Private Sub Add_Room_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Above 96 DPI, with a form font of at least 7 pt, every control placed directly on the
-        ' form gets a 6.5 pt font. This runs on every paint.
+        ' form gets a 6.5 pt font once.
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 Dim aControl As Object
                 For Each aControl In Me.Controls
-                    aControl.Font = New Font(Me.Font.Name, 6.5F)
+                    If aControl.Font.Size <> 6.5 Then aControl.Font = New Font(Me.Font.Name, 6.5F)
                 Next
             End If
         End If

@@ -238,36 +238,37 @@ Partial Public Class DataGridControl
             ' nothing.
             Dim StrToken As String() = ExportFile1.FileName.Split(".")
 
-            Select Case StrToken(StrToken.Length - 1)
+            Select Case StrToken(StrToken.Length - 1).ToLower()
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"
-                    CreateSCVfile(ExportFile1.FileName)
+                    CreateCSVfile(ExportFile1.FileName)
             End Select
         End If
     End Sub
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
+        Dim Csv_writer As StreamWriter = Nothing
         Try
             ' Overwrites any existing file; Encoding.UTF8 writes a byte-order mark.
-            Dim Scv_writer As New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            Csv_writer = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             Dim Writerresolution As String
             Dim I, j As Integer
 
             ' Title and the visible filter values come first, then a blank line, then the table.
-            Scv_writer.WriteLine(LblTitle.Text)
+            Csv_writer.WriteLine(LblTitle.Text)
             If ComboCon1.Visible = True Then
-                Scv_writer.WriteLine(LblCon1.Text & " : " & ComboCon1.Text)
+                Csv_writer.WriteLine(LblCon1.Text & " : " & ComboCon1.Text)
             End If
             If ComboCon2.Visible = True Then
-                Scv_writer.WriteLine(LblCon2.Text & " : " & ComboCon2.Text)
+                Csv_writer.WriteLine(LblCon2.Text & " : " & ComboCon2.Text)
             End If
             If DateTimeFrom.Visible = True Then
-                Scv_writer.WriteLine(LblPrior.Text & " : " & DateTimeFrom.Text & " ~ " & DateTimeTo.Text)
+                Csv_writer.WriteLine(LblPrior.Text & " : " & DateTimeFrom.Text & " ~ " & DateTimeTo.Text)
             End If
 
             Writerresolution = ""
 
-            Scv_writer.WriteLine("")
+            Csv_writer.WriteLine("")
             ' Only visible columns are written, each field followed by a comma, so every row ends
             ' with one.
             For I = 0 To DGV_Up.ColumnCount - 1
@@ -275,7 +276,7 @@ Partial Public Class DataGridControl
                     Writerresolution = Writerresolution & DGV_Up.Columns(I).HeaderText & ","
                 End If
             Next
-            Scv_writer.WriteLine(Writerresolution)
+            Csv_writer.WriteLine(Writerresolution)
             For I = 0 To DGV_Up.Rows.Count - 1
                 Writerresolution = ""
                 For j = 0 To DGV_Up.ColumnCount - 1
@@ -290,11 +291,11 @@ Partial Public Class DataGridControl
                         ElseIf ActiveFormName = "AutoInvoice" AndAlso j = 2 AndAlso DGV_Up.Rows(I).Cells(j).Value <> "----------" Then
                             Writerresolution = Writerresolution & CheckNegativeWithCurrence(CDec(DGV_Up.Rows(I).Cells(j).Value)).Replace(",", "") & ","
                         Else
-                            Writerresolution &= DGV_Up.Rows(I).Cells(j).Value & ","
+                            Writerresolution &= CsvField(DGV_Up.Rows(I).Cells(j).Value & "") & ","
                         End If
                     End If
                 Next
-                Scv_writer.WriteLine(Writerresolution)
+                Csv_writer.WriteLine(Writerresolution)
             Next
             Writerresolution = ""
             If DGV_Total.Visible = True Then
@@ -304,17 +305,18 @@ Partial Public Class DataGridControl
                 For j = 0 To DGV_Total.ColumnCount - 1
                     Writerresolution = Writerresolution & DGV_Total.Rows(0).Cells(j).Tag.ToString.Replace(",", "") & ","
                 Next
-                Scv_writer.WriteLine(Writerresolution)
+                Csv_writer.WriteLine(Writerresolution)
 
             End If
-            Scv_writer.Close()
+            Csv_writer.Close()
 
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 
         Catch exp As Exception
             ' The tag in the message names the routine that failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "DGC_Cr_SCV" & vbCrLf & exp.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-
+        Finally
+            If Csv_writer IsNot Nothing Then Csv_writer.Close()
         End Try
 
     End Sub
@@ -353,7 +355,9 @@ Partial Public Class DataGridControl
                 ' instance mDoc uses.
                 mDoc.PrinterSettings = dlgHJ.PrinterSettings
                 dlgHJ.ShowDialog()
+                dlgHJ.Dispose()
             End If
+            prvdlgHJ.Dispose()
         Catch exp As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_Print_PD" & vbCrLf & exp.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try

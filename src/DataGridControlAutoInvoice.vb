@@ -424,21 +424,22 @@ Public Class DataGridControlAutoInvoice
     Private Sub SaveBut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveBut.Click
         If ExportFile1.ShowDialog() = DialogResult.OK Then
             Dim FN As String = ExportFile1.FileName
-            ' The extension is the text after the last dot, compared case-sensitively. "a.b.csv"
-            ' gives "csv", while "DOC" or "docx" match neither case and nothing is written.
+            ' The extension is the text after the last dot, compared ignoring case. "a.b.CSV"
+            ' gives "csv", while "docx" matches neither case and nothing is written.
             Dim aN() As String = FN.Split(".")
-            Select Case aN(aN.Length - 1)
+            Select Case aN(aN.Length - 1).ToLower()
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"
-                    CreateSCVfile(ExportFile1.FileName)
+                    CreateCSVfile(ExportFile1.FileName)
             End Select
         End If
     End Sub
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
+        Dim myFile As IO.StreamWriter = Nothing
         Try
             ' Overwrites any existing file. Encoding.UTF8 writes a byte-order mark first.
-            Dim myFile As New IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            myFile = New IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
             Dim I As Integer
             Dim TempStr As String
 
@@ -471,9 +472,9 @@ Public Class DataGridControlAutoInvoice
                             ElseIf J = 2 AndAlso DGV_Rental.Rows(I).Cells(J).Value <> "----------" Then
                                 TempStr = TempStr & CheckNegativeWithCurrence(DGV_Rental.Rows(I).Cells(J).Value).Replace(",", "") & ","
                             Else
-                                ' Text is written raw. The tag in column 3 holds commas, so if
-                                ' that column is visible it spreads over several fields.
-                                TempStr = TempStr & DGV_Rental.Rows(I).Cells(J).Value & ","
+                                ' Text with a comma is quoted, so the tag in column 3 stays one
+                                ' field.
+                                TempStr = TempStr & CsvField(DGV_Rental.Rows(I).Cells(J).Value & "") & ","
                             End If
                         End If
                     Next
@@ -497,8 +498,8 @@ Public Class DataGridControlAutoInvoice
                                 TempStr = TempStr & Format(DGV_NonRental.Rows(I).Cells(J).Value, TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString) & ","
                             Else
                                 ' This grid has no index branch, so its amount in column 4 is
-                                ' written as stored.
-                                TempStr = TempStr & DGV_NonRental.Rows(I).Cells(J).Value & ","
+                                ' written as stored; text with a comma is quoted.
+                                TempStr = TempStr & IIf(J = 4, DGV_NonRental.Rows(I).Cells(J).Value, CsvField(DGV_NonRental.Rows(I).Cells(J).Value & "")) & ","
                             End If
                         End If
                     Next
@@ -510,6 +511,8 @@ Public Class DataGridControlAutoInvoice
 
         Catch myError As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "DGC_Cr_SCV" & vbCrLf & myError.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If myFile IsNot Nothing Then myFile.Close()
         End Try
     End Sub
     ''' <summary>
@@ -542,7 +545,9 @@ Public Class DataGridControlAutoInvoice
                 ' dialog apply to mDoc.
                 mDoc.PrinterSettings = PrintDlg.PrinterSettings
                 PrintDlg.ShowDialog()
+                PrintDlg.Dispose()
             End If
+            PrintPopDlg.Dispose()
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_Print_PD" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")

@@ -7,9 +7,9 @@ Partial Public Class HistoryJournal
             Dim stringSeparators() As String = New String() {"."}
             Dim aryStr() As String
             aryStr = Strpath.Split(stringSeparators, StringSplitOptions.None)
-            ' The text after the last "." picks the format, and the match is case-sensitive: only
-            ' lower-case "doc" or "csv" export anything, and any other extension writes no file.
-            Select Case aryStr(aryStr.Length - 1)
+            ' The text after the last "." picks the format, and the match ignores case: only
+            ' "doc" or "csv" export anything, and any other extension writes no file.
+            Select Case aryStr(aryStr.Length - 1).ToLower()
                 Case "doc"
                     ' ActiveId is a String compared with numeric cases, so it must hold text that
                     ' converts to a number, or this comparison throws.
@@ -35,23 +35,23 @@ Partial Public Class HistoryJournal
                 Case "csv"
                     Select Case ActiveId
                         Case 10  '''修繕履歴
-                            CreateSCVfile_10(ExportFile1.FileName)
+                            CreateCSVfile_10(ExportFile1.FileName)
                         Case 20  '''更新履歴
-                            CreateSCVfile_20(ExportFile1.FileName)
+                            CreateCSVfile_20(ExportFile1.FileName)
                         Case 30  '''入退去履歴
-                            CreateSCVfile_30(ExportFile1.FileName)
+                            CreateCSVfile_30(ExportFile1.FileName)
                         Case 40  '''契約更新履歴
-                            CreateSCVfile_40(ExportFile1.FileName)
+                            CreateCSVfile_40(ExportFile1.FileName)
 
                         Case 50  '''確定申告
-                            CreateSCVfile_50(ExportFile1.FileName)
+                            CreateCSVfile_50(ExportFile1.FileName)
 
                         Case 60  '''Income Statement
-                            CreateSCVfile_60(ExportFile1.FileName)
+                            CreateCSVfile_60(ExportFile1.FileName)
                         Case 70  '''Balance per year
-                            CreateSCVfile_70(ExportFile1.FileName)
+                            CreateCSVfile_70(ExportFile1.FileName)
                         Case 80  '''Cash Flow
-                            CreateSCVfile_80(ExportFile1.FileName)
+                            CreateCSVfile_80(ExportFile1.FileName)
                     End Select
             End Select
         End If
@@ -160,23 +160,25 @@ Partial Public Class HistoryJournal
         SaveHTMLFile(FileNameStr, AddressOf CreateHTML_80, "HJ_SF80_DOC")
     End Sub
 #End Region
-#Region "CreateSCVfile"
+#Region "CreateCSVfile"
     ''修繕履歴（House、Room、Tenant、Landlord or Other　分別列印）
-    Private Sub CreateSCVfile_10(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10(ByVal FileNameStr As String)
         Select Case NameArr(CombName.SelectedIndex).Substring(0, 1)
             Case "H"
-                CreateSCVfile_10_House(FileNameStr)
+                CreateCSVfile_10_House(FileNameStr)
             Case "R"
-                CreateSCVfile_10_Room(FileNameStr)
+                CreateCSVfile_10_Room(FileNameStr)
             Case "T"  ''Tenant
-                CreateSCVfile_10_Tenant(FileNameStr)
+                CreateCSVfile_10_Tenant(FileNameStr)
             Case Else
-                CreateSCVfile_10_LandlordOther(FileNameStr)
+                CreateCSVfile_10_LandlordOther(FileNameStr)
         End Select
     End Sub
 
-    Private Sub CreateSCVfile_10_House(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_House(ByVal FileNameStr As String)
         Dim i, j, k As Integer
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
         ' "HouseAll" also starts with "H", so it arrives here too. It selects every open house,
         ' while any other entry is used directly as the House_Id.
@@ -218,7 +220,7 @@ Partial Public Class HistoryJournal
             Next
         End If
 
-        Dim thStreamWriter As System.IO.StreamWriter
+        Dim thStreamWriter As System.IO.StreamWriter = Nothing
         Dim totalRec, totalExp, RoomTotalRec, RoomTotalExp As Decimal
         Try
             ' False overwrites an existing file. Encoding.UTF8 writes a byte-order mark.
@@ -305,7 +307,7 @@ Partial Public Class HistoryJournal
                             ' Commas are stripped from the formatted amounts so a thousands
                             ' separator cannot split a CSV field, for example "1,200" becomes
                             ' "1200".
-                            thStreamWriter.WriteLine(TheDataView_PP(j)("PP_Name").ToString & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
+                            thStreamWriter.WriteLine(CsvField(TheDataView_PP(j)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
                         Next
                         ' This subtotal is written before the block below, so it covers only the
                         ' ordinary purposes.
@@ -351,7 +353,7 @@ Partial Public Class HistoryJournal
                             End If
                             totalRec = totalRec + RoomTotalRec
                             totalExp = totalExp + RoomTotalExp
-                            thStreamWriter.WriteLine(TheDataView_PP(j)("PP_Name").ToString & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
+                            thStreamWriter.WriteLine(CsvField(TheDataView_PP(j)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(RoomTotalRec).Replace(",", "") & "," & CheckNegativeWithCurrence(RoomTotalExp).Replace(",", ""))
                         Next
                     End If
                 Next
@@ -362,6 +364,8 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The tag "HJ_10House_SCV" in the message names which export failed.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_10House_SCV" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If thStreamWriter IsNot Nothing Then thStreamWriter.Close()
         End Try
     End Sub
 

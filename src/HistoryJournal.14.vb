@@ -4,18 +4,20 @@ Partial Public Class HistoryJournal
     Inherits System.Windows.Forms.Form
 
 
-#Region "Create SCV file for Excel --Room "
+#Region "Create CSV file for Excel --Room "
     ''' <summary>
     ''' Writes the selected room's income and expense history for the chosen period to a
     ''' comma-separated file at FileNameStr. Regular payment purposes come first with a subtotal.
     ''' Deposit-type purposes follow as a separate list.
     ''' </summary>
-    Private Sub CreateSCVfile_10_Room(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_Room(ByVal FileNameStr As String)
         Dim ThediView As DataView
         Dim StrRec_ID As String
-        Dim TheWriter As System.IO.StreamWriter
+        Dim TheWriter As System.IO.StreamWriter = Nothing
         Dim Total_Received, Total_Expense As Decimal
         Dim SubTotal_Received, SubTotal_Expense As Decimal
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
 
         ' Runs before any filter below that reads StartDate and EndDate.
         CheckDateTime_RecExpHistory()
@@ -39,8 +41,8 @@ Partial Public Class HistoryJournal
             ' receipt.
             For I As Integer = TheDataView_RecP.Count - 1 To 0 Step -1
                 If StrRec_ID = TheDataView_RecP.Item(I).Item("Rec_Id").ToString Then
-                    ' Delete acts on the row in the RecP table behind the view, not just on this
-                    ' view.
+                    ' Delete marks the row deleted only in the local copy, not in the RecP table
+                    ' itself.
                     TheDataView_RecP.Item(I).Delete()
                 Else
                     StrRec_ID = TheDataView_RecP.Item(I).Item("Rec_Id").ToString
@@ -97,6 +99,7 @@ Partial Public Class HistoryJournal
 
                     TheWriter.WriteLine(IIf(TheDataView_H.Count > 0, TheDataView_H(0).Item("House_Name").ToString & " - " & TheDataView_R(R).Item("Room_Name").ToString, TheDataView_R(R).Item("Room_Name").ToString))
 
+                    If TheDataView_H.Count > 0 Then
                     TheWriter.WriteLine(My.Resources.FormTitle.String7 & ": " & TheDataView_H(0).Item("House_Address").ToString)
 
                     TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0).Item("MG_Id").ToString & "'"
@@ -111,6 +114,8 @@ Partial Public Class HistoryJournal
                     If TheDataView_MGComp.Count > 0 AndAlso TheDataView_MGComp(0).Item("UBfield_02").ToString <> "" Then
                         TheWriter.WriteLine(Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0).Item("UBfield_02").ToString)
                         TheWriter.WriteLine("")
+                    End If
+
                     End If
 
                     'TheDataView_PP
@@ -171,7 +176,7 @@ Partial Public Class HistoryJournal
                             SubTotal_Expense += Total_Expense
                             ' Commas are stripped from the formatted amounts so each stays a
                             ' single CSV field, e.g. "1,234.00" becomes "1234.00".
-                            TheWriter.WriteLine(TheDataView_PP.Item(PP).Item("PP_Name").ToString & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
+                            TheWriter.WriteLine(CsvField(TheDataView_PP.Item(PP).Item("PP_Name").ToString) & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
                         Next
 
                         ' This subtotal covers only the regular purposes above it.
@@ -230,7 +235,7 @@ Partial Public Class HistoryJournal
                             SubTotal_Received += Total_Received
                             SubTotal_Expense += Total_Expense
 
-                            TheWriter.WriteLine(TheDataView_PP.Item(PP).Item("PP_Name").ToString & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
+                            TheWriter.WriteLine(CsvField(TheDataView_PP.Item(PP).Item("PP_Name").ToString) & "," & CheckNegativeWithCurrence(Total_Received).Replace(",", "") & "," & CheckNegativeWithCurrence(Total_Expense).Replace(",", ""))
                         Next
 
                         TheWriter.WriteLine("")
@@ -246,6 +251,8 @@ Partial Public Class HistoryJournal
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF10Room_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If TheWriter IsNot Nothing Then TheWriter.Close()
         End Try
 
     End Sub

@@ -3,13 +3,15 @@ Imports System.IO
 Partial Public Class HistoryJournal
     Inherits System.Windows.Forms.Form
 
-#Region "SCV 10.03.公共場所出租人租賃所得明細表（出租人）"
+#Region "CSV 10.03.公共場所出租人租賃所得明細表（出租人）"
 
     ''' <summary>
     ''' Writes the per-purpose received and paid summary for one tenant or all open tenants to a
     ''' UTF-8 CSV file, overwriting any existing file.
     ''' </summary>
-    Private Sub CreateSCVfile_10_Tenant(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_Tenant(ByVal FileNameStr As String)
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
 
         '--------------------篩選出租人--------------------
@@ -36,8 +38,7 @@ Partial Public Class HistoryJournal
             ' well. So a receipt counts only in the range holding its final payment.
             For i As Integer = TheDataView_RecP.Count - 1 To 0 Step -1
                 If NowREC_Id = TheDataView_RecP(i)("Rec_Id").ToString Then
-                    ' Delete marks the underlying DataRow, so the row also drops out of every view
-                    ' that uses the default row state filter.
+                    ' Delete marks the row in the local copy only, not in the RecP table itself.
                     TheDataView_RecP(i).Delete()
                 Else
                     NowREC_Id = TheDataView_RecP(i)("Rec_Id").ToString
@@ -52,10 +53,11 @@ Partial Public Class HistoryJournal
             Next
         End If
 
+        Dim sw As StreamWriter = Nothing
         Try
             ' Opening with append set to False replaces an existing file. Encoding.UTF8 writes a
             ' byte order mark.
-            Dim sw As New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             sw.WriteLine(Text & " - " & MDI_Main.AddMenu_AddTenant.Text)
             ' A stored "yyyy/MM/dd" format is swapped for the escaped form so the slashes print as
@@ -126,7 +128,7 @@ Partial Public Class HistoryJournal
                             N_SubSumExp += N_SumExp
                             ' Commas are stripped from the formatted amounts so each amount stays
                             ' in one CSV field, for example "1,234.50" becomes "1234.50".
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine(Received.LblSubTotalTitle.Text & "," & CheckNegativeWithCurrence(N_SubSumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SubSumExp).Replace(",", ""))
                         sw.WriteLine("")
@@ -168,7 +170,7 @@ Partial Public Class HistoryJournal
                             End If
                             N_SubSumRec += N_SumRec
                             N_SubSumExp += N_SumExp
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine("")
                     End If
@@ -180,6 +182,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF10Tenant_DOC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
 
@@ -187,7 +191,9 @@ Partial Public Class HistoryJournal
     ''' Same export as the tenant version, but for landlords and other parties taken from the people
     ''' table.
     ''' </summary>
-    Private Sub CreateSCVfile_10_LandlordOther(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_10_LandlordOther(ByVal FileNameStr As String)
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
         CheckDateTime_RecExpHistory()
 
         '--------------------篩選房客--------------------
@@ -223,8 +229,9 @@ Partial Public Class HistoryJournal
             Next
         End If
 
+        Dim sw As StreamWriter = Nothing
         Try
-            Dim sw As New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             sw.WriteLine(Text)
             sw.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)))
@@ -248,9 +255,9 @@ Partial Public Class HistoryJournal
                     TheDataView_PP.RowFilter = "PP_Id<>'PP_Bone' and PP_Id<>'PP_Deposi' and PP_Id<>'PP_Account'"
                     TheDataView_PP.Sort = "PP_Sort"
                     If TheDataView_PP.Count > 0 Then
-                        ' This heading names only the received column, although each row below
-                        ' writes both received and paid amounts.
-                        sw.WriteLine(Purpose.DataGridView1.Columns("PP_Name").HeaderText & "," & My.Resources.FormTitle.String42 & ",")
+                        ' This heading names both the received and paid columns that each row below
+                        ' writes.
+                        sw.WriteLine(Purpose.DataGridView1.Columns("PP_Name").HeaderText & "," & My.Resources.FormTitle.String42 & "," & My.Resources.FormTitle.String43)
                         For P1 As Integer = 0 To TheDataView_PP.Count - 1
                             N_SumRec = New Decimal
                             N_SumExp = New Decimal
@@ -289,7 +296,7 @@ Partial Public Class HistoryJournal
                             N_SubSumRec += N_SumRec
                             N_SubSumExp += N_SumExp
                             ' Commas are removed from the amounts to keep the CSV columns aligned.
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine(Received.LblSubTotalTitle.Text & "," & CheckNegativeWithCurrence(N_SubSumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SubSumExp).Replace(",", ""))
                         sw.WriteLine("")
@@ -329,7 +336,7 @@ Partial Public Class HistoryJournal
                             End If
                             N_SubSumRec += N_SumRec
                             N_SubSumExp += N_SumExp
-                            sw.WriteLine(TheDataView_PP(P1)("PP_Name").ToString & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
+                            sw.WriteLine(CsvField(TheDataView_PP(P1)("PP_Name").ToString) & "," & CheckNegativeWithCurrence(N_SumRec).Replace(",", "") & "," & CheckNegativeWithCurrence(N_SumExp).Replace(",", ""))
                         Next
                         sw.WriteLine("")
                     End If
@@ -340,25 +347,27 @@ Partial Public Class HistoryJournal
         Catch ex As Exception
             ' The error tag HJ_SF10Landlord_DOC tells this export apart from the tenant one.
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF10Landlord_DOC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
 #End Region
 
-#Region "SCV 20.02."
+#Region "CSV 20.02."
 
     ''' <summary>
     ''' Picks the tenant or the landlord/other export from the first character of the selected id.
     ''' </summary>
-    Private Sub CreateSCVfile_20(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_20(ByVal FileNameStr As String)
         CheckDateTime_RecExpHistory()
         ' Substring(0, 1) throws if the selected entry is an empty string, so every entry in
         ' NameArr must have at least one character.
         Dim Peop_Cateogory As String = NameArr(CombName.SelectedIndex).Substring(0, 1)
 
         If Peop_Cateogory = "T" Then
-            CreateSCVfile_20_Tenant(FileNameStr)
+            CreateCSVfile_20_Tenant(FileNameStr)
         Else
-            CreateSCVfile_20_LandlordOther(FileNameStr)
+            CreateCSVfile_20_LandlordOther(FileNameStr)
         End If
     End Sub
 

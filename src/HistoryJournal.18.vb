@@ -9,7 +9,7 @@ Partial Public Class HistoryJournal
     ''' title line and the date range, then the property block and a column header. Each record in
     ''' the range gets one line, followed by a blank line, and a subtotal line comes last.
     ''' </summary>
-    Private Sub CreateSCVfile_40_Room(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40_Room(ByVal FileNameStr As String)
         Dim TextLineStr As String
         Dim TotalExpAmountV As Decimal, TotalRecAmountV As Decimal, TotalBalanceV As Decimal
         Dim TenStr As String
@@ -26,12 +26,13 @@ Partial Public Class HistoryJournal
         TheDataView_R.RowFilter = "Room_Id='" & NameArr(CombName.SelectedIndex) & "'"
 
 
+        Dim textfile As System.IO.StreamWriter = Nothing
         Try
             Dim i As Integer, j As Integer
             ' False overwrites any existing file rather than appending. Encoding.UTF8 makes the
             ' writer emit a byte order mark, so spreadsheet programs read non-ASCII names
             ' correctly.
-            Dim textfile As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            textfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             textfile.WriteLine(Text & " - " & MDI_Main.AddMenu_AddHouse.Text)
             ' Under the "yyyy/MM/dd" setting the slashes are escaped, so Format writes literal '/'
@@ -157,7 +158,7 @@ Partial Public Class HistoryJournal
 
                         ' Commas are stripped from each formatted amount so it stays in one
                         ' column. For example, 1,234.50 becomes 1234.50.
-                        textfile.WriteLine(TenStr & "," & TranslateDate(TheDataView_Rec(i)("Rec_Date").ToString) & "," & RecDateS & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(i)("Rec_Balance")).Replace(",", ""))
+                        textfile.WriteLine(CsvField(TenStr) & "," & TranslateDate(TheDataView_Rec(i)("Rec_Date").ToString) & "," & CsvField(RecDateS) & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(i)("Rec_Balance")).Replace(",", ""))
                         textfile.WriteLine("")
                     Next
 
@@ -175,6 +176,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch myerror As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_40Room_SCV" & vbCrLf & myerror.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If textfile IsNot Nothing Then textfile.Close()
         End Try
 
 
@@ -184,7 +187,7 @@ Partial Public Class HistoryJournal
     ''' tenant block contains a separator, the company name, a column header, its records and a
     ''' subtotal.
     ''' </summary>
-    Private Sub CreateSCVfile_40_Tenant(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_40_Tenant(ByVal FileNameStr As String)
         Dim TotalExpAmountV As Decimal, TotalRecAmountV As Decimal, TotalBalanceV As Decimal
         Dim TenStr As String
         Dim PPindex As Integer
@@ -205,9 +208,10 @@ Partial Public Class HistoryJournal
             TheDataView_T.RowFilter = "Ten_Id='" & NameArr(CombName.SelectedIndex) & "'"
         End If
 
+        Dim textfile As System.IO.StreamWriter = Nothing
         Try
             Dim i As Integer, j As Integer
-            Dim textfile As New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
+            textfile = New System.IO.StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
 
             textfile.WriteLine(Text & " - " & MDI_Main.AddMenu_AddTenant.Text)
             textfile.WriteLine(PiorTitle.Text & ": " & Format(StartDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)) & " ~ " & Format(EndDate, IIf(TheDataSet.Tables("S").Rows(0)("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0)("Dateformat").ToString)))
@@ -226,6 +230,7 @@ Partial Public Class HistoryJournal
                 For i = 0 To TheDataView_T.Count - 1
                     RecTotal = 0
                     ExpTotal = 0
+                    TotalBalanceV = 0
 
                     textfile.WriteLine("------------------------------------------------------------------------------------------------------------------------------------------------------------------")
                     textfile.WriteLine("")
@@ -282,7 +287,7 @@ Partial Public Class HistoryJournal
 
                             ' The From column always shows the tenant's company here, since every
                             ' record in this block was selected by that tenant's id.
-                            textfile.WriteLine(TheDataView_T(i)("Ten_Company").ToString & "," & TranslateDate(TheDataView_Rec(j)("Rec_Date").ToString) & "," & RecDateS & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(j)("Rec_Balance")).Replace(",", ""))
+                            textfile.WriteLine(CsvField(TheDataView_T(i)("Ten_Company").ToString) & "," & TranslateDate(TheDataView_Rec(j)("Rec_Date").ToString) & "," & CsvField(RecDateS) & "," & CheckNegativeWithCurrence(TotalRecAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TotalExpAmountV).Replace(",", "") & "," & CheckNegativeWithCurrence(TheDataView_Rec(j)("Rec_Balance")).Replace(",", ""))
                             textfile.WriteLine("")
                         Next
 
@@ -299,6 +304,8 @@ Partial Public Class HistoryJournal
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch myerror As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_40Tenant_SCV" & vbCrLf & myerror.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If textfile IsNot Nothing Then textfile.Close()
         End Try
 
 

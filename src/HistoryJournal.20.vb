@@ -9,7 +9,7 @@ Partial Public Class HistoryJournal
     ''' Writes the period chosen in CombName to FileNameStr. Nothing is written when no period is
     ''' selected or no row matches its id.
     ''' </summary>
-    Private Sub CreateSCVfile_60(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile_60(ByVal FileNameStr As String)
         If CombName.SelectedIndex >= 0 Then
             ' NameArr must hold one id per CombName entry, in the same order, because the combo
             ' index selects the id.
@@ -28,21 +28,28 @@ Partial Public Class HistoryJournal
                     ' from.
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "House", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "House")
+                    dataAdapPirorL_NP.Dispose()
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "PP", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "PP")
+                    dataAdapPirorL_NP.Dispose()
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "Tax", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "Tax")
+                    dataAdapPirorL_NP.Dispose()
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "T", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "T")
+                    dataAdapPirorL_NP.Dispose()
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "P", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "P")
+                    dataAdapPirorL_NP.Dispose()
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "A", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "A")
+                    dataAdapPirorL_NP.Dispose()
                     dataAdapPirorL_NP = New OleDbDataAdapter("select * from " & TheDataView_NP.Item(0).Item("PirorId").ToString & "How", strConnP)
                     dataAdapPirorL_NP.Fill(DataSetPirorL, "How")
                 Catch ex As Exception
                     ' The tag "HJ_CH60" marks the table-loading step in the error text.
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "HJ_CH60" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                    Exit Sub
                 Finally
                     dataAdapPirorL_NP.Dispose()
                     DataSetPirorL.Dispose()
@@ -55,7 +62,7 @@ Partial Public Class HistoryJournal
                 Dim TheDataViewP As New DataView(DataSetPirorL.Tables("P"))
                 Dim TheDataViewA As New DataView(DataSetPirorL.Tables("A"))
                 Dim TheDataViewHow As New DataView(DataSetPirorL.Tables("How"))
-                Dim filewriter As StreamWriter
+                Dim filewriter As StreamWriter = Nothing
                 Dim j, k, l, m, n, o, p As Integer
 
                 Try
@@ -115,7 +122,7 @@ Partial Public Class HistoryJournal
                                     ' Formatted amounts have every comma removed so a thousands
                                     ' separator cannot split a field; "1,234.50" is written as
                                     ' "1234.50".
-                                    filewriter.WriteLine(TheDataViewPP.Item(j).Item("PP_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                                    filewriter.WriteLine(CsvField(TheDataViewPP.Item(j).Item("PP_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewPP.Item(j).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                                 Next
                             End If
                             Amount = received + Expend
@@ -128,9 +135,10 @@ Partial Public Class HistoryJournal
 
                             If TheDataViewTax.Count > 0 Then
                                 For k = 0 To TheDataViewTax.Count - 1
+                                    received += CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))
                                     Expend += CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))
                                     Amount = CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount")) + CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))
-                                    filewriter.WriteLine(TheDataViewTax.Item(k).Item("Tax_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                                    filewriter.WriteLine(CsvField(TheDataViewTax.Item(k).Item("Tax_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewTax.Item(k).Item(TheDataViewH.Item(i).Item("House_Id").ToString.Trim & "ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                                 Next
                             End If
                             Amount = received + Expend
@@ -151,7 +159,7 @@ Partial Public Class HistoryJournal
                             ' The tenant closing balance is begin + received - expend; 100 + 50 -
                             ' 30 gives 120.
                             Amount = CDec(TheDataViewT.Item(l).Item("BeginAmount")) + CDec(TheDataViewT.Item(l).Item("ReceivedAmount")) - CDec(TheDataViewT.Item(l).Item("ExpendAmount"))
-                            filewriter.WriteLine(TheDataViewT.Item(l).Item("Ten_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                            filewriter.WriteLine(CsvField(TheDataViewT.Item(l).Item("Ten_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewT.Item(l).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                         Next
                     End If
 
@@ -162,7 +170,7 @@ Partial Public Class HistoryJournal
                     If TheDataViewP.Count > 0 Then
                         For m = 0 To TheDataViewP.Count - 1
                             Amount = CDec(TheDataViewP.Item(m).Item("BeginAmount")) + CDec(TheDataViewP.Item(m).Item("ReceivedAmount")) - CDec(TheDataViewP.Item(m).Item("ExpendAmount"))
-                            filewriter.WriteLine(TheDataViewP.Item(m).Item("Peop_Name").ToString & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
+                            filewriter.WriteLine(CsvField(TheDataViewP.Item(m).Item("Peop_Name").ToString) & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("BeginAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ReceivedAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(CDec(TheDataViewP.Item(m).Item("ExpendAmount"))).Replace(",", "") & "," & CheckNegativeWithCurrence(Amount).Replace(",", ""))
                         Next
                     End If
                     filewriter.WriteLine("")
@@ -218,6 +226,8 @@ Partial Public Class HistoryJournal
                     ' "HJ_SF60_DOC", including CDec on a null or non-numeric field. The file may
                     ' then be left partly written.
                     MsgBox(My.Resources.MsgBoxGeneral.String27 & "HJ_SF60_DOC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Finally
+                    If filewriter IsNot Nothing Then filewriter.Close()
                 End Try
             End If
         End If

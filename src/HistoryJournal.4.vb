@@ -4,6 +4,8 @@ Partial Public Class HistoryJournal
 
     Private Sub CreateHTML_10_Room()
         Dim TempDataView As DataView
+        ' A local view over a copy of RecP, so the deletions below leave the shared table untouched.
+        Dim TheDataView_RecP As New DataView(TheDataSet.Tables("RecP").Copy())
 
         Call CheckDateTime_RecExpHistory()
         TheDataView_R.RowFilter = "Room_Id='" & NameArr(CombName.SelectedIndex) & "'"
@@ -33,8 +35,8 @@ Partial Public Class HistoryJournal
             ' payment. Deleting the current row does not shift the indices still to be visited.
             For qqqqqq = TheDataView_RecP.Count - 1 To 0 Step -1
                 If TempRec_ID = TheDataView_RecP.Item(qqqqqq)("Rec_Id").ToString Then
-                    ' Delete acts on the underlying RecP row, not only on this view. Other views
-                    ' over the same table stop seeing it too.
+                    ' Delete marks the row deleted only in the local copy, not in the RecP table
+                    ' itself.
                     TheDataView_RecP.Item(qqqqqq).Delete()
                 Else
                     TempRec_ID = TheDataView_RecP.Item(qqqqqq)("Rec_Id").ToString
@@ -101,6 +103,7 @@ Partial Public Class HistoryJournal
                 TheBodyString += "</div>"
                 TheBodyString += "<br />"
 
+                If TheDataView_H.Count > 0 Then
                 TheBodyString += My.Resources.FormTitle.String7 & ": " & TheDataView_H(0)("House_Address").ToString & "<br />"
 
                 TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0)("MG_Id").ToString & "'"
@@ -117,6 +120,7 @@ Partial Public Class HistoryJournal
                     If TheDataView_MGComp(0)("UBfield_02").ToString <> "" Then
                         TheBodyString += Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0)("UBfield_02").ToString & "<br />"
                     End If
+                End If
                 End If
 
                 ' The three account-type categories are left out here so they never enter the

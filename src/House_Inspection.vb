@@ -533,7 +533,9 @@ Public Class House_Inspection
                     ' The saved number is written back to the third line of AN.mta, so CleanForm
                     ' proposes the next number from it.
                     TheFile = IO.File.ReadAllLines(Application.StartupPath + "\AN.mta")
+                Catch
                 Finally
+                    If TheFile Is Nothing OrElse TheFile.Length < 3 Then ReDim Preserve TheFile(2)
                     TheFile(2) = TxtId.Text
                     IO.File.WriteAllLines(Application.StartupPath + "\AN.mta", TheFile)
                 End Try
@@ -773,7 +775,10 @@ Public Class House_Inspection
             NewHeight = 100
             NewWidth = CInt(TheBitmap.Width * (100 / TheBitmap.Height))
         End If
-        NewBitmap = New Bitmap(Image.FromFile(OriganPath), NewWidth, NewHeight)
+        Dim ImageF = Image.FromFile(OriganPath)
+        NewBitmap = New Bitmap(ImageF, NewWidth, NewHeight)
+        ImageF.Dispose()
+        TheBitmap.Dispose()
         NewBitmap.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         NewBitmap.Dispose()
     End Sub
@@ -1479,7 +1484,9 @@ Public Class House_Inspection
                 Dim pd As New PrintDialog
                 mDoc.PrinterSettings = pd.PrinterSettings
                 pd.ShowDialog()
+                pd.Dispose()
             End If
+            PPV.Dispose()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 + "HI_Print" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
@@ -1495,7 +1502,7 @@ Public Class House_Inspection
         ' controls are set to 6.5 pt.
         If e.Graphics.DpiX > 96.0! AndAlso Me.Font.Size >= 7 Then
             For Each TheControl As Object In Me.Controls
-                TheControl.Font = New Font(Me.Font.Name, 6.5!)
+                If TheControl.Font.Size <> 6.5 Then TheControl.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

@@ -188,7 +188,7 @@ Public Class ManagerList
                 If DeleteProName <> "" Then
                     If MsgBox(sMsg, vbOKCancel + vbQuestion, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                         Dim DelCMD As OleDbCommand = New OleDbCommand("Delete from MG where MG_Id=@MG_Id", strConn)
-                        DelCMD.Parameters.Add(New OleDbParameter("@MG_Id", SqlDbType.VarChar))
+                        DelCMD.Parameters.Add(New OleDbParameter("@MG_Id", OleDbType.VarChar))
                         Dim DeleteProArr() As String = DeletePro.Split(";")
 
                         Dim DeleteProNameArr() As String = DeleteProName.Split(vbCr)
@@ -260,6 +260,7 @@ Public Class ManagerList
 
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 + "MGL_BULBC" + vbNewLine + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 MGSortCMD.Dispose()
@@ -302,6 +303,7 @@ Public Class ManagerList
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 + "MGL_BDLBC" + vbNewLine + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Exit Sub
         Finally
             strConn.Close()
             MGSortCMD.Dispose()
@@ -333,7 +335,7 @@ Public Class ManagerList
         If g.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each c In Me.Controls
-                    c.Font = New System.Drawing.Font((Me.Font.Name), 6.5!)
+                    If c.Font.Size <> 6.5 Then c.Font = New System.Drawing.Font((Me.Font.Name), 6.5!)
                 Next
             End If
         End If

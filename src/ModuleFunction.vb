@@ -164,10 +164,14 @@ Module ModuleFunction
             If dwFileLen > GetLen Then dwFileLen = GetLen
         End If
         Dim fs As System.IO.FileStream = fi.Open(System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
-        ReDim bts(CType(dwFileLen - 1, Integer))
-        dwBytesRead = fs.Read(bts, CType(hFileSeek, Integer), CType(dwFileLen, Integer))
-        fs.Close()
-        fs.Dispose()
+        Try
+            ReDim bts(CType(dwFileLen - 1, Integer))
+            fs.Seek(hFileSeek, System.IO.SeekOrigin.Begin)
+            dwBytesRead = fs.Read(bts, 0, CType(dwFileLen, Integer))
+        Finally
+            fs.Close()
+            fs.Dispose()
+        End Try
         Return bts
     End Function
 
@@ -283,17 +287,23 @@ Module ModuleFunction
         End If
         BackupDateFolderStr = Application.StartupPath & "\" & "RGBackUp" & DateTimeStr
 
-        If System.IO.Directory.Exists(BackupDateFolderStr) = False Then
-            System.IO.Directory.CreateDirectory(BackupDateFolderStr)
-        End If
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderStr & "\" & "mta1.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderStr & "\" & "mta2.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderStr & "\" & "mta3.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderStr & "\" & "mta4.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderStr & "\" & "mta5.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderStr & "\" & "mta6.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderStr & "\" & "mta7.mta", True)
-        System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderStr & "\" & "mta8.mta", True)
+        Try
+            If System.IO.Directory.Exists(BackupDateFolderStr) = False Then
+                System.IO.Directory.CreateDirectory(BackupDateFolderStr)
+            End If
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderStr & "\" & "mta1.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderStr & "\" & "mta2.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderStr & "\" & "mta3.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderStr & "\" & "mta4.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderStr & "\" & "mta5.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderStr & "\" & "mta6.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderStr & "\" & "mta7.mta", True)
+            System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderStr & "\" & "mta8.mta", True)
+        Catch ex As Exception
+            If System.IO.Directory.Exists(BackupDateFolderStr) Then System.IO.Directory.Delete(BackupDateFolderStr, True)
+            MsgBox(My.Resources.MsgBoxGeneral.String31 & "BK_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Exit Sub
+        End Try
 
         Dim BKok As Boolean = False
         If CBool(TheDataSet.Tables.Item("S").Rows(0).Item("AutoBackupEveryTime")) = True Then
@@ -342,15 +352,21 @@ Module ModuleFunction
                 ix = ix + 1
             Loop Until System.IO.Directory.Exists(BackupDateFolderString) = False
 
-            System.IO.Directory.CreateDirectory(BackupDateFolderString)
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderString & "\" & "mta1.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderString & "\" & "mta2.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderString & "\" & "mta3.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderString & "\" & "mta4.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderString & "\" & "mta5.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderString & "\" & "mta6.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderString & "\" & "mta7.mta")
-            System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderString & "\" & "mta8.mta")
+            Try
+                System.IO.Directory.CreateDirectory(BackupDateFolderString)
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyA.mta", BackupDateFolderString & "\" & "mta1.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyC.mta", BackupDateFolderString & "\" & "mta2.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyD.mta", BackupDateFolderString & "\" & "mta3.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyI.mta", BackupDateFolderString & "\" & "mta4.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyUB.mta", BackupDateFolderString & "\" & "mta5.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RA.mta", BackupDateFolderString & "\" & "mta6.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "RentalGuyP.mta", BackupDateFolderString & "\" & "mta7.mta")
+                System.IO.File.Copy(Application.StartupPath & "\" & "AN.mta", BackupDateFolderString & "\" & "mta8.mta")
+            Catch ex As Exception
+                If System.IO.Directory.Exists(BackupDateFolderString) Then System.IO.Directory.Delete(BackupDateFolderString, True)
+                MsgBox(My.Resources.MsgBoxGeneral.String31 & "BK_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Exit Sub
+            End Try
             System.IO.File.WriteAllText(Application.StartupPath & "\" & "LastBK.mta", TranslateDateFromDB(Format(Today(), "yyyy\/MM\/dd")))
 
             'Updating Backup Path in DB
@@ -518,7 +534,18 @@ Module ModuleFunction
                             Case 4 '6-months
                                 Iamount = Iamount / 180
                         End Select
-                        Iamount = Iamount + CDec(HR0.Item(i).Item("HR_Rental"))
+                        Select Case CInt(HR0.Item(i).Item("HR_RentalUnit"))
+                            Case 1 'Weekly
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 7)
+                            Case 2 'Monthly
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 30)
+                            Case 3 'Yearly
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 365)
+                            Case 4 '6-months
+                                Iamount = Iamount + (CDec(HR0.Item(i).Item("HR_Rental")) / 180)
+                            Case Else
+                                Iamount = Iamount + CDec(HR0.Item(i).Item("HR_Rental"))
+                        End Select
                     Else
                         'make sure we just want to count daily, so reduce other unit rental.
                         Select Case HR0.Item(i).Item("HR_RentalUnit")
@@ -830,6 +857,32 @@ Module ModuleFunction
         Else
             Return Math.Round(OrgDec, DecimalsInt, MidpointRounding.ToEven)
         End If
+    End Function
+
+    ''' <summary>
+    ''' The day moved back by the reminder lead: Reminday counted in ReminUnit, where 0 means days,
+    ''' 1 weeks, 2 months, 3 years and 4 half-years.
+    ''' </summary>
+    Public Function ReminderLeadBack(ByVal TheDay As Date) As Date
+        Select Case CType(TheDataSet.Tables("S").Rows(0)("ReminUnit"), Integer)
+            Case 0
+                Return TheDay.AddDays(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
+            Case 1
+                Return TheDay.AddDays(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single) * 7)
+            Case 2
+                Return TheDay.AddMonths(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
+            Case 3
+                Return TheDay.AddYears(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single))
+            Case 4
+                Return TheDay.AddMonths(-CType(TheDataSet.Tables("S").Rows(0)("Reminday"), Single) * 6)
+        End Select
+        Return TheDay
+    End Function
+
+    ' A field holding a comma is quoted, with inner quotes doubled, so it stays one CSV cell.
+    Public Function CsvField(ByVal s As String) As String
+        If s.Contains(",") Then Return """" + s.Replace("""", """""") + """"
+        Return s
     End Function
 
 End Module

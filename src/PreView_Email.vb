@@ -48,22 +48,25 @@ Public Class PreView_Email
 
 
                     Dim EmailClientCredentials As System.Net.NetworkCredential
-                    Dim SMTPMail As New System.Net.Mail.SmtpClient(TheDataSet.Tables("S").Rows(0).Item("smtpserver").ToString, TheDataSet.Tables("S").Rows(0).Item("SmtpPort"))
-                    EmailClientCredentials = New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0).Item("username").ToString, TheDataSet.Tables("S").Rows(0).Item("password").ToString)
-                    SMTPMail.Credentials = EmailClientCredentials
-                    ' Timeout is stored in minutes; 2 becomes 2 * 60 * 1000 = 120000 milliseconds.
-                    SMTPMail.Timeout = TheDataSet.Tables("S").Rows(0).Item("Timeout") * 60 * 1000
-                    ' SSLYn is converted to Boolean by late binding.
-                    SMTPMail.EnableSsl = TheDataSet.Tables("S").Rows(0).Item("SSLYn")
+                    Using SMTPMail As New System.Net.Mail.SmtpClient(TheDataSet.Tables("S").Rows(0).Item("smtpserver").ToString, TheDataSet.Tables("S").Rows(0).Item("SmtpPort"))
+                        EmailClientCredentials = New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0).Item("username").ToString, TheDataSet.Tables("S").Rows(0).Item("password").ToString)
+                        SMTPMail.Credentials = EmailClientCredentials
+                        ' Timeout is stored in minutes; 2 becomes 2 * 60 * 1000 = 120000 milliseconds.
+                        SMTPMail.Timeout = TheDataSet.Tables("S").Rows(0).Item("Timeout") * 60 * 1000
+                        ' SSLYn is converted to Boolean by late binding.
+                        SMTPMail.EnableSsl = TheDataSet.Tables("S").Rows(0).Item("SSLYn")
 
-                    'Send the Message
-                    SMTPMail.Send(sendMessage)
+                        'Send the Message
+                        SMTPMail.Send(sendMessage)
+                    End Using
                     sendMessage.Dispose()
                     Me.Cursor = Cursors.Default
                     MsgBox(My.Resources.MsgBoxGeneral.String19, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String85, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+                Finally
+                    sendMessage.Dispose()
                 End Try
 
 
@@ -148,14 +151,14 @@ Public Class PreView_Email
    
     Private Sub PreView_Email_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Above 96 DPI each top-level control gets a 6.5 pt font; Me.Font stays unchanged, so this
-        ' reruns on every paint.
+        ' reruns on every paint and sets only a font that is missing.
         If (e.Graphics.DpiX > 96) AndAlso (Me.Font.Size >= 7.0!) Then
 
             Dim c As Object
 
             For Each c In Me.Controls
 
-                c.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
+                If c.Font.Size <> 6.5 Then c.Font = New System.Drawing.Font(Me.Font.Name, 6.5!)
 
             Next
 

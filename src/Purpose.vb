@@ -105,6 +105,7 @@ Public Class Purpose
                 Next
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "PP_BULBC" & vbCrLf & ex.Message, vbCritical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 SqlCmd.Dispose()
@@ -155,6 +156,7 @@ Public Class Purpose
                 Next
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "PP_BDLBC" & vbCrLf & ex.Message, vbCritical, "ALVERO RentalGuy Message")
+                Exit Sub
             Finally
                 strConn.Close()
                 SqlCmd.Dispose()
@@ -246,7 +248,7 @@ Public Class Purpose
         TmDataView.Dispose()
         ' Selects the last row, which is the new entry whenever one was added.
         DataGridView1.ClearSelection()
-        DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
+        If DataGridView1.RowCount > 0 Then DataGridView1.Rows(DataGridView1.RowCount - 1).Selected = True
         CheckButton()
     End Sub
 
@@ -288,15 +290,17 @@ Public Class Purpose
                 If StrYesNo <> "" Then
                     If MsgBox(StrMSg, vbQuestion + vbOKCancel, "ALVERO RentalGuy Message") = vbOK Then
                         Dim SqlCmd As New OleDbCommand("Delete from PP where PP_Id=@PP_Id", strConn)
-                        SqlCmd.Parameters.Add(New OleDbParameter("@PP_Id", SqlDbType.VarChar))
+                        SqlCmd.Parameters.Add(New OleDbParameter("@PP_Id", OleDbType.VarChar))
                         Dim AllId() As String = StrYes.Split(";")
                         Dim Alln() As String = StrYesNo.Split(vbCrLf)
+                        Dim Deleted As Boolean = False
                         Try
                             strConn.Open()
                             For I As Integer = 0 To AllId.Length - 1
                                 SqlCmd.Parameters("@PP_Id").Value = AllId(I)
                                 SqlCmd.ExecuteNonQuery()
                             Next
+                            Deleted = True
                         Catch er As Exception
                             MsgBox(My.Resources.MsgBoxGeneral.String31 & "PP_BMC" & vbCrLf & er.Message, vbCritical, "ALVERO RentalGuy Message")
                         Finally
@@ -307,7 +311,7 @@ Public Class Purpose
                         ' Runs backwards because removing a row also removes it from SelectedRows,
                         ' which would shift the indexes not yet visited.
                         For I As Integer = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-                            If StrYes.IndexOf(DataGridView1.SelectedRows(I).Cells("PP_Id").Value) > -1 Then
+                            If Deleted AndAlso (";" & StrYes).IndexOf(";" & DataGridView1.SelectedRows(I).Cells("PP_Id").Value & ";") > -1 Then
                                 DataGridView1.Rows.Remove(DataGridView1.SelectedRows(I))
                             End If
                         Next
@@ -334,12 +338,12 @@ Public Class Purpose
            ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
 
         ' The check uses the form's font, which this loop never changes. So while the DPI is above
-        ' 96, every paint assigns the 6.5 pt font again. The Font property is reached through late
-        ' binding on Object.
+        ' 96, every paint checks each control and assigns the 6.5 pt font where it is missing. The
+        ' Font property is reached through late binding on Object.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             Dim obj As Object
             For Each obj In Me.Controls
-                obj.Font = New Font(Me.Font.Name, 6.5!)
+                If obj.Font.Size <> 6.5 Then obj.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

@@ -456,7 +456,9 @@ Partial Public Class ReceivAble
                     Dim ptd As New PrintDialog()
                     mDoc.PrinterSettings = ptd.PrinterSettings
                     ptd.ShowDialog()
+                    ptd.Dispose()
                 End If
+                P.Dispose()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String27 & "RA_Print" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
             End Try
@@ -694,17 +696,17 @@ Partial Public Class ReceivAble
             ' other choice writes nothing.
             TheFileName = ExportFile1.FileName.Split(".")
 
-            Select Case TheFileName(TheFileName.Length - 1)
+            Select Case TheFileName(TheFileName.Length - 1).ToLower()
                 Case "doc"
                     CreateWordFile(ExportFile1.FileName)
                 Case "csv"
-                    CreateSCVfile(ExportFile1.FileName)
+                    CreateCSVfile(ExportFile1.FileName)
             End Select
         End If
 
     End Sub
 
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
         Dim SubTotal As Decimal = 0
         Dim TV As New DataView(TheDataSet.Tables("T"))
         TV.Sort = "Ten_Id"
@@ -719,8 +721,8 @@ Partial Public Class ReceivAble
         ' either table, but phone and e-mail lines are written only for tenants.
         If TIndex > -1 OrElse PIndex > -1 Then
 
+            Dim sw As StreamWriter = Nothing
             Try
-                Dim sw As StreamWriter
                 ' False overwrites an existing file instead of appending to it.
                 sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
                 sw.WriteLine(MDI_Main.ViewMenu_ReceivAble.Text)
@@ -759,6 +761,8 @@ Partial Public Class ReceivAble
                 MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String27 & "RA_CWF_SCV" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+            Finally
+                If sw IsNot Nothing Then sw.Close()
             End Try
 
         Else

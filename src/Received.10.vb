@@ -21,7 +21,9 @@ Partial Public Class Received
                 ' apply directly to mDoc.
                 mDoc.PrinterSettings = myprint.PrinterSettings
                 myprint.ShowDialog()
+                myprint.Dispose()
             End If
+            x.Dispose()
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "Rec_Print" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
@@ -74,8 +76,8 @@ Partial Public Class Received
                 ToEmail = New MailAddress(SendTo, EmailTitle)
 
                 Dim mybody As String = InvoiceHTML()
+                Dim SendEmail As New MailMessage(From, ToEmail)
                 Try
-                    Dim SendEmail As New MailMessage(From, ToEmail)
                     ' The subject matches the heading in the body.
                     SendEmail.Subject = Text
                     SendEmail.Body = mybody
@@ -85,20 +87,22 @@ Partial Public Class Received
                     SendEmail.BodyEncoding = System.Text.Encoding.UTF8
                     ' The wait cursor is restored in Finally whether the send succeeds or fails.
                     Me.Cursor = Cursors.WaitCursor
-                    Dim ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port
-                    Dim smtpcredentials As New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0)("username").ToString(), TheDataSet.Tables("S").Rows(0)("password").ToString())  'User name and password for SMTP server
-                    ObjSmtp.Credentials = smtpcredentials
-                    ' Timeout is stored in minutes and converted to milliseconds here; for
-                    ' example, 2 gives 2 * 60 * 1000 = 120000.
-                    ObjSmtp.Timeout = TheDataSet.Tables("S").Rows(0)("Timeout") * 60 * 1000
-                    ObjSmtp.EnableSsl = TheDataSet.Tables("S").Rows(0)("SSLYn")
-                    ObjSmtp.Send(SendEmail)
+                    Using ObjSmtp As New SmtpClient(TheDataSet.Tables("S").Rows(0)("smtpserver").ToString(), TheDataSet.Tables("S").Rows(0)("SmtpPort"))   'Host and port
+                        Dim smtpcredentials As New System.Net.NetworkCredential(TheDataSet.Tables("S").Rows(0)("username").ToString(), TheDataSet.Tables("S").Rows(0)("password").ToString())  'User name and password for SMTP server
+                        ObjSmtp.Credentials = smtpcredentials
+                        ' Timeout is stored in minutes and converted to milliseconds here; for
+                        ' example, 2 gives 2 * 60 * 1000 = 120000.
+                        ObjSmtp.Timeout = TheDataSet.Tables("S").Rows(0)("Timeout") * 60 * 1000
+                        ObjSmtp.EnableSsl = TheDataSet.Tables("S").Rows(0)("SSLYn")
+                        ObjSmtp.Send(SendEmail)
+                    End Using
                     SendEmail.Dispose()
                     Me.Cursor = Cursors.Default
                     MsgBox(My.Resources.MsgBoxGeneral.String19, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String85, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
                 Finally
+                    SendEmail.Dispose()
                     Me.Cursor = Cursors.Default
                 End Try
             Catch
@@ -262,12 +266,12 @@ DeObj:
                 If RealSave() = True Then
                     UpdateId = TxtId.Text
                     If ExportFile1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                        ' The extension is the text after the last dot, and the comparison is
-                        ' case-sensitive. Any extension other than doc or csv writes nothing.
+                        ' The extension is the text after the last dot, and the comparison
+                        ' ignores case. Any extension other than doc or csv writes nothing.
                         Dim Bits As String() = ExportFile1.FileName.Split(".")
-                        Select Case Bits(Bits.Length - 1)
+                        Select Case Bits(Bits.Length - 1).ToLower()
                             Case "doc" : SaveToFile(ExportFile1.FileName)
-                            Case "csv" : CreateSCVfile(ExportFile1.FileName)
+                            Case "csv" : CreateCSVfile(ExportFile1.FileName)
                         End Select
                     End If
                 End If
@@ -275,19 +279,20 @@ DeObj:
         Else
             If ExportFile1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim Bits As String() = ExportFile1.FileName.Split(".")
-                Select Case Bits(Bits.Length - 1)
+                Select Case Bits(Bits.Length - 1).ToLower()
                     Case "doc" : SaveToFile(ExportFile1.FileName)
-                    Case "csv" : CreateSCVfile(ExportFile1.FileName)
+                    Case "csv" : CreateCSVfile(ExportFile1.FileName)
                 End Select
             End If
         End If
     End Sub
-    Private Sub CreateSCVfile(ByVal FileNameStr As String)
+    Private Sub CreateCSVfile(ByVal FileNameStr As String)
         ' Create an instance of StreamWriter to write text to a file.
+        Dim sr As StreamWriter = Nothing
         Try
             ' Passing False overwrites any existing file. Encoding.UTF8 writes a byte order mark
             ' at the start.
-            Dim sr As StreamWriter = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)     ' create a file
+            sr = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)     ' create a file
             Dim HouseAdd As String
             Dim MgName As String
             Dim DeCompany As String
@@ -328,17 +333,17 @@ DeObj:
             sr.WriteLine(LblDateTitle.Text & ":," & DateTimePicker1.Text & ",," & LblNumberTitle.Text & ":," & TxtId.Text)
             ' An empty MgName leaves the fourth and fifth cells of this row blank.
             If MgName <> "" Then MgName = My.Resources.FormTitle.String53 & ":," & MgName
-            sr.WriteLine(LblFromTitle.Text & ":," & CombFrom.Text & ",," & MgName)
+            sr.WriteLine(LblFromTitle.Text & ":," & CsvField(CombFrom.Text) & ",," & CsvField(MgName))
             If DeCompany <> "" Then DeCompany = Manager.LblCompanyName.Text & ":," & DeCompany
-            sr.WriteLine(BeforeAddProperty.lblPropertynameTitle.Text & ":," & CombHouse.Text.Trim() & ",," & DeCompany)
+            sr.WriteLine(BeforeAddProperty.lblPropertynameTitle.Text & ":," & CsvField(CombHouse.Text.Trim()) & ",," & CsvField(DeCompany))
 
-            sr.WriteLine(My.Resources.FormTitle.String7 & ":," & HouseAdd)
+            sr.WriteLine(My.Resources.FormTitle.String7 & ":," & CsvField(HouseAdd))
             sr.WriteLine("")
             sr.WriteLine(DataGridView1.Columns(0).HeaderText & "," & DataGridView1.Columns(1).HeaderText & "," & DataGridView1.Columns(2).HeaderText & "," & DataGridView1.Columns(3).HeaderText & "," & DataGridView1.Columns(5).HeaderText & "," & DataGridView1.Columns(6).HeaderText)
             For I = 0 To DataGridView1.RowCount - 1
                 ' Commas are stripped from the amount cells so thousands separators do not split a
                 ' cell; for example, 1,250.00 is written as 1250.00.
-                sr.WriteLine(DataGridView1.Rows(I).Cells(0).Value & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(1).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(2).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(3).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(5).Value.ToString.Replace(",", "") & "," & DataGridView1.Rows(I).Cells(6).Value)
+                sr.WriteLine(CsvField(DataGridView1.Rows(I).Cells(0).Value & "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(1).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(2).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(3).Value.ToString.Replace(",", "") & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & DataGridView1.Rows(I).Cells(5).Value.ToString.Replace(",", "") & "," & CsvField(DataGridView1.Rows(I).Cells(6).Value & ""))
             Next
             sr.WriteLine("")
             ' Totals drop commas for the same reason as the line items.
@@ -352,13 +357,15 @@ DeObj:
             sr.WriteLine(LblBalanceTitle.Text & "," & TheDataSet.Tables("S").Rows(0)("CurrenceTitle").ToString & LblBalance.Text.Replace(",", ""))
             sr.WriteLine("")
 
-            sr.WriteLine(LblNoteTitle.Text & "," & TxtNote.Text)
+            sr.WriteLine(LblNoteTitle.Text & "," & CsvField(TxtNote.Text))
             sr.WriteLine("")
             sr.WriteLine(My.Resources.FormTitle.String62)
             sr.Close()
             MsgBox(My.Resources.MsgBoxGeneral.StrExportFile, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String27 & "RD_SF_SCV" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
     End Sub
@@ -395,11 +402,11 @@ DeObj:
         Dim p As Object
         ' Above 96 DPI, every direct child of the form gets a 6.5 point font in the form's
         ' typeface. The form's own Font is left unchanged, so this test passes again on each later
-        ' paint.
+        ' paint, and only a control without the font gets it.
         If e.Graphics.DpiX > 96 Then
             If Me.Font.Size >= 7 Then
                 For Each p In Controls
-                    p.Font = New Font(Me.Font.Name, 6.5)
+                    If p.Font.Size <> 6.5 Then p.Font = New Font(Me.Font.Name, 6.5)
                 Next
             End If
         End If

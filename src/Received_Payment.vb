@@ -46,8 +46,8 @@ Public Class Received_Payment
         DataGridView1.Rows(0).Cells("Account").Value = Account
         DataGridView1.Rows(0).Cells("ReceExp").Tag = Received.LblSubTotal.Tag
         ' The grid shows and totals the Value, but Button3 copies the Tag to the payment form, so
-        ' this row shows the balance while passing on the subtotal.
-        DataGridView1.Rows(0).Cells("ReceExp").Value = CheckNegative(CDec(Received.LblBalance.Tag))
+        ' both are set from the subtotal.
+        DataGridView1.Rows(0).Cells("ReceExp").Value = CheckNegative(CDec(Received.LblSubTotal.Tag))
         DataGridView1.Rows(0).Cells("Memo").Value = ""
 
         LblTruly.Tag = Received.LblSubTotal.Tag
@@ -193,7 +193,7 @@ Public Class Received_Payment
             Dim o As Object
             ' Only direct children get the 6.5 pt font.
             For Each o In Me.Controls
-                o.Font = New Font(Me.Font.Name, 6.5)
+                If o.Font.Size <> 6.5 Then o.Font = New Font(Me.Font.Name, 6.5)
             Next
         End If
     End Sub

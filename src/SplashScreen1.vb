@@ -268,7 +268,10 @@ Public NotInheritable Class SplashScreen1
                             IO.File.Exists(SearchLocation + "\mta2.mta") AndAlso _
                              IO.File.Exists(SearchLocation + "\mta3.mta") AndAlso _
                               IO.File.Exists(SearchLocation + "\mta4.mta") AndAlso _
-                               IO.File.Exists(SearchLocation + "\mta5.mta") Then
+                               IO.File.Exists(SearchLocation + "\mta5.mta") AndAlso _
+                                IO.File.Exists(SearchLocation + "\mta6.mta") AndAlso _
+                                 IO.File.Exists(SearchLocation + "\mta7.mta") AndAlso _
+                                  IO.File.Exists(SearchLocation + "\mta8.mta") Then
 
                             IO.File.Copy(SearchLocation + "\mta1.mta", Application.StartupPath & "\RentalGuyA.mta", True)
                             IO.File.Copy(SearchLocation + "\mta2.mta", Application.StartupPath & "\RentalGuyC.mta", True)
@@ -389,7 +392,7 @@ Public NotInheritable Class SplashScreen1
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each ctlTmp As Object In Me.Controls
                 '2.设置相应控件的Font为合适的字号
-                ctlTmp.Font = New Font(Me.Font.Name, 6.5!)
+                If ctlTmp.Font.Size <> 6.5 Then ctlTmp.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

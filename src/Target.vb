@@ -110,6 +110,7 @@ Public Class Target
                 GetPeople()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "TT_BULB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message") ': Cannot update the data to Table
+                Exit Sub
             Finally
                 strConn.Close()
                 cmd.Dispose()
@@ -165,6 +166,7 @@ Public Class Target
                 GetPeople()
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "TT_BULB" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message") ': Cannot update the data to Table
+                Exit Sub
             Finally
                 strConn.Close()
                 cmd.Dispose()
@@ -332,7 +334,7 @@ Public Class Target
                     If MsgBox(AllMsg, MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Ok Then
                         '------------ delete row 
                         Dim cmd As New OleDbCommand("Delete from P where Peop_Id=@Peop_Id", strConn)
-                        cmd.Parameters.Add(New OleDbParameter("@Peop_Id", (SqlDbType.VarChar)))
+                        cmd.Parameters.Add(New OleDbParameter("@Peop_Id", (OleDbType.VarChar)))
                         Dim SelectedRowId() As String = SelectRowId.Split(";")
                         Dim SelectedRowName() As String = CheckUsedName.Split(vbCrLf)
                         Try
@@ -382,7 +384,7 @@ Public Class Target
         ' its font.
         If e.Graphics.DpiX > 96 AndAlso Me.Font.Size >= 7 Then
             For Each c In Me.Controls
-                c.Font = New Font(Me.Font.Name, 6.5!)
+                If c.Font.Size <> 6.5 Then c.Font = New Font(Me.Font.Name, 6.5!)
             Next
         End If
     End Sub

@@ -210,6 +210,41 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' In Received, a water line booked as an expense through Add_ReceivedMetter, read from 10
+    ''' to 15, keeps 10 as its last reading when Edit opens it again and Save closes it unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub EditingAnExpenseMeterLineKeepsItsLastReading()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddHouse("Elm Court")
+        Dim Last As Decimal
+        Modal(Sub() App.Forms.MDI_Main.AddMenu_Receive.PerformClick(),
+              Sub(Form)
+                  Dim Receipt As Received = Form
+                  Receipt.CombFrom.SelectedIndex = Receipt.CombFrom.FindStringExact("Others")
+                  Modal(Sub() Receipt.ButAddNew.PerformClick(),
+                        Sub(Line)
+                            App.Forms.Add_Received.CombPurpose.Text = "Water Charge"
+                            App.Forms.Add_Received.RadioExpend.Checked = True
+                            Modal(Sub() Made.Click(App.Forms.Add_Received.TxtMetter),
+                                  Sub(Meter)
+                                      App.Forms.Add_ReceivedMetter.TxtLast.Text = "10"
+                                      App.Forms.Add_ReceivedMetter.TxtNewest.Text = "15"
+                                      App.Forms.Add_ReceivedMetter.TxtMetterUnit.Text = "2"
+                                      App.Forms.Add_ReceivedMetter.SaveBut.PerformClick()
+                                  End Sub)
+                            App.Forms.Add_Received.SaveBut.PerformClick()
+                        End Sub)
+                  Receipt.DataGridView1.Rows(0).Selected = True
+                  Modal(Sub() Receipt.ButEdit.PerformClick(), Sub(Line) App.Forms.Add_Received.SaveBut.PerformClick())
+                  Last = CDec(Receipt.DataGridView1.Rows(0).Cells("MetterLast").Value)
+                  Receipt.ButCancel.PerformClick()
+              End Sub)
+        Assert.Equal(10D, Last)
+    End Sub
+
+    ''' <summary>
     ''' View > Receive lists every receipt of the month with its totals; the item filter's Search
     ''' keeps those with that item, Unclear those not fully paid; View > Payment list lists the
     ''' payments.
@@ -268,6 +303,25 @@ Public Class MoneyTests
         Assert.Single(Modal(Sub() List().ContextDeleteMenuItem.PerformClick(), Result:=DialogResult.Yes))
         Assert.Equal(0, TheDataSet.Tables("Tran").Rows.Count)
         Assert.Equal(0, List().DGV_Up.RowCount)
+    End Sub
+
+    ''' <summary>
+    ''' A transfer opened from View > Account transfer and saved under another number keeps that
+    ''' number.
+    ''' </summary>
+    <Fact>
+    Public Sub RenumbersATransfer()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddAccount("Bank")
+        NewTransfer("50")
+        App.Forms.MDI_Main.ViewMenu_AccounTransfer.PerformClick()
+        Dim Boxes = OpenFromList(0, Sub(Form)
+                                        CType(Form, AccountTransfer).TxtId.Text = "AT000009"
+                                        CType(Form, AccountTransfer).SaveBut.PerformClick()
+                                    End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal("AT000009", TheDataSet.Tables("Tran").Rows.Cast(Of DataRow)().Single()("Tran_Id"))
     End Sub
 
     ''' <summary>Edit > Payment opens PaymentType; its Add opens Add_PaymentType, which saves a deletable method, then listed.</summary>
@@ -376,6 +430,43 @@ Public Class MoneyTests
         Dim Line As DataRow = TheDataSet.Tables("ITemplateD").Rows.Cast(Of DataRow)().Single()
         Assert.Equal({Template("UBfield_01"), "PP_ManageFee", "120"}, {Line("UBfield_01"), Line("UBfield_03"), CDec(Line("UBfield_08")).ToString("0")})
         Assert.Single(TheDataSet.Tables("Rec").Rows)
+    End Sub
+
+    ''' <summary>
+    ''' A repeating invoice opened from View > Auto invoice: in Setting_Template, unticking Repeat
+    ''' and declining to delete the template keeps the repeat on, so the receipt saved then keeps
+    ''' its template.
+    ''' </summary>
+    <Fact>
+    Public Sub KeepsTheRepeatingInvoiceWhenItsDeleteIsDeclined()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddHouse("Elm Court")
+        NewReceipt("Management Fee", "120", Extra:=Sub(Receipt) Modal(Sub() Receipt.ButTemplate.PerformClick(),
+                                                                          Sub(Form)
+                                                                              CType(Form, Setting_Template).CheckRepeat.Checked = True
+                                                                              CType(Form, Setting_Template).SaveBut.PerformClick()
+                                                                          End Sub))
+        App.Forms.MDI_Main.ViewMenu_AutoInvoice.PerformClick()
+        Dim List As DataGridControlAutoInvoice = Made.View(Of DataGridControlAutoInvoice)()
+        Dim Boxes As New List(Of String)
+        Modal(Sub() PropertyTests.DoubleClick(List.DGV_NonRental, 0),
+              Sub(Form)
+                  If TypeOf Form Is Received Then
+                      Modal(Sub() CType(Form, Received).ButTemplate.PerformClick(),
+                            Sub(Repeat)
+                                CType(Repeat, Setting_Template).CheckRepeat.Checked = False
+                                Boxes.AddRange(Modal(Sub() CType(Repeat, Setting_Template).SaveBut.PerformClick(), Result:=DialogResult.No))
+                                CType(Repeat, Setting_Template).CancelBut.PerformClick()
+                            End Sub)
+                      CType(Form, Received).ButSave.PerformClick()
+                  Else
+                      CType(Form, MessagePrint).CancelBut.PerformClick()
+                  End If
+              End Sub, DialogResult.Yes)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.StrTemplateYN2}, Boxes)
+        Assert.Equal(2, TheDataSet.Tables("Rec").Rows.Count)
+        Assert.Single(TheDataSet.Tables("ITemplate").Rows)
     End Sub
 
     ''' <summary>

@@ -134,6 +134,28 @@ Public Class SystemTests
         Assert.Equal({"Elm House"}, Houses())
     End Sub
 
+    ''' <summary>
+    ''' File > Restore from a folder holding only mta1 to mta5 is refused with its message, and the
+    ''' data files stay as they were.
+    ''' </summary>
+    <Fact>
+    Public Sub RestoreRefusesAFolderWithoutAllEightFiles()
+        If Child.InParent(Me) Then Return
+        Dim Saved As String = NoBackups()
+        App.Main()
+        For i As Integer = 1 To 5
+            File.Copy(Child.Beside(DataFiles(i - 1) & ".mta"), Path.Combine(Saved, "mta" & i & ".mta"))
+        Next
+        MoneyTests.AddHouse("Oak House")
+        Dim Data As Byte()() = DataFiles.Select(Function(Name) File.ReadAllBytes(Child.Beside(Name & ".mta"))).ToArray()
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String34}, Made.Answer(Sub() App.Main().FileMenu_Restore.PerformClick(), Sub(Open)
+                                                                                                                                 CType(Open, Restore).LblPath.Text = Saved
+                                                                                                                                 CType(Open, Restore).Button4.PerformClick()
+                                                                                                                                 CType(Open, Restore).Button1.PerformClick()
+                                                                                                                             End Sub).Texts)
+        Assert.Equal(Data, DataFiles.Select(Function(Name) File.ReadAllBytes(Child.Beside(Name & ".mta"))))
+    End Sub
+
     ''' <summary>Adds Elm House, then repairs the databases.</summary>
     Public Shared Sub AddHouseAndRepair()
         App.Main()
@@ -241,19 +263,38 @@ Public Class SystemTests
         Assert.Equal(New Object() {"mail.example.com", 587, True, "ann", "ann@example.com", 5}, {S("SMTPServer"), CInt(S("SmtpPort")), S("SSLYn"), S("UserName"), S("EmailAddressFrom"), CInt(S("Timeout"))})
     End Sub
 
+    ''' <summary>Help > Import from RentalMate with the file Name beside the program.</summary>
+    Private Shared Function RentalMateImport(ByVal Name As String) As Dialogs
+        Return Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
+                                                                                            Dim Mate As RentalMateTransfer = Open
+                                                                                            Mate.TxtBackupPath.Text = Child.Beside(Name)
+                                                                                            Mate.ButGo.PerformClick()
+                                                                                            Mate.CancelBut.PerformClick()
+                                                                                        End Sub)
+    End Function
+
     ''' <summary>
     ''' Help > Import from RentalMate with a file that is not there says so and imports nothing.
     ''' </summary>
     <Fact>
     Public Sub RentalMateImportRefusesAMissingFile()
         If Child.InParent(Me) Then Return
-        Dim Boxes As Dialogs = Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
-                                                                                                           Dim Mate As RentalMateTransfer = Open
-                                                                                                           Mate.TxtBackupPath.Text = Child.Beside("Missing.mdb")
-                                                                                                           Mate.ButGo.PerformClick()
-                                                                                                           Mate.CancelBut.PerformClick()
-                                                                                                       End Sub)
+        Dim Boxes As Dialogs = RentalMateImport("Missing.mdb")
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String43}, Boxes.Texts)
+        GetHouse()
+        Assert.Equal(0, TheDataSet.Tables("H").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Help > Import from RentalMate with a file that is not a RentalMate database says the
+    ''' transfer failed and imports nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub RentalMateImportReportsAFileItCannotRead()
+        If Child.InParent(Me) Then Return
+        File.WriteAllText(Child.Beside("NotRentalMate.mdb"), "not a database")
+        Dim Boxes As Dialogs = RentalMateImport("NotRentalMate.mdb")
+        Assert.StartsWith(TalroNex.My.Resources.MsgBoxGeneral.String11, Boxes.Texts.Single())
         GetHouse()
         Assert.Equal(0, TheDataSet.Tables("H").Rows.Count)
     End Sub
