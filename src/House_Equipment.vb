@@ -400,9 +400,7 @@ Public Class House_Equipment
             Newheight = 100
             Newwidth = OnePictue.Width * (Newheight / OnePictue.Height)
         End If
-        Dim ImageF = Image.FromFile(OriganPath)
-        Dim bitMap1 As New Bitmap(ImageF, Newwidth, Newheight)
-        ImageF.Dispose()
+        Dim bitMap1 As New Bitmap(OnePictue, Newwidth, Newheight)
         OnePictue.Dispose()
         bitMap1.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         bitMap1.Dispose()

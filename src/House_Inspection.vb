@@ -775,9 +775,7 @@ Public Class House_Inspection
             NewHeight = 100
             NewWidth = CInt(TheBitmap.Width * (100 / TheBitmap.Height))
         End If
-        Dim ImageF = Image.FromFile(OriganPath)
-        NewBitmap = New Bitmap(ImageF, NewWidth, NewHeight)
-        ImageF.Dispose()
+        NewBitmap = New Bitmap(TheBitmap, NewWidth, NewHeight)
         TheBitmap.Dispose()
         NewBitmap.Save(TargetPath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         NewBitmap.Dispose()

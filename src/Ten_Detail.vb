@@ -405,9 +405,7 @@ Public Class Ten_Detail
             NewHeight = 200
             NewWidth = ImageO.Width * (200 / ImageO.Height)
         End If
-        Dim ImageF = System.Drawing.Image.FromFile(OriganPath)
-        Residuting = New System.Drawing.Bitmap(ImageF, NewWidth, NewHeight)
-        ImageF.Dispose()
+        Residuting = New System.Drawing.Bitmap(ImageO, NewWidth, NewHeight)
         ImageO.Dispose()
 
 
