@@ -195,17 +195,9 @@ Public Class AccountTransfer
             cmdA.ExecuteNonQuery()
 
             'save new Id
-            Dim AllStartData() As String = Nothing
-            Try
-                AllStartData = System.IO.File.ReadAllLines(Application.StartupPath & "\AN.mta")
-            Catch
-            Finally
-                If AllStartData Is Nothing OrElse AllStartData.Length < 2 Then ReDim Preserve AllStartData(1)
-                ' The second line of AN.mta keeps the last id used. CleanDataRow reads it back to
-                ' offer the next id.
-                AllStartData(1) = TxtId.Text
-                System.IO.File.WriteAllLines(Application.StartupPath & "\AN.mta", AllStartData)
-            End Try
+            ' The second line of AN.mta keeps the last id used. CleanDataRow reads it back to offer
+            ' the next id.
+            SaveLastId(1, TxtId.Text)
 
             getTransfer()
             Return True

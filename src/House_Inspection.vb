@@ -528,17 +528,9 @@ Public Class House_Inspection
                 strConnI.Open()
                 ACommand.ExecuteNonQuery()
 
-                Dim TheFile() As String = Nothing
-                Try
-                    ' The saved number is written back to the third line of AN.mta, so CleanForm
-                    ' proposes the next number from it.
-                    TheFile = IO.File.ReadAllLines(Application.StartupPath + "\AN.mta")
-                Catch
-                Finally
-                    If TheFile Is Nothing OrElse TheFile.Length < 3 Then ReDim Preserve TheFile(2)
-                    TheFile(2) = TxtId.Text
-                    IO.File.WriteAllLines(Application.StartupPath + "\AN.mta", TheFile)
-                End Try
+                ' The saved number is written back to the third line of AN.mta, so CleanForm
+                ' proposes the next number from it.
+                SaveLastId(2, TxtId.Text)
 
                 Return True
             Catch Ex As Exception

@@ -105,19 +105,9 @@ Public Class MessageReceived
                 End Try
             Next I
             Try
-                Dim lines As String() = Nothing
-                Try
-                    lines = System.IO.File.ReadAllLines(Application.StartupPath & "\AN.mta")
-                Catch
-                Finally
-                    ' Only the first line is replaced with the last receipt id. Any other lines
-                    ' are written back unchanged.
-                    If lines Is Nothing OrElse lines.Length = 0 Then
-                        lines = New String() {TheInvoiceId}
-                    End If
-                    lines(0) = TheInvoiceId
-                    System.IO.File.WriteAllLines(Application.StartupPath & "\AN.mta", lines)
-                End Try
+                ' Only the first line is replaced with the last receipt id. Any other lines are
+                ' written back unchanged.
+                SaveLastId(0, TheInvoiceId)
             Catch ex As Exception
                 MsgBox(My.Resources.MsgBoxGeneral.String31 & "MR_YBClick_TII" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
             End Try

@@ -879,6 +879,21 @@ Module ModuleFunction
         Return TheDay
     End Function
 
+    ''' <summary>
+    ''' Writes Id as line Index of AN.mta and keeps its other lines. A missing or short file gets
+    ''' empty lines up to Index.
+    ''' </summary>
+    Public Sub SaveLastId(ByVal Index As Integer, ByVal Id As String)
+        Dim Lines() As String = Nothing
+        Try
+            Lines = System.IO.File.ReadAllLines(Application.StartupPath & "\AN.mta")
+        Catch
+        End Try
+        If Lines Is Nothing OrElse Lines.Length <= Index Then ReDim Preserve Lines(Index)
+        Lines(Index) = Id
+        System.IO.File.WriteAllLines(Application.StartupPath & "\AN.mta", Lines)
+    End Sub
+
     ' A field holding a comma is quoted, with inner quotes doubled, so it stays one CSV cell.
     Public Function CsvField(ByVal s As String) As String
         If s.Contains(",") Then Return """" + s.Replace("""", """""") + """"

@@ -184,19 +184,9 @@ Partial Public Class Received
         DBCommand_AddNewRecExp.Parameters.Add(New OleDbParameter("@TaxIncluded", IIf(RBexdluding.Checked, "1", "")))
         Try
             DBCommand_AddNewRecExp.ExecuteNonQuery()
-            Dim contents As String() = Nothing
-            Try
-                contents = File.ReadAllLines(Application.StartupPath & "\AN.mta") '讀取txt為陣列
-            Catch exRead As Exception
-            End Try
             ' Only the first line of AN.mta is replaced with the receipt id. Any further lines
             ' are written back unchanged.
-            If contents Is Nothing OrElse contents.Length = 0 Then
-                contents = New String() {TxtId.Text}
-            Else
-                contents(0) = TxtId.Text
-            End If
-            File.WriteAllLines(Application.StartupPath & "\AN.mta", contents) '將陣列寫入檔案中
+            SaveLastId(0, TxtId.Text)
             Return True
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "RP_AND_RE" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
