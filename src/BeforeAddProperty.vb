@@ -117,7 +117,6 @@ Public Class BeforeAddProperty
         InsCMD2.Parameters.Add(New OleDb.OleDbParameter("@Peop_Id", "L" + IdinMe))
         InsCMD2.Parameters.Add(New OleDb.OleDbParameter("@Peop_Name", TxtLandlord.Text))
         Dim Tran As OleDb.OleDbTransaction = Nothing
-        Dim Saved As Boolean = False
         Try
             strConn.Open()
             Tran = strConn.BeginTransaction()
@@ -137,7 +136,7 @@ Public Class BeforeAddProperty
             ' and the tables reloaded.
             If UnitNumber.Value = 0 Then
                 Tran.Commit()
-                Saved = True
+                Tran = Nothing
                 Return True
             End If
             '----------Insert Room into Database---------
@@ -174,7 +173,7 @@ Public Class BeforeAddProperty
             Next
             CheckRDV.Dispose()
             Tran.Commit()
-            Saved = True
+            Tran = Nothing
             Return True
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 + "BAP_ANDR1" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
@@ -182,12 +181,8 @@ Public Class BeforeAddProperty
         Finally
             ' Runs on both success and failure, so the house, room and people tables are reloaded
             ' either way.
-            If Tran IsNot Nothing AndAlso Not Saved Then
-                Try
-                    Tran.Rollback()
-                Catch
-                End Try
-            End If
+            ' A transaction still open here was not committed: its writes are undone.
+            If Tran IsNot Nothing Then Tran.Rollback()
             strConn.Close()
             InsCMD.Dispose()
             InsCMD1.Dispose()

@@ -66,9 +66,6 @@ Public Class Settlement
                     Newcommand_NP.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String31 + "SM_BSC" + vbNewLine + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-                    strConn.Close()
-                    strConnA.Close()
-                    strConnP.Close()
                     Backup.CancelBut.Enabled = True
                     Exit Sub
                 Finally
@@ -106,9 +103,6 @@ Public Class Settlement
                     Newcomm61.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox(My.Resources.MsgBoxGeneral.String31 + "SM_BSC" + vbNewLine + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
-                    strConn.Close()
-                    strConnA.Close()
-                    strConnP.Close()
                     Backup.CancelBut.Enabled = True
                     Exit Sub
                 End Try
@@ -651,11 +645,11 @@ Public Class Settlement
                 ' caller code runs afterwards.
                 MsgBox(My.Resources.MsgBoxGeneral.String76, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                 End
-            Catch
+            Finally
+                ' Whatever ends the close early, the three shared connections are closed again.
                 strConn.Close()
                 strConnA.Close()
                 strConnP.Close()
-                Throw
             End Try
         End If '01
     End Sub
@@ -681,7 +675,7 @@ Public Class Settlement
         If (e.Graphics.DpiX > 96) Then
             If Me.Font.Size >= 7.0F Then '显示字体大于7时才缩小显示
                 ' Only direct children of the form get the smaller font. Label9 inside Panel1
-                ' keeps its own. This runs on every paint.
+                ' keeps its own. This runs on every paint and sets only a font that is missing.
                 For Each ctl As Object In Me.Controls
                     If ctl.Font.Size <> 6.5 Then ctl.Font = New Font(Me.Font.Name, 6.5F)
                 Next
