@@ -61,8 +61,6 @@ Partial Public Class HistoryJournal
 
             DebitSubTotle = 0
             CreditSubTotle = 0
-            DebitTotle = 0
-            CreditTotle = 0
 
             For i = 0 To TheDataView_H.Count - 1
                 DebitTotle = 0

@@ -100,21 +100,21 @@ Partial Public Class HistoryJournal
                     TheWriter.WriteLine(IIf(TheDataView_H.Count > 0, TheDataView_H(0).Item("House_Name").ToString & " - " & TheDataView_R(R).Item("Room_Name").ToString, TheDataView_R(R).Item("Room_Name").ToString))
 
                     If TheDataView_H.Count > 0 Then
-                    TheWriter.WriteLine(My.Resources.FormTitle.String7 & ": " & TheDataView_H(0).Item("House_Address").ToString)
+                        TheWriter.WriteLine(My.Resources.FormTitle.String7 & ": " & TheDataView_H(0).Item("House_Address").ToString)
 
-                    TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0).Item("MG_Id").ToString & "'"
+                        TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0).Item("MG_Id").ToString & "'"
 
-                    If TheDataView_MG.Count > 0 AndAlso TheDataView_MG(0).Item("MG_Name").ToString <> "" Then
-                        TheWriter.WriteLine(My.Resources.FormTitle.String53 & ": " & TheDataView_MG(0).Item("MG_Name").ToString)
-                        TheWriter.WriteLine("")
-                    End If
+                        If TheDataView_MG.Count > 0 AndAlso TheDataView_MG(0).Item("MG_Name").ToString <> "" Then
+                            TheWriter.WriteLine(My.Resources.FormTitle.String53 & ": " & TheDataView_MG(0).Item("MG_Name").ToString)
+                            TheWriter.WriteLine("")
+                        End If
 
-                    TheDataView_MGComp.RowFilter = "UBfield_01='" & TheDataView_H(0).Item("MG_Id").ToString & "'"
+                        TheDataView_MGComp.RowFilter = "UBfield_01='" & TheDataView_H(0).Item("MG_Id").ToString & "'"
 
-                    If TheDataView_MGComp.Count > 0 AndAlso TheDataView_MGComp(0).Item("UBfield_02").ToString <> "" Then
-                        TheWriter.WriteLine(Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0).Item("UBfield_02").ToString)
-                        TheWriter.WriteLine("")
-                    End If
+                        If TheDataView_MGComp.Count > 0 AndAlso TheDataView_MGComp(0).Item("UBfield_02").ToString <> "" Then
+                            TheWriter.WriteLine(Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0).Item("UBfield_02").ToString)
+                            TheWriter.WriteLine("")
+                        End If
 
                     End If
 

@@ -222,7 +222,6 @@ Partial Public Class HistoryJournal
                 TotalExpAmountV = 0
                 RecTotal = 0
                 ExpTotal = 0
-                TotalBalanceV = 0
 
                 TheDataView_PP.RowFilter = ""
                 TheDataView_PP.Sort = "PP_Id"

@@ -104,23 +104,23 @@ Partial Public Class HistoryJournal
                 TheBodyString += "<br />"
 
                 If TheDataView_H.Count > 0 Then
-                TheBodyString += My.Resources.FormTitle.String7 & ": " & TheDataView_H(0)("House_Address").ToString & "<br />"
+                    TheBodyString += My.Resources.FormTitle.String7 & ": " & TheDataView_H(0)("House_Address").ToString & "<br />"
 
-                TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0)("MG_Id").ToString & "'"
-                If TheDataView_MG.Count > 0 Then
-                    If TheDataView_MG(0)("MG_Name").ToString <> "" Then
-                        TheBodyString += My.Resources.FormTitle.String53 & ": " & TheDataView_MG(0)("MG_Name").ToString & "<br />"
+                    TheDataView_MG.RowFilter = "MG_Id='" & TheDataView_H(0)("MG_Id").ToString & "'"
+                    If TheDataView_MG.Count > 0 Then
+                        If TheDataView_MG(0)("MG_Name").ToString <> "" Then
+                            TheBodyString += My.Resources.FormTitle.String53 & ": " & TheDataView_MG(0)("MG_Name").ToString & "<br />"
+                        End If
                     End If
-                End If
 
-                ' The company row is matched by its UBfield_01 holding the manager's MG_Id, and
-                ' UBfield_02 is what is shown as the company name.
-                TheDataView_MGComp.RowFilter = "UBfield_01='" & TheDataView_H(0)("MG_Id").ToString & "'"
-                If TheDataView_MGComp.Count > 0 Then
-                    If TheDataView_MGComp(0)("UBfield_02").ToString <> "" Then
-                        TheBodyString += Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0)("UBfield_02").ToString & "<br />"
+                    ' The company row is matched by its UBfield_01 holding the manager's MG_Id, and
+                    ' UBfield_02 is what is shown as the company name.
+                    TheDataView_MGComp.RowFilter = "UBfield_01='" & TheDataView_H(0)("MG_Id").ToString & "'"
+                    If TheDataView_MGComp.Count > 0 Then
+                        If TheDataView_MGComp(0)("UBfield_02").ToString <> "" Then
+                            TheBodyString += Manager.LblCompanyName.Text & ": " & TheDataView_MGComp(0)("UBfield_02").ToString & "<br />"
+                        End If
                     End If
-                End If
                 End If
 
                 ' The three account-type categories are left out here so they never enter the
