@@ -271,7 +271,7 @@ Public Class PaymentType
                         ' all of them.
                         Find = work.Find(DataGridView1.SelectedRows(i).Cells("How_Id").Value)
                         If Find > -1 Then
-                            If AllHRClosed(work.FindRows(DataGridView1.SelectedRows(i).Cells("How_Id").Value)) Then
+                            If Array.TrueForAll(work.FindRows(DataGridView1.SelectedRows(i).Cells("How_Id").Value), Function(r) CBool(r("HR_CloseYN"))) Then
                                 HW_IdCloseYn &= DataGridView1.SelectedRows(i).Cells("How_Id").Value & ";"
                                 HW_NameCloseYn &= DataGridView1.SelectedRows(i).Cells("How_Name").Value & vbCrLf
                             Else
@@ -378,11 +378,4 @@ Public Class PaymentType
         End If
 
     End Sub
-
-    Private Function AllHRClosed(ByVal rows() As DataRowView) As Boolean
-        For Each r As DataRowView In rows
-            If Not CBool(r.Item("HR_CloseYN")) Then Return False
-        Next
-        Return True
-    End Function
 End Class
