@@ -269,7 +269,7 @@ Partial Public Class HistoryJournal
                             End If
 
                             ' One row is written per tax type, even when both sums are zero.
-                            csvfile.WriteLine(TheDataView_Tax.Item(j).Item("Tax_Name").ToString & "," & CheckNegativeWithCurrence(mTimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(mTimesExpended).Replace(",", ""))
+                            csvfile.WriteLine(CsvField(TheDataView_Tax.Item(j).Item("Tax_Name").ToString) & "," & CheckNegativeWithCurrence(mTimesReceived).Replace(",", "") & "," & CheckNegativeWithCurrence(mTimesExpended).Replace(",", ""))
 
                             SubReceived += mTimesReceived
                             SubExpended += mTimesExpended

@@ -727,7 +727,7 @@ Partial Public Class ReceivAble
                 sw = New StreamWriter(FileNameStr, False, System.Text.Encoding.UTF8)
                 sw.WriteLine(MDI_Main.ViewMenu_ReceivAble.Text)
                 sw.WriteLine(Received.LblDateTitle.Text & ":," & Format(Today, TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString))
-                sw.WriteLine(LblTarget.Text & ":," & ListBox1.SelectedItem)
+                sw.WriteLine(LblTarget.Text & ":," & CsvField(ListBox1.SelectedItem & ""))
                 If TIndex > -1 Then
                     sw.WriteLine(My.Resources.FormTitle.String23 & ":," & TV.Item(TIndex).Item("Ten_Tel").ToString)
                     sw.WriteLine("Email:," & TV.Item(TIndex).Item("Ten_Email").ToString)
@@ -746,7 +746,7 @@ Partial Public Class ReceivAble
                     For i As Integer = 0 To DataGridView1.RowCount - 1
 
                         If CBool((DataGridView1.Rows(i).Cells("CheckPrint").Value)) Then
-                            sw.WriteLine(Format(DataGridView1.Rows(i).Cells("TheDate").Value, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & "," & DataGridView1.Rows(i).Cells("PropertyArea").Value & "," & DataGridView1.Rows(i).Cells("TheReference").Value & "," & CheckNegativeWithCurrence(DataGridView1.Rows(i).Cells("Amount").Value).Replace(",", "") & "," & DataGridView1.Rows(i).Cells("Memo").Value)
+                            sw.WriteLine(Format(DataGridView1.Rows(i).Cells("TheDate").Value, IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & "," & CsvField(DataGridView1.Rows(i).Cells("PropertyArea").Value & "") & "," & CsvField(DataGridView1.Rows(i).Cells("TheReference").Value & "") & "," & CheckNegativeWithCurrence(DataGridView1.Rows(i).Cells("Amount").Value).Replace(",", "") & "," & CsvField(DataGridView1.Rows(i).Cells("Memo").Value & ""))
                         End If
                     Next
                 End If
