@@ -55,11 +55,7 @@ Public Class ReportTests
                                           End Sub
         MoneyTests.NewReceipt("Management Fee", "120", Pay:=False, Extra:=Sub(Receipt) MoneyTests.Modal(Sub() Made.Click(Receipt.TxtTruly), PayInTwo))
         Assert.Equal(2, TheDataSet.Tables("RecP").Select("Rec_Id='Rec000001'").Length)
-        Made.Answer(Sub() App.Main().ReportMenu_10.PerformClick(), Sub(Open)
-                                                                      Dim Report As HistoryJournal = Open
-                                                                      Report.ButSearch.PerformClick()
-                                                                      Report.CancelBut.PerformClick()
-                                                                  End Sub)
+        SearchedReport(App.Main().ReportMenu_10)
         Assert.Equal(2, TheDataSet.Tables("RecP").Select("Rec_Id='Rec000001'").Length)
     End Sub
 
