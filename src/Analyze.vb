@@ -635,9 +635,9 @@ Public Class Analyze
         RulerNameLeftOriginal = 0
 
         If RulerNameLeft <> 0 AndAlso TheMin <> 0 Then
-            ' This counts how many whole steps fit below zero. Integer division truncates toward
-            ' zero, so the next check adds one more step when TheMin is not an exact multiple.
-            RulerNameLeftOriginal = TheMin \ CDec(RulerNameLeft)
+            ' This counts how many whole steps fit below zero. Fix truncates toward zero, so the
+            ' next check adds one more step when TheMin is not an exact multiple.
+            RulerNameLeftOriginal = Fix(TheMin / CDec(RulerNameLeft))
 
         End If
 

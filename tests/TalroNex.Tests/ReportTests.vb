@@ -99,6 +99,20 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>
+    ''' Analyze > Income, searched, charts a day whose only entry is an expense of 3.00, on a scale
+    ''' that steps by 0.30 below zero.
+    ''' </summary>
+    <Fact>
+    Public Sub ProfitChartDrawsASmallLoss()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Elm Court")
+        MoneyTests.NewReceipt("Management Fee", "3", Expense:=True)
+        App.Main().AnalyzeMenu_Income.PerformClick()
+        Made.View(Of Analyze)().ButSearch.PerformClick()
+    End Sub
+
+    ''' <summary>
     ''' With no year-end close made, Report > Income Statement says no settled period was found and
     ''' opens no window, leaving none behind; Report > Income and Expense Summary then opens.
     ''' </summary>
