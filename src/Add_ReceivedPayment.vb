@@ -52,6 +52,7 @@ Public Class Add_ReceivedPayment
         Dim Er As String = ""
 
         If CombAccount.SelectedIndex < 0 Then Er = My.Resources.MsgBoxGeneral.String77 & vbCrLf & vbCrLf
+        If CombHow.SelectedIndex < 0 Then Er &= My.Resources.MsgBoxGeneral.String115 & vbCrLf & vbCrLf
 
         If Er = "" Then
             ' A new row is appended, and SelectRow is pointed at it so the writes below fill that

@@ -662,5 +662,11 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend Shared ReadOnly Property String115() As String
+            Get
+                Return ResourceManager.GetString("String115", resourceCulture)
+            End Get
+        End Property
+        
     End Class
 End Namespace
