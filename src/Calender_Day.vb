@@ -190,8 +190,9 @@ Public Class Calender_Day
 
 
         ' Second pass for the following day, writing into the NextDay column. The filter and the
-        ' stepping are repeated with the new day string.
+        ' stepping are repeated with the new day string and its reminder lead.
         TheDayString = Format(DateTimePicker1.Value.AddDays(1), "yyyy\/MM\/dd")
+        LeadDayString = Format(ReminderLeadBack(DateTimePicker1.Value.AddDays(1).Date), "yyyy\/MM\/dd")
         LblTheNextDay.Text = Format(DateTimePicker1.Value.AddDays(1), IIf(TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString = "yyyy/MM/dd", "yyyy\/MM\/dd", TheDataSet.Tables("S").Rows(0).Item("Dateformat").ToString)) & " - " & WeekdayName(Weekday(DateTimePicker1.Value.AddDays(1), FirstDayOfWeek.Sunday), False, FirstDayOfWeek.Sunday)
         ReDim NextDayItemNumber(0)
         ItemNumber = 0
@@ -229,7 +230,6 @@ Public Class Calender_Day
                     TNumber = 0
                     Do
 
-                        ' Unlike the selected-day pass, no Reminday term is added here.
                         Select Case CInt(ThedataView.Item(i).Item("CE_Unit"))
                             Case 0
                                 Thetime = startDay.AddDays(CInt(ThedataView.Item(i).Item("CE_Number")) * TNumber)
@@ -243,11 +243,11 @@ Public Class Calender_Day
                                 Thetime = startDay.AddMonths(CInt(ThedataView.Item(i).Item("CE_Number")) * 6 * TNumber)
                         End Select
                         TNumber += 1
-                    Loop Until Format(Thetime, "yyyy\/MM\/dd") >= TheDayString
+                    Loop Until Format(Thetime, "yyyy\/MM\/dd") >= LeadDayString
                     Dim CheckYN As Boolean = True
 
 
-                    If Format(Thetime, "yyyy\/MM\/dd") = TheDayString Then
+                    If Format(Thetime, "yyyy\/MM\/dd") = LeadDayString Then
                         Select Case CInt(ThedataView.Item(i).Item("CE_Unit"))
                             Case 2, 3, 4
                                 If Thetime.Day = startDay.Day Then

@@ -113,6 +113,16 @@ Public Class CalendarTests
         Assert.Equal(0, TheDataSet.Tables("CE").Rows.Count)
     End Sub
 
+    ''' <summary>A tenant whose lease, starting today, is saved with its rent reminder, every Unit (0 days, 2 months).</summary>
+    Private Shared Sub LeaseWithReminder(Optional ByVal Unit As Integer = 0)
+        Made.Tenant()
+        TenantTests.EditLease(TheDataSet.Tables("T").Rows(0)("Ten_Id"), 0, Sub(Open)
+                                                                              CType(Open, Rental_Detail).CombUnit.SelectedIndex = Unit
+                                                                              CType(Open, Rental_Detail).CheckRemine.Checked = True
+                                                                              CType(Open, Rental_Detail).SaveBut.PerformClick()
+                                                                          End Sub)
+    End Sub
+
     ''' <summary>
     ''' A lease saved with its rent reminder puts the reminder in the day view, titled with the
     ''' tenant and the reminder text of S; the day view refuses to delete it.
@@ -120,15 +130,33 @@ Public Class CalendarTests
     <Fact>
     Public Sub LeaseReminderShowsInTheDayViewAndIsKept()
         If Child.InParent(Me) Then Return
-        Made.Tenant()
-        TenantTests.EditLease(TheDataSet.Tables("T").Rows(0)("Ten_Id"), 0, Sub(Open)
-                                                                              CType(Open, Rental_Detail).CheckRemine.Checked = True
-                                                                              CType(Open, Rental_Detail).SaveBut.PerformClick()
-                                                                          End Sub)
+        LeaseWithReminder()
         Dim Day As Calender_Day = DayView()
         Assert.Equal({"Ann Lee Rent due"}, Titles(Day, "SelectDay"))
         Choose(Day, 0)
         Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String24}, New Dialogs().Answer(Sub() Day.ButDelete.PerformClick()).Texts)
         Assert.Equal(1, TheDataSet.Tables("CE").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' With Settings > Normal's reminder set one day ahead, the day view shows a monthly rent
+    ''' reminder starting today beside tomorrow and not beside today, in both of its columns.
+    ''' </summary>
+    <Fact>
+    Public Sub DayViewShowsAReminderByItsLeadInBothColumns()
+        If Child.InParent(Me) Then Return
+        LeaseWithReminder(2)
+        Made.Answer(Sub() App.Main().SettingsMenu_Normal.PerformClick(), Sub(Open)
+                                                                             Dim General As Setting_General = Open
+                                                                             General.ComboWhen.SelectedIndex = 1
+                                                                             General.CombUnit.SelectedIndex = 0
+                                                                             General.NumericUpDown1.Value = 1
+                                                                             General.SaveBut.PerformClick()
+                                                                         End Sub)
+        Dim Day As Calender_Day = DayView()
+        Assert.Empty(Titles(Day, "SelectDay"))
+        Assert.Equal({"Ann Lee Rent due"}, Titles(Day, "NextDay"))
+        Day.DateTimePicker1.Value = Today.AddDays(1)
+        Assert.Equal({"Ann Lee Rent due"}, Titles(Day, "SelectDay"))
     End Sub
 End Class
