@@ -110,6 +110,10 @@ Public Class ManagerList
                     .Cells("MG_DeleteYN").Value = dtv(index).Item("MG_DeleteYN")
                     .Cells("MG_Sort").Value = dtv(index).Item("MG_Sort")
                 End With
+                ' Adding raised the other managers' MG_Sort by one, so their cells are read again.
+                For i As Integer = 1 To DataGridView1.Rows.Count - 1
+                    DataGridView1.Rows(i).Cells("MG_Sort").Value = dtv(dtv.Find(DataGridView1.Rows(i).Cells("MG_Id").Value)).Item("MG_Sort")
+                Next
                 DataGridView1.ClearSelection()
                 DataGridView1.Rows(0).Selected = True
             End If
@@ -266,7 +270,10 @@ Public Class ManagerList
                 MGSortCMD.Dispose()
             End Try
             ' The grid row is moved by hand rather than reloading, which keeps the current
-            ' selection.
+            ' selection. Its MG_Sort cell and the one above are swapped as in MG.
+            Dim SelectSort As Object = DataGridView1.Rows(SelectIndex).Cells("MG_Sort").Value
+            DataGridView1.Rows(SelectIndex).Cells("MG_Sort").Value = DataGridView1.Rows(SelectIndex - 1).Cells("MG_Sort").Value
+            DataGridView1.Rows(SelectIndex - 1).Cells("MG_Sort").Value = SelectSort
             Dim SelectRow As DataGridViewRow = DataGridView1.SelectedRows(0)
             DataGridView1.Rows.Remove(SelectRow)
             DataGridView1.Rows.Insert(SelectIndex - 1, SelectRow)
@@ -309,6 +316,9 @@ Public Class ManagerList
             MGSortCMD.Dispose()
         End Try
 
+        Dim SelectSort As Object = DataGridView1.Rows(SelectIndex).Cells("MG_Sort").Value
+        DataGridView1.Rows(SelectIndex).Cells("MG_Sort").Value = DataGridView1.Rows(SelectIndex + 1).Cells("MG_Sort").Value
+        DataGridView1.Rows(SelectIndex + 1).Cells("MG_Sort").Value = SelectSort
         Dim SelectRow As DataGridViewRow = DataGridView1.SelectedRows(0)
         DataGridView1.Rows.Remove(SelectRow)
         DataGridView1.Rows.Insert(SelectIndex + 1, SelectRow)

@@ -178,6 +178,28 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' In ManagerList, Up on the first manager right after adding another, and in the list opened
+    ''' again Up and then Down, leave the managers in the order shown, with sorts 0 and 1.
+    ''' </summary>
+    <Fact>
+    Public Sub MovingManagersKeepsTheirOrder()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        Dim Move As Action(Of String()) = Sub(Buttons)
+                                              Dim Grid As DataGridView = App.Forms.ManagerList.DataGridView1
+                                              Grid.ClearSelection() : Grid.Rows(1).Selected = True
+                                              For Each Name As String In Buttons
+                                                  CType(Control(App.Forms.ManagerList, Name), Button).PerformClick()
+                                              Next
+                                          End Sub
+        Dim Sorts As Func(Of Object()) = Function() {TheDataSet.Tables("MG").Select("MG_Id='0000000000'").Single()("MG_Sort"), TheDataSet.Tables("MG").Select("MG_Name='Ann Lee'").Single()("MG_Sort")}
+        Assert.Empty(AddToList(App.Forms.MDI_Main.SettingsMenu_Manager, "CancelBut", "Ann Lee", Check:=Sub(List) Move({"ButUp"}), AddButton:="ButAdd", NameBox:="TxtMangeName"))
+        Assert.Equal({0, 1}, Sorts())
+        Assert.Empty(InList(App.Forms.MDI_Main.SettingsMenu_Manager, Sub(List) Move({"ButUp", "ButDown"}), "CancelBut"))
+        Assert.Equal({0, 1}, Sorts())
+    End Sub
+
+    ''' <summary>
     ''' View > Receive lists the receipts; a double-click opens one in Received, Next moves to the
     ''' next one, whose edited note is saved; opened again, Delete removes it with its lines and
     ''' payments after CheckforDeleteReceived's OK.
