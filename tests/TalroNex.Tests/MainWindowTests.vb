@@ -40,6 +40,24 @@ Public Class MainWindowTests
         Assert.Equal("House_Detail", ActiveFormName)
     End Sub
 
+    ''' <summary>
+    ''' With the tenants chosen as the home page in Settings > General before the trial's OK, the
+    ''' main window opens on the tenant tab with the tenant tree's root selected.
+    ''' </summary>
+    <Fact>
+    Public Sub OpensOnTheTenantsWhenTheyAreTheHomePage()
+        If Child.InParent(Me) Then Return
+        App.Forms.SplashScreen1.Show()
+        MoneyTests.Modal(Sub() App.Forms.Setting_General.ShowDialog(),
+                         Sub(Open)
+                             App.Forms.Setting_General.CombHomepage.SelectedIndex = 3
+                             App.Forms.Setting_General.SaveBut.PerformClick()
+                         End Sub)
+        Dim Main As MDI_Main = App.Main()
+        Assert.Same(Main.TabTenant, Main.TabControl1.SelectedTab)
+        Assert.Same(Main.TreeView3.Nodes(0), Main.TreeView3.SelectedNode)
+    End Sub
+
     ''' <summary>Timer1's tick writes today's date and the time into the status bar.</summary>
     <Fact>
     Public Sub ClockTickWritesTheTime()
