@@ -23,8 +23,9 @@ Public Class House_Inspection
     Dim H(), MGId() As String
     ''' <summary>
     ''' One row per area, in list order. Column 0 is the area name. Each further column is one item
-    ''' encoded as "Name;Fixed;Command;Perfect;Good;Damage;Broken". Grid row r of DataGridView1 is
-    ''' column r+1 of the selected area's row.
+    ''' encoded as "Name;Fixed;Command;Perfect;Good;Damage;Broken", with any ";" inside Name and
+    ''' Command kept as vbNullChar until decoded. Grid row r of DataGridView1 is column r+1 of the
+    ''' selected area's row.
     ''' </summary>
     Public HA_Table_Name As New DataTable
     ''' <summary>
@@ -177,8 +178,8 @@ Public Class House_Inspection
                             ' The field order must match PutDataInDataGridView and AddNewDetail: 0
                             ' name, 1 Fixed (grid MaintainYN), 2 comment, 3 Perfect, 4 Good, 5
                             ' Damage, 6 Broken.
-                            HA_Table_Name.Rows(ih)(iz + 1) = FindRowItem.Item(iz)("Item_Name").ToString + ";" + FindRowItem.Item(iz)("Item_Fixed").ToString + ";" +
-                                                   FindRowItem.Item(iz)("Item_Command").ToString + ";" + FindRowItem.Item(iz)("Item_Perfect").ToString + ";" +
+                            HA_Table_Name.Rows(ih)(iz + 1) = FindRowItem.Item(iz)("Item_Name").ToString.Replace(";", vbNullChar) + ";" + FindRowItem.Item(iz)("Item_Fixed").ToString + ";" +
+                                                   FindRowItem.Item(iz)("Item_Command").ToString.Replace(";", vbNullChar) + ";" + FindRowItem.Item(iz)("Item_Perfect").ToString + ";" +
                                                    FindRowItem.Item(iz)("Item_Good").ToString + ";" + FindRowItem.Item(iz)("Item_Damage").ToString + ";" +
                                                    FindRowItem.Item(iz)("Item_Broken").ToString
                         Next
@@ -365,7 +366,7 @@ Public Class House_Inspection
             End If
             ' A new item starts with all flags false and an empty comment, in the encoded field
             ' order.
-            HA_Table_Name.Rows(ListBox1.SelectedIndex)(DataGridView1.Rows.Count) = Add_PaymentType.UpdateId + ";false;;false;false;false;false"
+            HA_Table_Name.Rows(ListBox1.SelectedIndex)(DataGridView1.Rows.Count) = Add_PaymentType.UpdateId.Replace(";", vbNullChar) + ";false;;false;false;false;false"
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(0).Value = Add_PaymentType.UpdateId
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(1).Value = False
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(2).Value = False
@@ -397,9 +398,9 @@ Public Class House_Inspection
             If Add_PaymentType.UpdateId <> "" Then
                 ' Boolean cell values concatenate as "True" or "False", which CBool reads back
                 ' when the string is decoded.
-                HA_Table_Name.Rows(ListBox1.SelectedIndex)(DataGridView1.SelectedRows(0).Index + 1) = Add_PaymentType.UpdateId + ";" &
+                HA_Table_Name.Rows(ListBox1.SelectedIndex)(DataGridView1.SelectedRows(0).Index + 1) = Add_PaymentType.UpdateId.Replace(";", vbNullChar) + ";" &
                                                   DataGridView1.SelectedRows(0).Cells("MaintainYN").Value & ";" &
-                                                  DataGridView1.SelectedRows(0).Cells("Command").Value & ";" &
+                                                  Replace(DataGridView1.SelectedRows(0).Cells("Command").Value, ";", vbNullChar) & ";" &
                                                   DataGridView1.SelectedRows(0).Cells("Perfect").Value & ";" &
                                                   DataGridView1.SelectedRows(0).Cells("Good").Value & ";" &
                                                   DataGridView1.SelectedRows(0).Cells("Damage").Value & ";" &
@@ -422,9 +423,9 @@ Public Class House_Inspection
         If e.RowIndex >= 0 Then
             ' The grid is only a view. Each finished edit re-encodes the whole row into
             ' HA_Table_Name, otherwise ticks would be lost on the next area switch or save.
-            HA_Table_Name.Rows(ListBox1.SelectedIndex)(e.RowIndex + 1) = DataGridView1.Rows(e.RowIndex).Cells("Check_Title").Value & ";" &
+            HA_Table_Name.Rows(ListBox1.SelectedIndex)(e.RowIndex + 1) = Replace(DataGridView1.Rows(e.RowIndex).Cells("Check_Title").Value, ";", vbNullChar) & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("MaintainYN").Value & ";" &
-                                                                        DataGridView1.Rows(e.RowIndex).Cells("Command").Value & ";" &
+                                                                        Replace(DataGridView1.Rows(e.RowIndex).Cells("Command").Value, ";", vbNullChar) & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("Perfect").Value & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("Good").Value & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("Damage").Value & ";" &
@@ -439,9 +440,9 @@ Public Class House_Inspection
                 Add_HouseInspectionCommand.Txtmemo.Text = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
                 Add_HouseInspectionCommand.Tag = e.RowIndex
                 Add_HouseInspectionCommand.ShowDialog()
-                HA_Table_Name.Rows(ListBox1.SelectedIndex)(e.RowIndex + 1) = DataGridView1.Rows(e.RowIndex).Cells("Check_Title").Value & ";" &
+                HA_Table_Name.Rows(ListBox1.SelectedIndex)(e.RowIndex + 1) = Replace(DataGridView1.Rows(e.RowIndex).Cells("Check_Title").Value, ";", vbNullChar) & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("MaintainYN").Value & ";" &
-                                                                        DataGridView1.Rows(e.RowIndex).Cells("Command").Value & ";" &
+                                                                        Replace(DataGridView1.Rows(e.RowIndex).Cells("Command").Value, ";", vbNullChar) & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("Perfect").Value & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("Good").Value & ";" &
                                                                         DataGridView1.Rows(e.RowIndex).Cells("Damage").Value & ";" &
@@ -713,7 +714,7 @@ Public Class House_Inspection
                             If DataPart(0) <> "" Then
                                 IDAIACom.Parameters("@Area_Id").Value = TxtId.Text & "-" & iy
                                 IDAIACom.Parameters("@Item_Id").Value = iz.ToString
-                                IDAIACom.Parameters("@Item_Name").Value = DataPart(0)
+                                IDAIACom.Parameters("@Item_Name").Value = DataPart(0).Replace(vbNullChar, ";")
                                 ' Indexes follow the encoded field order. Fixed is field 1 even
                                 ' though it comes late in the INSERT.
                                 IDAIACom.Parameters("@Item_Perfect").Value = CBool(DataPart(3))
@@ -721,7 +722,7 @@ Public Class House_Inspection
                                 IDAIACom.Parameters("@Item_Damage").Value = CBool(DataPart(5))
                                 IDAIACom.Parameters("@Item_Broken").Value = CBool(DataPart(6))
                                 IDAIACom.Parameters("@Item_Fixed").Value = CBool(DataPart(1))
-                                IDAIACom.Parameters("@Item_Command").Value = DataPart(2)
+                                IDAIACom.Parameters("@Item_Command").Value = DataPart(2).Replace(vbNullChar, ";")
                                 IDAIACom.Parameters("@Item_Order").Value = iz
                                 IDAIACom.ExecuteNonQuery()
                             End If
@@ -862,9 +863,9 @@ Public Class House_Inspection
                 Next
                 If DataGridView1.RowCount > 0 Then
                     For i As Integer = 0 To DataGridView1.RowCount - 1
-                        HA_Table_Name.Rows(ListBox1.SelectedIndex)(i + 1) = DataGridView1.Rows(i).Cells("Check_Title").Value & ";" &
+                        HA_Table_Name.Rows(ListBox1.SelectedIndex)(i + 1) = Replace(DataGridView1.Rows(i).Cells("Check_Title").Value, ";", vbNullChar) & ";" &
                                                                                    DataGridView1.Rows(i).Cells("MaintainYN").Value & ";" &
-                                                                                   DataGridView1.Rows(i).Cells("Command").Value & ";" &
+                                                                                   Replace(DataGridView1.Rows(i).Cells("Command").Value, ";", vbNullChar) & ";" &
                                                                                    DataGridView1.Rows(i).Cells("Perfect").Value & ";" &
                                                                                    DataGridView1.Rows(i).Cells("Good").Value & ";" &
                                                                                    DataGridView1.Rows(i).Cells("Damage").Value & ";" &
@@ -916,13 +917,13 @@ Public Class House_Inspection
     Private Sub PutDataInDataGridView(ByVal RowIndex As Integer)
         Try
             Dim DataPart() As String = HA_Table_Name.Rows(ListBox1.SelectedIndex)(RowIndex + 1).Split(";")
-            DataGridView1.Rows(RowIndex).Cells("Check_Title").Value = DataPart(0)
+            DataGridView1.Rows(RowIndex).Cells("Check_Title").Value = DataPart(0).Replace(vbNullChar, ";")
             DataGridView1.Rows(RowIndex).Cells("Perfect").Value = CBool(DataPart(3))
             DataGridView1.Rows(RowIndex).Cells("Good").Value = CBool(DataPart(4))
             DataGridView1.Rows(RowIndex).Cells("Damage").Value = CBool(DataPart(5))
             DataGridView1.Rows(RowIndex).Cells("Broken").Value = CBool(DataPart(6))
             DataGridView1.Rows(RowIndex).Cells("MaintainYN").Value = CBool(DataPart(1))
-            DataGridView1.Rows(RowIndex).Cells("Command").Value = DataPart(2)
+            DataGridView1.Rows(RowIndex).Cells("Command").Value = DataPart(2).Replace(vbNullChar, ";")
         Catch ex As Exception
         End Try
     End Sub
@@ -1292,6 +1293,7 @@ Public Class House_Inspection
                     ' deletion.
                     If HA_Table_Name.Rows(CurrentAreaIndex)(CurrentColBack).GetType.Name <> "DBNull" OrElse HA_Table_Name.Rows(CurrentAreaIndex)(CurrentColBack).ToString <> "" Then
                         DataPart = HA_Table_Name.Rows(CurrentAreaIndex)(CurrentColBack).ToString.Split(";")
+                        DataPart(0) = DataPart(0).Replace(vbNullChar, ";")
                         If PrintEmptySheet Then
                             '1.Header
                             TopMargin = 200
@@ -1351,6 +1353,7 @@ Public Class House_Inspection
                             TopMargin = 600
                             ' RowInt carries over from the area name and from earlier comments in
                             ' the same area, so a comment box is never shorter than those.
+                            DataPart(2) = DataPart(2).Replace(vbNullChar, ";")
                             Do
                                 ColDimInfo = New SizeF(e.MarginBounds.Width - 600, TheFont.GetHeight(e.Graphics) * RowInt)
                                 g.MeasureString(DataPart(2), TheFont, ColDimInfo, TheFormat, CurrentLength, CurrentColTotal)

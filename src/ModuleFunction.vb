@@ -457,7 +457,7 @@ Module ModuleFunction
                     If HIAI0.Count > 0 Then
                         For j As Integer = 0 To (HIAI0.Count - 1)
                             If (j + 1) >= House_Inspection.HA_Table_Name.Columns.Count Then House_Inspection.HA_Table_Name.Columns.Add()
-                            House_Inspection.HA_Table_Name.Rows.Item(i).Item(j + 1) = HIAI0.Item(j).Item("Item_Name").ToString & ";" & "false;;false;false;false;false"
+                            House_Inspection.HA_Table_Name.Rows.Item(i).Item(j + 1) = HIAI0.Item(j).Item("Item_Name").ToString.Replace(";", vbNullChar) & ";" & "false;;false;false;false;false"
                         Next
                     End If
                 Next

@@ -390,6 +390,43 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' A semicolon in an item's name (Add_PaymentType) or comment (Add_HouseInspectionCommand) is
+    ''' part of the text: the inspection saves those items as typed, and opens with them again.
+    ''' </summary>
+    <Fact>
+    Public Sub SavesInspectionItemsWithSemicolons()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Oak House")
+        Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
+                    Sub(Open)
+                        Select Case True
+                            Case TypeOf Open Is Add_PaymentType
+                                CType(Open, Add_PaymentType).TxtName.Text = "Door; frame"
+                                CType(Open, Add_PaymentType).SaveBut.PerformClick()
+                            Case TypeOf Open Is Add_HouseInspectionCommand
+                                CType(Open, Add_HouseInspectionCommand).Txtmemo.Text = "Tap; washer"
+                                CType(Open, Add_HouseInspectionCommand).SaveBut.PerformClick()
+                            Case Else
+                                Dim Inspection As House_Inspection = Open
+                                Inspection.TxtPerson.Text = "Lee"
+                                Inspection.ButAddDataGrid.PerformClick()
+                                GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Inspection.DataGridView1, {New DataGridViewCellEventArgs(6, 1)})
+                                Inspection.SaveBut.PerformClick()
+                                Inspection.CancelBut.PerformClick()
+                        End Select
+                    End Sub)
+        Assert.Equal({"Walls", "Floor Tap; washer", "Door; frame"}, TheDataSet.Tables("HIAI").Select("Area_Id='HI000001-0'", "Item_Order").Select(Function(Row) (Row("Item_Name") & " " & Row("Item_Command")).Trim()))
+        App.Main().ViewMenu_Checkup.PerformClick()
+        Dim Items As String() = {}
+        MoneyTests.OpenFromList(0, Sub(Open)
+                                       Items = CType(Open, House_Inspection).DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(Row) CStr(Row.Cells("Check_Title").Value & " " & Row.Cells("Command").Value).Trim()).ToArray()
+                                       CType(Open, House_Inspection).CancelBut.PerformClick()
+                                   End Sub)
+        Assert.Equal({"Walls", "Floor Tap; washer", "Door; frame"}, Items)
+    End Sub
+
+    ''' <summary>
     ''' A second start on the same files and trial token, as the first start left them, still
     ''' counts down (30 days left) and starts the main window's trial timer, without the activation
     ''' window.
