@@ -657,8 +657,10 @@ Public Class House_Inspection
                     Try
                         ' The previous save's thumbnails are removed. A file error is reported but
                         ' does not stop the save. Thumbnails are recreated below from the source
-                        ' paths.
-                        System.IO.File.Delete(PicPath + "\" + Dviewnow.Item(i)("Pic_Name").ToString)
+                        ' paths, so one still listed whose source file is gone is kept.
+                        If File.Exists(Dviewnow.Item(i)("Pic_Path").ToString) OrElse HA_Table_Pic.Select("Column1='" + Dviewnow.Item(i)("Pic_Name").ToString + "'").Length = 0 Then
+                            System.IO.File.Delete(PicPath + "\" + Dviewnow.Item(i)("Pic_Name").ToString)
+                        End If
                     Catch ex As Exception
                         MsgBox(My.Resources.MsgBoxGeneral.String31 + "HI_UDR2" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
                     End Try

@@ -427,6 +427,36 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' An inspection's photo whose file has gone since keeps its stored thumbnail when the
+    ''' inspection is edited and saved, and still shows when it is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub KeepsAnInspectionPhotoWhoseFileHasGone()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Oak House")
+        Dim Scan As String = "", Rows As Integer
+        Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
+                    Sub(Open)
+                        If TypeOf Open IsNot House_Inspection Then Scan = PropertyTests.Picture(Open) : Return
+                        Dim Inspection As House_Inspection = Open
+                        Inspection.TxtPerson.Text = "Lee"
+                        Inspection.TabControl1.SelectedTab = Inspection.TabPage2
+                        Inspection.ButAddPicture.PerformClick()
+                        Inspection.SaveBut.PerformClick()
+                        Inspection.CancelBut.PerformClick()
+                    End Sub)
+        File.Delete(Scan)
+        App.Main().ViewMenu_Checkup.PerformClick()
+        MoneyTests.OpenFromList(0, Sub(Open) CType(Open, House_Inspection).SaveBut.PerformClick())
+        MoneyTests.OpenFromList(0, Sub(Open)
+                                       Rows = CType(Open, House_Inspection).DataGridView2.RowCount
+                                       CType(Open, House_Inspection).CancelBut.PerformClick()
+                                   End Sub)
+        Assert.Equal(1, Rows)
+    End Sub
+
+    ''' <summary>
     ''' A second start on the same files and trial token, as the first start left them, still
     ''' counts down (30 days left) and starts the main window's trial timer, without the activation
     ''' window.
