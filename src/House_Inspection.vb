@@ -1056,12 +1056,17 @@ Public Class House_Inspection
     Private Sub ButMinPicture_Click(sender As Object, e As EventArgs) Handles ButMinPicture.Click
         If DataGridView2.SelectedCells.Count > 0 Then
             If MsgBox(My.Resources.MsgBoxGeneral.String48, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "ALVERO RentalGuy Message") = MsgBoxResult.Yes Then
+                ' Once accepted, Delete only marks a row, so the flat indexes of the other
+                ' selected cells stay valid until AcceptChanges drops the marked rows. An empty
+                ' trailing cell has no row.
+                HA_Table_Pic.AcceptChanges()
                 For i As Integer = 0 To DataGridView2.SelectedCells.Count - 1
                     ' Converts the grid cell to its HA_Table_Pic row through the flat index row *
                     ' ColumnCount + col.
                     Dim TheInt As Long = DataGridView2.SelectedCells(i).RowIndex * DataGridView2.Columns.Count + DataGridView2.SelectedCells(i).ColumnIndex
-                    HA_Table_Pic.Rows.RemoveAt(TheInt)
+                    If TheInt < HA_Table_Pic.Rows.Count Then HA_Table_Pic.Rows(TheInt).Delete()
                 Next
+                HA_Table_Pic.AcceptChanges()
                 FillinPicture()
             End If
         Else

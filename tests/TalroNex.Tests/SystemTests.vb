@@ -457,6 +457,39 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' Of the photos c, b and a (the newest first), removing the first two, selected with an empty
+    ''' cell after them, leaves a.
+    ''' </summary>
+    <Fact>
+    Public Sub RemovesTheSelectedInspectionPhotos()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Oak House")
+        Dim Names As String() = {"a.png", "b.png", "c.png"}, Left As String() = {}
+        For Each Name As String In Names
+            Using Image As New Drawing.Bitmap(60, 40)
+                Image.Save(Child.Beside(Name), Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Next
+        Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
+                    Sub(Open)
+                        Dim Inspection As House_Inspection = Open
+                        Inspection.TabControl1.SelectedTab = Inspection.TabPage2
+                        For Each Name As String In Names
+                            Made.Answer(Sub() Inspection.ButAddPicture.PerformClick(), Sub(Dialog) Made.FileDialog(Dialog, Child.Beside(Name)))
+                        Next
+                        Inspection.DataGridView2.ClearSelection()
+                        Inspection.DataGridView2(0, 0).Selected = True
+                        Inspection.DataGridView2(1, 0).Selected = True
+                        Inspection.DataGridView2(4, 0).Selected = True
+                        Inspection.ButMinPicture.PerformClick()
+                        Left = Inspection.DataGridView2.Rows.Cast(Of DataGridViewRow)().SelectMany(Function(Row) Row.Cells.Cast(Of DataGridViewCell)()).Where(Function(Cell) Cell.Value IsNot Nothing).Select(Function(Cell) Cell.ToolTipText).ToArray()
+                        Inspection.CancelBut.PerformClick()
+                    End Sub)
+        Assert.Equal({"a.png"}, Left)
+    End Sub
+
+    ''' <summary>
     ''' A second start on the same files and trial token, as the first start left them, still
     ''' counts down (30 days left) and starts the main window's trial timer, without the activation
     ''' window.
