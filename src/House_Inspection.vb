@@ -563,7 +563,7 @@ Public Class House_Inspection
             If TxtId.Text.Trim <> UpdateId Then
                 Dim DuRow As New DataView(TheDataSet.Tables("HI"))
                 DuRow.RowFilter = "HI_Id='" + TxtId.Text + "'"
-                If DuRow.Count > 1 Then
+                If DuRow.Count > 0 Then
                     ErrString += My.Resources.MsgBoxGeneral.String64 + vbCrLf + vbCrLf
                 End If
                 DuRow.Dispose()
@@ -595,6 +595,8 @@ Public Class House_Inspection
                 getHouseIspection_Item()
                 getHouseIspection_Picture()
             End Try
+        Else
+            MsgBox(ErrString, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
         End If
         Return False
     End Function

@@ -490,6 +490,34 @@ Public Class SystemTests
     End Sub
 
     ''' <summary>
+    ''' Editing an inspection's number to that of another inspection is refused with the message
+    ''' that the number is in use, and both keep their numbers.
+    ''' </summary>
+    <Fact>
+    Public Sub RefusesTheNumberOfAnotherInspection()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        MoneyTests.AddHouse("Oak House")
+        Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
+                    Sub(Open)
+                        For Each Person As String In {"Lee", "Kim"}
+                            CType(Open, House_Inspection).TxtPerson.Text = Person
+                            CType(Open, House_Inspection).SaveBut.PerformClick()
+                        Next
+                        CType(Open, House_Inspection).CancelBut.PerformClick()
+                    End Sub)
+        App.Main().ViewMenu_Checkup.PerformClick()
+        Dim Second As Integer = Made.View(Of DataGridControl)().DGV_Up.Rows.Cast(Of DataGridViewRow)().Single(Function(Row) Row.Cells(0).Value = "HI000002").Index
+        Dim Boxes As List(Of String) = MoneyTests.OpenFromList(Second, Sub(Open)
+                                                                            CType(Open, House_Inspection).TxtId.Text = "HI000001"
+                                                                            CType(Open, House_Inspection).SaveBut.PerformClick()
+                                                                            CType(Open, House_Inspection).CancelBut.PerformClick()
+                                                                        End Sub)
+        Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String64 & vbCrLf & vbCrLf}, Boxes)
+        Assert.Equal({"HI000001 Lee", "HI000002 Kim"}, TheDataSet.Tables("HI").Select("", "HI_Id").Select(Function(Row) Row("HI_Id") & " " & Row("CheckPerson")))
+    End Sub
+
+    ''' <summary>
     ''' A second start on the same files and trial token, as the first start left them, still
     ''' counts down (30 days left) and starts the main window's trial timer, without the activation
     ''' window.
