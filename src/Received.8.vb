@@ -63,9 +63,20 @@ Partial Public Class Received
         CommandTaxPP.Parameters.Add(New OleDbParameter("@Tax_Id", OleDbType.Char))
         CommandTaxPP.Parameters.Add(New OleDbParameter("@PP_Id", OleDbType.Char))
 
-        ' The statements run one at a time with no Transaction set on any command. A failure part
-        ' way through leaves the deletes and inserts that already ran in place.
+        ' The commands on strConnA run in one transaction, so a failure part way through undoes
+        ' the delete and the inserts that already ran, and the stored detail rows are kept. The
+        ' PP tax and the balance updates go through strConn, outside it.
+        Dim DetailTran As OleDbTransaction = Nothing
         Try
+            DetailTran = strConnA.BeginTransaction()
+            CommandDel.Transaction = DetailTran
+            CommandInsert.Transaction = DetailTran
+            command2.Transaction = DetailTran
+            command21.Transaction = DetailTran
+            CommandW.Transaction = DetailTran
+            CommandE.Transaction = DetailTran
+            CommandG.Transaction = DetailTran
+            CommandO.Transaction = DetailTran
             CommandDel.ExecuteNonQuery()
 
             If DataGridView1.Rows.Count > 0 Then
@@ -94,7 +105,7 @@ Partial Public Class Received
                     CommandInsert.Parameters("@RD_To").Value = DataGridView1.Rows(i).Cells("Perior_To").Value
 
                     ' CDec throws on a blank or non-numeric meter cell, which sends the whole save
-                    ' to the Catch after the earlier rows were inserted.
+                    ' to the Catch, where the earlier inserts are undone with the delete.
                     CommandInsert.Parameters("@RD_Metter").Value = CDec(DataGridView1.Rows(i).Cells("Metter").Value)
                     CommandInsert.Parameters("@RD_MetterUnit").Value = CDec(DataGridView1.Rows(i).Cells("MetterUnit").Value)
                     CommandInsert.Parameters("@RD_MetterLast").Value = CDec(DataGridView1.Rows(i).Cells("MetterLast").Value)
@@ -231,10 +242,13 @@ Partial Public Class Received
                 End If
             End If
             ' When the grid is empty, only the delete runs. No HR, T or P balance is touched.
+            DetailTran.Commit()
+            DetailTran = Nothing
             Return True
 
 
         Catch ex As Exception
+            If DetailTran IsNot Nothing Then DetailTran.Rollback()
             ' "RP_RED" in the message marks the failure as coming from RecExpDetail rather than
             ' PaymentDetail.
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "RP_RED" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")

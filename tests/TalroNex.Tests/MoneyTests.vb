@@ -267,6 +267,28 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' A receipt opened again whose save fails part way through its lines, on a meter reading
+    ''' that is not a number, reports the error and keeps the line it had.
+    ''' </summary>
+    <Fact>
+    Public Sub AFailedSaveKeepsTheReceiptsLines()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddHouse("Elm Court")
+        NewReceipt("Management Fee", "120")
+        App.Forms.MDI_Main.ViewMenu_Receive.PerformClick()
+        Dim Boxes As List(Of String) = Nothing
+        OpenFromList(0, Sub(Form)
+                            Dim Receipt As Received = Form
+                            Receipt.DataGridView1.Rows(0).Cells("Metter").Value = ""
+                            Boxes = Modal(Sub() Receipt.ButSave.PerformClick())
+                            Receipt.ButCancel.PerformClick()
+                        End Sub)
+        Assert.Contains("RP_RED", Boxes.Single())
+        Assert.Equal({"PP_ManageFee"}, Sql("RentalGuyA.mta", "select PP_Id from RecD where Rec_Id='Rec000001'"))
+    End Sub
+
+    ''' <summary>
     ''' View > Receive lists every receipt of the month with its totals; the item filter's Search
     ''' keeps those with that item, Unclear those not fully paid; View > Payment list lists the
     ''' payments.
