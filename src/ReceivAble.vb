@@ -935,9 +935,9 @@ Partial Public Class ReceivAble
             ' Saves the memo text to RA.mta in the program folder, which FillinListbox reads back
             ' on the next refill.
             File.WriteAllText(Application.StartupPath & "/RA.mta", TextBox1.Text)
-        Catch ex As Exception
-        Finally
             MsgBox(My.Resources.MsgBoxGeneral.String33, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
+        Catch ex As Exception
+            MsgBox(My.Resources.MsgBoxGeneral.String31 & "RA_Memo" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
         End Try
 
     End Sub

@@ -289,6 +289,25 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' The reminder list's memo Save, when RA.mta cannot be written, reports the error and not
+    ''' that the memo was saved.
+    ''' </summary>
+    <Fact>
+    Public Sub AReminderMemoThatCannotBeWrittenIsNotReportedSaved()
+        If Child.InParent(Me) Then Return
+        App.Main().ViewMenu_ReceivAble.PerformClick()
+        Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
+        File.Delete(Child.Beside("RA.mta"))
+        Directory.CreateDirectory(Child.Beside("RA.mta"))
+        Try
+            Reminder.TextBox1.Text = "Call Ann on Monday"
+            Assert.StartsWith(TalroNex.My.Resources.MsgBoxGeneral.String31, Modal(Sub() Reminder.Button1.PerformClick()).Single())
+        Finally
+            Directory.Delete(Child.Beside("RA.mta"))
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' View > Receive lists every receipt of the month with its totals; the item filter's Search
     ''' keeps those with that item, Unclear those not fully paid; View > Payment list lists the
     ''' payments.
