@@ -47,13 +47,13 @@ Public Class Setting_Backup
             UpdateSCommand.ExecuteNonQuery()
             Me.SaveBut.Tag = True
             Close()
+            MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal Or MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "SBK_BC" & vbNewLine & ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.ApplicationModal Or MsgBoxStyle.OkOnly, "ALVERO RentalGuy Message")
         Finally
             UpdateSCommand.Dispose()
             strConn.Close()
             Getsystem()
-            MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.OkOnly Or MsgBoxStyle.ApplicationModal Or MsgBoxStyle.Information, "ALVERO RentalGuy Message")
         End Try
 
     End Sub

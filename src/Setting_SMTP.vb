@@ -62,6 +62,7 @@ Public Class Setting_SMTP
             CmdUpdateSql.ExecuteNonQuery()
             SaveBut.Tag = True
             Me.Close()
+            MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 
         Catch ex As Exception
             MsgBox(My.Resources.MsgBoxGeneral.String31 & "SSMTP_BC" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "ALVERO RentalGuy Message")
@@ -69,8 +70,6 @@ Public Class Setting_SMTP
             CmdUpdateSql.Dispose()
             strConn.Close()
             Getsystem()
-
-            MsgBox(My.Resources.MsgBoxGeneral.String49, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
 
         End Try
 

@@ -263,6 +263,29 @@ Public Class SystemTests
         Assert.Equal(New Object() {"mail.example.com", 587, True, "ann", "ann@example.com", 5}, {S("SMTPServer"), CInt(S("SmtpPort")), S("SSLYn"), S("UserName"), S("EmailAddressFrom"), CInt(S("Timeout"))})
     End Sub
 
+    ''' <summary>
+    ''' When the database connection cannot be opened, as it is open already, the Save of Backup's
+    ''' automatic settings and of Settings > SMTP reports the error and not that the settings were
+    ''' saved.
+    ''' </summary>
+    <Fact>
+    Public Sub SettingsThatCannotBeSavedAreNotReportedSaved()
+        If Child.InParent(Me) Then Return
+        NoBackups()
+        App.Main()
+        Dim Failed As Action(Of Form) = Sub(Open)
+                                            If TypeOf Open Is Backup Then CType(Open, Backup).Button1.PerformClick() : Open.Close() : Return
+                                            strConn.Open()
+                                            MoneyTests.Control(Open, "SaveBut").PerformClick()
+                                            MoneyTests.Control(Open, "CancelBut").PerformClick()
+                                        End Sub
+        For Each Item As ToolStripItem In {App.Main().FileMenu_Backup, App.Main().SettingsMenu_SMTP}
+            Dim Boxes As Dialogs = Made.Answer(Sub() Item.PerformClick(), Failed)
+            Assert.StartsWith(TalroNex.My.Resources.MsgBoxGeneral.String31, Boxes.Texts(0))
+            Assert.DoesNotContain(TalroNex.My.Resources.MsgBoxGeneral.String49, Boxes.Texts)
+        Next
+    End Sub
+
     ''' <summary>Help > Import from RentalMate with the file Name beside the program.</summary>
     Private Shared Function RentalMateImport(ByVal Name As String) As Dialogs
         Return Made.Answer(Sub() App.Main().HelpMenu_RentalMateTransfer.PerformClick(), Sub(Open)
