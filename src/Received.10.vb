@@ -182,8 +182,10 @@ DeObj:
         mybody &= LblFromTitle.Text & ": " & CombFrom.Text
         mybody &= "</td >"
         mybody &= "<td  align='right'  style='width: 50%;'>"
-        dvMG.RowFilter = "MG_Id='" & dvh(HOME)("MG_Id").ToString & "'"
-        If dvMG.Count > 0 Then If dvMG(0)("MG_Name").ToString <> "" Then mybody &= My.Resources.FormTitle.String53 & ": " & dvMG(0)("MG_Name").ToString
+        If HOME > -1 Then
+            dvMG.RowFilter = "MG_Id='" & dvh(HOME)("MG_Id").ToString & "'"
+            If dvMG.Count > 0 Then If dvMG(0)("MG_Name").ToString <> "" Then mybody &= My.Resources.FormTitle.String53 & ": " & dvMG(0)("MG_Name").ToString
+        End If
         mybody &= "</td >"
 
         mybody &= "</tr>"
@@ -193,8 +195,10 @@ DeObj:
         mybody &= "</td >"
         mybody &= "<td  align='right'  style='width: 50%;'>"
 
-        dvMGComp.RowFilter = "UBfield_01='" & dvh(HOME)("MG_Id").ToString & "'"
-        If dvMGComp.Count > 0 Then If dvMGComp(0)("UBfield_02").ToString <> "" Then mybody &= Manager.LblCompanyName.Text & ": " & dvMGComp(0)("UBfield_02").ToString & "<br />"
+        If HOME > -1 Then
+            dvMGComp.RowFilter = "UBfield_01='" & dvh(HOME)("MG_Id").ToString & "'"
+            If dvMGComp.Count > 0 Then If dvMGComp(0)("UBfield_02").ToString <> "" Then mybody &= Manager.LblCompanyName.Text & ": " & dvMGComp(0)("UBfield_02").ToString & "<br />"
+        End If
 
         mybody &= "</td >"
 
