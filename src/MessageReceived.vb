@@ -59,10 +59,11 @@ Public Class MessageReceived
                     insert_command.ExecuteNonQuery()
                     HeaderInserted = True
                 Catch ex As Exception
-                    ' A failed insert is only reported. The detail insert and the remaining rows
-                    ' still run.
+                    ' A failed insert is reported and its detail row is not written. The remaining
+                    ' rows still run.
                     MsgBox(My.Resources.MsgBoxGeneral.String31 & "MR_YBClick_Rec_" & I.ToString & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "ALVERO RentalGuy Message")
                     FailedRows += 1
+                    Continue For
                 Finally
                     insert_command.Dispose()
                 End Try
