@@ -222,15 +222,16 @@ Partial Public Class DataGridControl
         Me.DGV_Up.Rows.Clear()
         ' Column value types must be set before rows are added. PrintPage and CellFormatting
         ' decide date or money formatting from them: column 1 is Date and columns 5 to 7 are
-        ' Decimal.
+        ' Decimal, except that columns 6 and 7 are text for one item, whose rows show
+        ' StrNotApplicable there.
         Me.DGV_Up.Columns(0).ValueType = GetType(String)
         Me.DGV_Up.Columns(1).ValueType = GetType(Date)
         Me.DGV_Up.Columns(2).ValueType = GetType(String)
         Me.DGV_Up.Columns(3).ValueType = GetType(String)
         Me.DGV_Up.Columns(4).ValueType = GetType(String)
         Me.DGV_Up.Columns(5).ValueType = GetType(Decimal)
-        Me.DGV_Up.Columns(6).ValueType = GetType(Decimal)
-        Me.DGV_Up.Columns(7).ValueType = GetType(Decimal)
+        Me.DGV_Up.Columns(6).ValueType = IIf(Con2Id(Me.ComboCon2.SelectedIndex) <> "-A-", GetType(String), GetType(Decimal))
+        Me.DGV_Up.Columns(7).ValueType = IIf(Con2Id(Me.ComboCon2.SelectedIndex) <> "-A-", GetType(String), GetType(Decimal))
         Me.DGV_Up.Columns(8).ValueType = GetType(String)
 
         'Declare a Recdataview By the detail search condition

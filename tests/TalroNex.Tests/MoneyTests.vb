@@ -335,6 +335,24 @@ Public Class MoneyTests
     End Sub
 
     ''' <summary>
+    ''' Unclear with one item chosen shows an unpaid receipt's paid and balance cells as not
+    ''' applicable, as its totals row does.
+    ''' </summary>
+    <Fact>
+    Public Sub UnpaidListOfOneItemShowsPaidAndBalanceAsNotApplicable()
+        If Child.InParent(Me) Then Return
+        App.Main()
+        AddHouse("Elm Court")
+        NewReceipt("Repair and Maintenance", "80", Expense:=True, Pay:=False)
+        App.Forms.MDI_Main.ViewMenu_Receive.PerformClick()
+        List().ComboCon2.Text = "Repair and Maintenance"
+        List().UnclearBut.PerformClick()
+        Dim Row As DataGridViewRow = List().DGV_Up.Rows(0)
+        Dim NotApplicable As String = TalroNex.My.Resources.FormTitle.StrNotApplicable
+        Assert.Equal({"-80.00", NotApplicable, NotApplicable}, {Row.Cells(5).FormattedValue, Row.Cells(6).FormattedValue, Row.Cells(7).FormattedValue})
+    End Sub
+
+    ''' <summary>
     ''' The Account window's Transfer saves a transfer between two accounts with its next number
     ''' (AN.mta's second line), and the window then shows the new balance; View > Account transfer
     ''' lists it, and its Delete, confirmed, removes it.
