@@ -114,7 +114,7 @@ Partial Public Class DataGridControl
                                 ' unchanged.
                                 CellContent = IIf(SplitArr.Length >= 2, CheckNegativeWithCurrence(CDec(SplitArr(0))) & "/" & SplitArr(1), DGV_Up.Rows(RowCount).Cells(index1).Value)
                             Else
-                                CellContent = DGV_Up.Rows(RowCount).Cells(index1).Value 'assign the cell content for the cellConent variable
+                                CellContent = DGV_Up.Rows(RowCount).Cells(index1).Value & "" 'assign the cell content for the cellConent variable; an empty cell prints empty
                             End If
 
                             cellSize = New SizeF(CSng(DGV_Up.Columns(index1).Width * (900 / DGV_Up.Width)), CSng(CellFont.GetHeight(e.Graphics) * linesPerPage)) 'determine the area of the cell content

@@ -160,6 +160,20 @@ Public Class PrintTests
         Assert.False(Pages(1).SequenceEqual(Pages(2)), "currency sign")
     End Sub
 
+    ''' <summary>
+    ''' The statement list prints a receipt whose payer is neither a tenant nor a person, as a
+    ''' database may hold one; its payer cell, empty on screen, prints empty.
+    ''' </summary>
+    <Fact>
+    Public Sub ListPrintsAReceiptWithoutAKnownPayer()
+        If Child.InParent(Me) Then Return
+        Invoice()
+        TheDataSet.Tables("Rec").Rows(0)("Rec_From") = "T-gone"
+        App.Main().ViewMenu_Receive.PerformClick()
+        Assert.Null(Made.View(Of DataGridControl)().DGV_Up.Rows(0).Cells(3).Value)
+        Assert.Single(Preview(Sub() Made.View(Of DataGridControl)().ButPrint.PerformClick()))
+    End Sub
+
     ''' <summary>The list of repeating invoices goes on to a second page when its rows do not fit.</summary>
     <Fact>
     Public Sub AutoInvoiceListGoesOnToASecondPageWhenItsRowsDoNotFit()
