@@ -112,7 +112,7 @@ Partial Public Class DataGridControl
                                 ' Values of the form "n/text" print their first part through
                                 ' CheckNegativeWithCurrence. Values without a slash print
                                 ' unchanged.
-                                CellContent = IIf(SplitArr.Length >= 2, CheckNegativeWithCurrence(CDec(SplitArr(0))) & "/" & SplitArr(1), DGV_Up.Rows(RowCount).Cells(index1).Value)
+                                CellContent = If(SplitArr.Length >= 2, CheckNegativeWithCurrence(CDec(SplitArr(0))) & "/" & SplitArr(1), DGV_Up.Rows(RowCount).Cells(index1).Value)
                             Else
                                 CellContent = DGV_Up.Rows(RowCount).Cells(index1).Value & "" 'assign the cell content for the cellConent variable; an empty cell prints empty
                             End If
