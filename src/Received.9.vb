@@ -436,10 +436,13 @@ Partial Public Class Received
                 End If
 
             Case "DoublePrint"
-                ' A second copy fits only if the first ends above the midpoint between topEdge and
-                ' bottomEdge. For example, top 50 and bottom 1000 give a midpoint of 525.
-                ' Otherwise the page is blanked and the job is cancelled.
-                If ypos < (bottomEdge - topEdge) / 2 + topEdge Then
+                ' The copy is drawn from one 10-point line and topEdge below the midpoint between
+                ' topEdge and bottomEdge, and is as tall as the first copy less the spare line after
+                ' its note. It fits only if it then ends above bottomEdge. For example, top 50 and
+                ' bottom 1000 give a midpoint of 525, and a first copy ending at 400 with no note
+                ' gives a copy ending at 400 + 525 + 16 = 941. Otherwise the page is blanked and
+                ' the job is cancelled.
+                If ypos + (bottomEdge - topEdge) / 2 + topEdge + New Font("Arial", 10, FontStyle.Bold).GetHeight(e.Graphics) - IIf(TxtNote.Text = "", 0, New Font("Arial", 8, FontStyle.Regular).GetHeight(e.Graphics)) < bottomEdge Then
                     fontTitle = New Font("Arial", 10, FontStyle.Bold)
                     xpos = leftEdge
                     ' The label goes 30 above the midpoint, and the cut line is drawn at the

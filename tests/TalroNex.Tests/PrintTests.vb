@@ -115,6 +115,56 @@ Public Class PrintTests
                                        End Sub), "RecD", 60)
     End Sub
 
+    ''' <summary>
+    ''' Print two copies of the invoice with a note, opened from the reminder list: with 13 more
+    ''' lines both copies fit on one page; with 14, the copy's note would start less than a line
+    ''' above the bottom edge, and the print ends with the message that the invoice is too long.
+    ''' </summary>
+    <Fact>
+    Public Sub TwoCopiesPrintOnOnePageOrEndWithTheMessage()
+        If Child.InParent(Me) Then Return
+        Invoice()
+        App.Main().ViewMenu_ReceivAble.PerformClick()
+        Dim Rows As DataRowCollection = TheDataSet.Tables("RecD").Rows
+        For Each Count As Integer In {13, 14}
+            Do While Rows.Count < Count + 1
+                Rows.Add(Rows(Rows.Count - 1).ItemArray)
+            Loop
+            Dim Texts As List(Of String) = Nothing
+            Dim Pages As Integer = -1
+            Dim Document As PrintDocument = Nothing
+            Made.Answer(Sub()
+                            Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
+                            Reminder.DataGridView1.Rows(0).Selected = True
+                            Reminder.ButEditGrid.PerformClick()
+                        End Sub,
+                        Sub(Open)
+                            If TypeOf Open Is MessagePrint Then CType(Open, MessagePrint).ButDoublePrint.PerformClick() : Return
+                            ' The preview is closed and its document printed here: an open
+                            ' preview starts the document again while the message is shown.
+                            If TypeOf Open Is System.Windows.Forms.PrintPreviewDialog Then
+                                Document = CType(Open, System.Windows.Forms.PrintPreviewDialog).Document
+                                Open.Close()
+                                Return
+                            End If
+                            Dim Bill As Received = Open
+                            Bill.TxtNote.Text = "Keys left with the neighbour."
+                            Bill.ButPrint.PerformClick()
+                            Dim Controller As New PreviewPrintController
+                            Document.PrintController = Controller
+                            Texts = Made.Answer(Sub() Document.Print(), Nothing).Texts
+                            Pages = Controller.GetPreviewPageInfo().Length
+                            Bill.ButCancel.PerformClick()
+                        End Sub)
+            If Count = 13 Then
+                Assert.Empty(Texts)
+                Assert.Equal(1, Pages)
+            Else
+                Assert.Equal({TalroNex.My.Resources.MsgBoxGeneral.String109}, Texts)
+            End If
+        Next
+    End Sub
+
     ''' <summary>The reminder to a tenant goes on to a second page when her unpaid invoices do not fit.</summary>
     <Fact>
     Public Sub ReminderGoesOnToASecondPageWhenItsRowsDoNotFit()
