@@ -472,7 +472,6 @@ Partial Public Class Received
                     Me.intkeepindex2 = 0
                     Me.intkeepstart = 0
                 Else
-                    MsgBox(My.Resources.MsgBoxGeneral.String109, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                     ' Paints the whole page white so that nothing drawn earlier prints before the
                     ' job is cancelled.
                     g.FillRectangle(Brushes.White, e.PageBounds.Left, e.PageBounds.Top, e.PageBounds.Width, e.PageBounds.Height)
@@ -480,6 +479,9 @@ Partial Public Class Received
                     Me.intkeepindex2 = 0
                     Me.intkeepindex3 = 0
                     Me.intkeepstart = 0
+                    ' The message comes after the counters are zeroed: while it is open, the print
+                    ' preview may start the document again, which then begins at the first row.
+                    MsgBox(My.Resources.MsgBoxGeneral.String109, MsgBoxStyle.Information, "ALVERO RentalGuy Message")
                     ' Cancelling the print job stops further PrintPage calls, so the counters are
                     ' zeroed here rather than at the end.
                     e.Cancel = True
