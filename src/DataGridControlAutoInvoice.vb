@@ -7,9 +7,8 @@ Imports Microsoft.Office.Interop
 ''' </summary>
 Public Class DataGridControlAutoInvoice
     ''' <summary>
-    ''' Set True by FillinCell_AutoInvoice and False by FillinCell_RepeatInvoice, so it names the
-    ''' grid filled last, not the selected tab. Export and printing follow it, and after LoadForm it
-    ''' is False.
+    ''' Set True by FillinCell_AutoInvoice and False by FillinCell_RepeatInvoice; LoadForm and a
+    ''' change of tab then set it to name the grid of the tab shown. Export and printing follow it.
     ''' </summary>
     Private RentalYN As Boolean = True
 
