@@ -231,7 +231,7 @@ Partial Public Class DataGridControl
         Me.DGV_Up.Columns(4).ValueType = GetType(String)
         Me.DGV_Up.Columns(5).ValueType = GetType(Decimal)
         Me.DGV_Up.Columns(6).ValueType = IIf(Con2Id(Me.ComboCon2.SelectedIndex) <> "-A-", GetType(String), GetType(Decimal))
-        Me.DGV_Up.Columns(7).ValueType = IIf(Con2Id(Me.ComboCon2.SelectedIndex) <> "-A-", GetType(String), GetType(Decimal))
+        Me.DGV_Up.Columns(7).ValueType = Me.DGV_Up.Columns(6).ValueType
         Me.DGV_Up.Columns(8).ValueType = GetType(String)
 
         'Declare a Recdataview By the detail search condition
