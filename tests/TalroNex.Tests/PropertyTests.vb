@@ -24,9 +24,9 @@ Public Class PropertyTests
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {New DataGridViewCellEventArgs(0, Row)})
     End Sub
 
-    ''' <summary>Answers an open-file window with a small picture made beside the program; returns its path.</summary>
-    Friend Shared Function Picture(ByVal Dialog As Form) As String
-        Dim Name As String = Child.Beside("scan.png")
+    ''' <summary>Answers an open-file window with a small picture, named File, made beside the program; returns its path.</summary>
+    Friend Shared Function Picture(ByVal Dialog As Form, Optional ByVal File As String = "scan.png") As String
+        Dim Name As String = Child.Beside(File)
         Using Image As New Bitmap(60, 40)
             Image.Save(Name, Imaging.ImageFormat.Png)
         End Using

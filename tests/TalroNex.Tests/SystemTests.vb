@@ -489,17 +489,12 @@ Public Class SystemTests
         App.Main()
         MoneyTests.AddHouse("Oak House")
         Dim Names As String() = {"a.png", "b.png", "c.png"}, Left As String() = {}
-        For Each Name As String In Names
-            Using Image As New Drawing.Bitmap(60, 40)
-                Image.Save(Child.Beside(Name), Drawing.Imaging.ImageFormat.Png)
-            End Using
-        Next
         Made.Answer(Sub() App.Main().AddMenu_Checkup.PerformClick(),
                     Sub(Open)
                         Dim Inspection As House_Inspection = Open
                         Inspection.TabControl1.SelectedTab = Inspection.TabPage2
                         For Each Name As String In Names
-                            Made.Answer(Sub() Inspection.ButAddPicture.PerformClick(), Sub(Dialog) Made.FileDialog(Dialog, Child.Beside(Name)))
+                            Made.Answer(Sub() Inspection.ButAddPicture.PerformClick(), Sub(Dialog) PropertyTests.Picture(Dialog, Name))
                         Next
                         Inspection.DataGridView2.ClearSelection()
                         Inspection.DataGridView2(0, 0).Selected = True
