@@ -66,10 +66,11 @@ Partial Public Class Received
                 LoadImage = New Bitmap(dtManager(0).Item("MG_Logo").ToString)
                 imageScale = 1.0F
                 ' The scale steps down by 0.1 from 1.0 until both width <= 450 and height <= 40. A
-                ' 600x80 logo stops at 0.5, giving 300x40. The loop always ends, because a scale
-                ' at or below zero fits any image, and the logo is never enlarged.
+                ' 600x80 logo stops at 0.5, giving 300x40. Below 0.1 it halves instead, so a logo
+                ' taller than 400 still fits at a scale above zero. The loop always ends, and the
+                ' logo is never enlarged.
                 Do Until LoadImage.Width * imageScale <= MaxImageWidth AndAlso LoadImage.Height * imageScale <= MaxImageHeight
-                    imageScale = imageScale - 0.1 'changes the scale so the image can fit.
+                    imageScale = If(imageScale > 0.15, imageScale - 0.1, imageScale / 2) 'changes the scale so the image can fit.
                 Loop
                 ' Centres the scaled logo between leftEdge and rightEdge.
                 xpos = leftEdge + ((rightEdge - leftEdge) - LoadImage.Width * imageScale) / 2
@@ -497,7 +498,7 @@ Partial Public Class Received
                 LoadImage = New Bitmap(dtManager(0).Item("MG_Logo").ToString)
                 imageScale = 1.0F
                 Do Until LoadImage.Width * imageScale <= MaxImageWidth AndAlso LoadImage.Height * imageScale <= MaxImageHeight
-                    imageScale = imageScale - 0.1 'changes the scale so the image can fit.
+                    imageScale = If(imageScale > 0.15, imageScale - 0.1, imageScale / 2) 'changes the scale so the image can fit.
                 Loop
                 xpos = leftEdge + ((rightEdge - leftEdge) - LoadImage.Width * imageScale) / 2
                 g.DrawImage(LoadImage, xpos, ypos, LoadImage.Width * imageScale, LoadImage.Height * imageScale)

@@ -94,25 +94,37 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' The invoice, opened from the reminder list, prints on one page; with 60 more lines it goes on
-    ''' to a second page.
+    ''' The invoice, opened from the reminder list, prints on one page with its manager's red logo,
+    ''' 500 pixels tall, drawn smaller; with 60 more lines it goes on to a second page.
     ''' </summary>
     <Fact>
     Public Sub InvoiceGoesOnToASecondPageWhenItsLinesDoNotFit()
         If Child.InParent(Me) Then Return
         Invoice()
+        Dim Logo As String = Child.Beside("logo.png")
+        Using Image As New Bitmap(2000, 500)
+            Using Drawing As Graphics = Graphics.FromImage(Image)
+                Drawing.Clear(Color.Red)
+            End Using
+            Image.Save(Logo, Imaging.ImageFormat.Png)
+        End Using
+        For Each Manager As DataRow In TheDataSet.Tables("MG").Rows
+            Manager("MG_Logo") = Logo
+        Next
         App.Main().ViewMenu_ReceivAble.PerformClick()
-        AssertPaged(Function() Preview(Sub()
-                                           Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
-                                           Reminder.DataGridView1.Rows(0).Selected = True
-                                           Reminder.ButEditGrid.PerformClick()
-                                       End Sub,
-                                       Sub(Open)
-                                           If TypeOf Open Is MessagePrint Then CType(Open, MessagePrint).ButPrint.PerformClick() : Return
-                                           Dim Bill As Received = Open
-                                           Bill.ButPrint.PerformClick()
-                                           Bill.ButCancel.PerformClick()
-                                       End Sub), "RecD", 60)
+        Dim Print As Func(Of Integer()()()) = Function() Preview(Sub()
+                                                                     Dim Reminder As ReceivAble = Made.View(Of ReceivAble)()
+                                                                     Reminder.DataGridView1.Rows(0).Selected = True
+                                                                     Reminder.ButEditGrid.PerformClick()
+                                                                 End Sub,
+                                                                 Sub(Open)
+                                                                     If TypeOf Open Is MessagePrint Then CType(Open, MessagePrint).ButPrint.PerformClick() : Return
+                                                                     Dim Bill As Received = Open
+                                                                     Bill.ButPrint.PerformClick()
+                                                                     Bill.ButCancel.PerformClick()
+                                                                 End Sub)
+        Assert.Contains(Print()(0), Function(Line) Line.Contains(Color.Red.ToArgb()))
+        AssertPaged(Print, "RecD", 60)
     End Sub
 
     ''' <summary>
